@@ -1,0 +1,6 @@
+''' <summary>
+''' 画像ビューワー コントロールバー
+''' </summary>
+Public Class PictureViewTool
+
+End Class

@@ -1,0 +1,40 @@
+Imports System.Drawing.Font
+Imports System.Drawing.FontStyle
+Imports System.Windows.Forms
+''' <summary>
+''' 拡張ListViewItem
+''' </summary>
+''' <remarks></remarks>
+Public Class csListViewItem
+    Inherits System.Windows.Forms.ListViewItem
+
+    ''' <summary>
+    ''' 辞書に登録されている項目の位置
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private c_DimIndex As Integer
+
+    ''' <summary>
+    ''' Both constructors set this to -1, so -1 means no position has been assigned.
+    ''' </summary>
+    Public Property DimIndex() As Integer
+        Get
+            Return c_DimIndex
+        End Get
+        Set(ByVal value As Integer)
+            c_DimIndex = value
+        End Set
+    End Property
+
+    Public Sub New()
+        DimIndex = -1
+    End Sub
+
+    Public Sub New(ByVal keyname As String, ByVal text As String, ByVal imageKey As String)
+        MyBase.New(text, imageKey)
+        ' keyname becomes Name, which ListView uses for string-key lookups such as ContainsKey.
+        MyBase.Name = keyname
+        DimIndex = -1
+    End Sub
+
+End Class

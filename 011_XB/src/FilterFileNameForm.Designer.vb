@@ -1,0 +1,113 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FilterFileNameForm
+    Inherits csCore.Forms.csDialogBaseForm
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblFILTER_NAME = New System.Windows.Forms.Label()
+        Me.cmdCANCEL = New System.Windows.Forms.Button()
+        Me.cmdOK = New System.Windows.Forms.Button()
+        Me.cobMARK = New System.Windows.Forms.ComboBox()
+        Me.txtFILE_NAME = New System.Windows.Forms.TextBox()
+        Me.cmdDELETE = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'lblFILTER_NAME
+        '
+        Me.lblFILTER_NAME.Location = New System.Drawing.Point(12, 10)
+        Me.lblFILTER_NAME.Name = "lblFILTER_NAME"
+        Me.lblFILTER_NAME.Size = New System.Drawing.Size(59, 19)
+        Me.lblFILTER_NAME.TabIndex = 0
+        Me.lblFILTER_NAME.Text = "ファイル名"
+        Me.lblFILTER_NAME.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cmdCANCEL
+        '
+        Me.cmdCANCEL.Location = New System.Drawing.Point(316, 43)
+        Me.cmdCANCEL.Name = "cmdCANCEL"
+        Me.cmdCANCEL.Size = New System.Drawing.Size(80, 20)
+        Me.cmdCANCEL.TabIndex = 4
+        Me.cmdCANCEL.Text = "キャンセル"
+        Me.cmdCANCEL.UseVisualStyleBackColor = True
+        '
+        'cmdOK
+        '
+        Me.cmdOK.Location = New System.Drawing.Point(230, 43)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.Size = New System.Drawing.Size(80, 20)
+        Me.cmdOK.TabIndex = 3
+        Me.cmdOK.Text = "OK"
+        Me.cmdOK.UseVisualStyleBackColor = True
+        '
+        'cobMARK
+        '
+        Me.cobMARK.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cobMARK.FormattingEnabled = True
+        Me.cobMARK.Items.AddRange(New Object() {"", "タグ", "アルバム名", "ファイル名", "拡張子", "ファイルサイズ", "横の大きさ", "縦の大きさ", "作成日", "更新日", "読込日"})
+        Me.cobMARK.Location = New System.Drawing.Point(312, 8)
+        Me.cobMARK.Name = "cobMARK"
+        Me.cobMARK.Size = New System.Drawing.Size(86, 20)
+        Me.cobMARK.TabIndex = 2
+        '
+        'txtFILE_NAME
+        '
+        Me.txtFILE_NAME.Location = New System.Drawing.Point(71, 9)
+        Me.txtFILE_NAME.Name = "txtFILE_NAME"
+        Me.txtFILE_NAME.Size = New System.Drawing.Size(240, 19)
+        Me.txtFILE_NAME.TabIndex = 1
+        '
+        'cmdDELETE
+        '
+        Me.cmdDELETE.Location = New System.Drawing.Point(12, 43)
+        Me.cmdDELETE.Name = "cmdDELETE"
+        Me.cmdDELETE.Size = New System.Drawing.Size(80, 20)
+        Me.cmdDELETE.TabIndex = 5
+        Me.cmdDELETE.Text = "削除"
+        Me.cmdDELETE.UseVisualStyleBackColor = True
+        '
+        'FilterFileNameForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(408, 72)
+        Me.Controls.Add(Me.cmdDELETE)
+        Me.Controls.Add(Me.cobMARK)
+        Me.Controls.Add(Me.cmdCANCEL)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.lblFILTER_NAME)
+        Me.Controls.Add(Me.txtFILE_NAME)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FilterFileNameForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "ファイル名条件指定"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents lblFILTER_NAME As System.Windows.Forms.Label
+    Friend WithEvents cmdCANCEL As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cobMARK As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFILE_NAME As System.Windows.Forms.TextBox
+    Friend WithEvents cmdDELETE As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,130 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FilterImageHeightForm
+    Inherits csCore.Forms.csDialogBaseForm
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.cmdCANCEL = New System.Windows.Forms.Button
+        Me.cmdOK = New System.Windows.Forms.Button
+        Me.cmdDELETE = New System.Windows.Forms.Button
+        Me.cobMARK = New System.Windows.Forms.ComboBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.cobHEIGHT = New System.Windows.Forms.ComboBox
+        Me.chkDISPIMAGEWIDTH = New System.Windows.Forms.CheckBox
+        Me.SuspendLayout()
+        '
+        'cmdCANCEL
+        '
+        Me.cmdCANCEL.Location = New System.Drawing.Point(212, 66)
+        Me.cmdCANCEL.Name = "cmdCANCEL"
+        Me.cmdCANCEL.Size = New System.Drawing.Size(80, 20)
+        Me.cmdCANCEL.TabIndex = 5
+        Me.cmdCANCEL.Text = "キャンセル"
+        Me.cmdCANCEL.UseVisualStyleBackColor = True
+        '
+        'cmdOK
+        '
+        Me.cmdOK.Location = New System.Drawing.Point(126, 66)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.Size = New System.Drawing.Size(80, 20)
+        Me.cmdOK.TabIndex = 4
+        Me.cmdOK.Text = "OK"
+        Me.cmdOK.UseVisualStyleBackColor = True
+        '
+        'cmdDELETE
+        '
+        Me.cmdDELETE.Location = New System.Drawing.Point(14, 66)
+        Me.cmdDELETE.Name = "cmdDELETE"
+        Me.cmdDELETE.Size = New System.Drawing.Size(80, 20)
+        Me.cmdDELETE.TabIndex = 6
+        Me.cmdDELETE.Text = "削除"
+        Me.cmdDELETE.UseVisualStyleBackColor = True
+        '
+        'cobMARK
+        '
+        Me.cobMARK.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cobMARK.FormattingEnabled = True
+        Me.cobMARK.Items.AddRange(New Object() {"", "タグ", "アルバム名", "ファイル名", "拡張子", "ファイルサイズ", "横の大きさ", "縦の大きさ", "作成日", "更新日", "読込日"})
+        Me.cobMARK.Location = New System.Drawing.Point(140, 12)
+        Me.cobMARK.Name = "cobMARK"
+        Me.cobMARK.Size = New System.Drawing.Size(72, 20)
+        Me.cobMARK.TabIndex = 2
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(12, 13)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(38, 19)
+        Me.Label2.TabIndex = 0
+        Me.Label2.Text = "高さ"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cobHEIGHT
+        '
+        Me.cobHEIGHT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cobHEIGHT.FormattingEnabled = True
+        Me.cobHEIGHT.Items.AddRange(New Object() {"", "タグ", "アルバム名", "ファイル名", "拡張子", "ファイルサイズ", "横の大きさ", "縦の大きさ", "作成日", "更新日", "読込日"})
+        Me.cobHEIGHT.Location = New System.Drawing.Point(51, 12)
+        Me.cobHEIGHT.Name = "cobHEIGHT"
+        Me.cobHEIGHT.Size = New System.Drawing.Size(88, 20)
+        Me.cobHEIGHT.TabIndex = 1
+        '
+        'chkDISPIMAGEWIDTH
+        '
+        Me.chkDISPIMAGEWIDTH.AutoSize = True
+        Me.chkDISPIMAGEWIDTH.Location = New System.Drawing.Point(51, 38)
+        Me.chkDISPIMAGEWIDTH.Name = "chkDISPIMAGEWIDTH"
+        Me.chkDISPIMAGEWIDTH.Size = New System.Drawing.Size(204, 16)
+        Me.chkDISPIMAGEWIDTH.TabIndex = 3
+        Me.chkDISPIMAGEWIDTH.TabStop = False
+        Me.chkDISPIMAGEWIDTH.Text = "画面表示中の画像高さをリストに設定"
+        Me.chkDISPIMAGEWIDTH.UseVisualStyleBackColor = True
+        '
+        'FilterImageHeightForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(305, 95)
+        Me.Controls.Add(Me.chkDISPIMAGEWIDTH)
+        Me.Controls.Add(Me.cobMARK)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.cobHEIGHT)
+        Me.Controls.Add(Me.cmdDELETE)
+        Me.Controls.Add(Me.cmdCANCEL)
+        Me.Controls.Add(Me.cmdOK)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FilterImageHeightForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "画像高さ条件指定"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents cmdCANCEL As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cmdDELETE As System.Windows.Forms.Button
+    Friend WithEvents cobMARK As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cobHEIGHT As System.Windows.Forms.ComboBox
+    Friend WithEvents chkDISPIMAGEWIDTH As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,231 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class ImageConvertForm
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.GroupBox12 = New System.Windows.Forms.GroupBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.nudPICTURE_SIZE = New System.Windows.Forms.NumericUpDown()
+		Me.Label1 = New System.Windows.Forms.Label()
+		Me.tckPICTURE_SIZE = New System.Windows.Forms.TrackBar()
+		Me.nudFILE_QUALITY = New System.Windows.Forms.NumericUpDown()
+		Me.Label8 = New System.Windows.Forms.Label()
+		Me.tckFILE_QUALITY = New System.Windows.Forms.TrackBar()
+		Me.cobFILE_TYPE = New System.Windows.Forms.ComboBox()
+		Me.cmdEXEC = New System.Windows.Forms.Button()
+		Me.cmdCANCEL = New System.Windows.Forms.Button()
+		Me.lblFILTER_NAME = New System.Windows.Forms.Label()
+		Me.txtALBUM_NAME = New System.Windows.Forms.TextBox()
+		Me.GroupBox12.SuspendLayout()
+		CType(Me.nudPICTURE_SIZE, System.ComponentModel.ISupportInitialize).BeginInit()
+		CType(Me.tckPICTURE_SIZE, System.ComponentModel.ISupportInitialize).BeginInit()
+		CType(Me.nudFILE_QUALITY, System.ComponentModel.ISupportInitialize).BeginInit()
+		CType(Me.tckFILE_QUALITY, System.ComponentModel.ISupportInitialize).BeginInit()
+		Me.SuspendLayout()
+		'
+		'GroupBox12
+		'
+		Me.GroupBox12.Controls.Add(Me.Label3)
+		Me.GroupBox12.Controls.Add(Me.Label2)
+		Me.GroupBox12.Controls.Add(Me.nudPICTURE_SIZE)
+		Me.GroupBox12.Controls.Add(Me.Label1)
+		Me.GroupBox12.Controls.Add(Me.tckPICTURE_SIZE)
+		Me.GroupBox12.Controls.Add(Me.nudFILE_QUALITY)
+		Me.GroupBox12.Controls.Add(Me.Label8)
+		Me.GroupBox12.Controls.Add(Me.tckFILE_QUALITY)
+		Me.GroupBox12.Controls.Add(Me.cobFILE_TYPE)
+		Me.GroupBox12.Location = New System.Drawing.Point(12, 44)
+		Me.GroupBox12.Name = "GroupBox12"
+		Me.GroupBox12.Size = New System.Drawing.Size(358, 80)
+		Me.GroupBox12.TabIndex = 2
+		Me.GroupBox12.TabStop = False
+		Me.GroupBox12.Text = "画像ファイルの種類"
+		'
+		'Label3
+		'
+		Me.Label3.Location = New System.Drawing.Point(336, 23)
+		Me.Label3.Name = "Label3"
+		Me.Label3.Size = New System.Drawing.Size(15, 19)
+		Me.Label3.TabIndex = 4
+		Me.Label3.Text = "%"
+		Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		'
+		'Label2
+		'
+		Me.Label2.Location = New System.Drawing.Point(336, 49)
+		Me.Label2.Name = "Label2"
+		Me.Label2.Size = New System.Drawing.Size(15, 19)
+		Me.Label2.TabIndex = 8
+		Me.Label2.Text = "%"
+		Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		'
+		'nudPICTURE_SIZE
+		'
+		Me.nudPICTURE_SIZE.Increment = New Decimal(New Integer() {5, 0, 0, 0})
+		Me.nudPICTURE_SIZE.Location = New System.Drawing.Point(287, 49)
+		Me.nudPICTURE_SIZE.Minimum = New Decimal(New Integer() {50, 0, 0, 0})
+		Me.nudPICTURE_SIZE.Name = "nudPICTURE_SIZE"
+		Me.nudPICTURE_SIZE.Size = New System.Drawing.Size(43, 19)
+		Me.nudPICTURE_SIZE.TabIndex = 7
+		Me.nudPICTURE_SIZE.Value = New Decimal(New Integer() {100, 0, 0, 0})
+		'
+		'Label1
+		'
+		Me.Label1.Location = New System.Drawing.Point(135, 48)
+		Me.Label1.Name = "Label1"
+		Me.Label1.Size = New System.Drawing.Size(45, 19)
+		Me.Label1.TabIndex = 5
+		Me.Label1.Text = "大きさ"
+		Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		'
+		'tckPICTURE_SIZE
+		'
+		Me.tckPICTURE_SIZE.AutoSize = False
+		Me.tckPICTURE_SIZE.Location = New System.Drawing.Point(177, 48)
+		Me.tckPICTURE_SIZE.Maximum = 100
+		Me.tckPICTURE_SIZE.Minimum = 50
+		Me.tckPICTURE_SIZE.Name = "tckPICTURE_SIZE"
+		Me.tckPICTURE_SIZE.Size = New System.Drawing.Size(104, 17)
+		Me.tckPICTURE_SIZE.SmallChange = 5
+		Me.tckPICTURE_SIZE.TabIndex = 6
+		Me.tckPICTURE_SIZE.TickFrequency = 10
+		Me.tckPICTURE_SIZE.Value = 100
+		'
+		'nudFILE_QUALITY
+		'
+		Me.nudFILE_QUALITY.Increment = New Decimal(New Integer() {5, 0, 0, 0})
+		Me.nudFILE_QUALITY.Location = New System.Drawing.Point(287, 23)
+		Me.nudFILE_QUALITY.Minimum = New Decimal(New Integer() {50, 0, 0, 0})
+		Me.nudFILE_QUALITY.Name = "nudFILE_QUALITY"
+		Me.nudFILE_QUALITY.Size = New System.Drawing.Size(43, 19)
+		Me.nudFILE_QUALITY.TabIndex = 3
+		Me.nudFILE_QUALITY.Value = New Decimal(New Integer() {100, 0, 0, 0})
+		'
+		'Label8
+		'
+		Me.Label8.Location = New System.Drawing.Point(135, 22)
+		Me.Label8.Name = "Label8"
+		Me.Label8.Size = New System.Drawing.Size(45, 19)
+		Me.Label8.TabIndex = 1
+		Me.Label8.Text = "品質"
+		Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		'
+		'tckFILE_QUALITY
+		'
+		Me.tckFILE_QUALITY.AutoSize = False
+		Me.tckFILE_QUALITY.Location = New System.Drawing.Point(177, 22)
+		Me.tckFILE_QUALITY.Maximum = 100
+		Me.tckFILE_QUALITY.Minimum = 50
+		Me.tckFILE_QUALITY.Name = "tckFILE_QUALITY"
+		Me.tckFILE_QUALITY.Size = New System.Drawing.Size(104, 17)
+		Me.tckFILE_QUALITY.SmallChange = 5
+		Me.tckFILE_QUALITY.TabIndex = 2
+		Me.tckFILE_QUALITY.TickFrequency = 10
+		Me.tckFILE_QUALITY.Value = 100
+		'
+		'cobFILE_TYPE
+		'
+		Me.cobFILE_TYPE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.cobFILE_TYPE.FormattingEnabled = True
+		Me.cobFILE_TYPE.Location = New System.Drawing.Point(17, 23)
+		Me.cobFILE_TYPE.Name = "cobFILE_TYPE"
+		Me.cobFILE_TYPE.Size = New System.Drawing.Size(110, 20)
+		Me.cobFILE_TYPE.TabIndex = 0
+		'
+		'cmdEXEC
+		'
+		Me.cmdEXEC.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+		Me.cmdEXEC.Location = New System.Drawing.Point(186, 143)
+		Me.cmdEXEC.Name = "cmdEXEC"
+		Me.cmdEXEC.Size = New System.Drawing.Size(89, 24)
+		Me.cmdEXEC.TabIndex = 47
+		Me.cmdEXEC.Text = "実行"
+		Me.cmdEXEC.UseVisualStyleBackColor = True
+		'
+		'cmdCANCEL
+		'
+		Me.cmdCANCEL.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+		Me.cmdCANCEL.Location = New System.Drawing.Point(281, 143)
+		Me.cmdCANCEL.Name = "cmdCANCEL"
+		Me.cmdCANCEL.Size = New System.Drawing.Size(89, 24)
+		Me.cmdCANCEL.TabIndex = 48
+		Me.cmdCANCEL.Text = "キャンセル"
+		Me.cmdCANCEL.UseVisualStyleBackColor = True
+		'
+		'lblFILTER_NAME
+		'
+		Me.lblFILTER_NAME.Location = New System.Drawing.Point(10, 9)
+		Me.lblFILTER_NAME.Name = "lblFILTER_NAME"
+		Me.lblFILTER_NAME.Size = New System.Drawing.Size(82, 19)
+		Me.lblFILTER_NAME.TabIndex = 0
+		Me.lblFILTER_NAME.Text = "新規アルバム名"
+		Me.lblFILTER_NAME.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		'
+		'txtALBUM_NAME
+		'
+		Me.txtALBUM_NAME.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+		Me.txtALBUM_NAME.ImeMode = System.Windows.Forms.ImeMode.Hiragana
+		Me.txtALBUM_NAME.Location = New System.Drawing.Point(98, 9)
+		Me.txtALBUM_NAME.Name = "txtALBUM_NAME"
+		Me.txtALBUM_NAME.Size = New System.Drawing.Size(272, 19)
+		Me.txtALBUM_NAME.TabIndex = 1
+		'
+		'ImageConvertForm
+		'
+		Me.AutoScaleDimensions = New System.Drawing.SizeF(6!, 12!)
+		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+		Me.ClientSize = New System.Drawing.Size(382, 174)
+		Me.ControlBox = false
+		Me.Controls.Add(Me.lblFILTER_NAME)
+		Me.Controls.Add(Me.txtALBUM_NAME)
+		Me.Controls.Add(Me.cmdCANCEL)
+		Me.Controls.Add(Me.cmdEXEC)
+		Me.Controls.Add(Me.GroupBox12)
+		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+		Me.Name = "ImageConvertForm"
+		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+		Me.Text = "画像種類の変換"
+		Me.GroupBox12.ResumeLayout(false)
+		CType(Me.nudPICTURE_SIZE, System.ComponentModel.ISupportInitialize).EndInit
+		CType(Me.tckPICTURE_SIZE, System.ComponentModel.ISupportInitialize).EndInit
+		CType(Me.nudFILE_QUALITY, System.ComponentModel.ISupportInitialize).EndInit
+		CType(Me.tckFILE_QUALITY, System.ComponentModel.ISupportInitialize).EndInit
+		Me.ResumeLayout(false)
+		Me.PerformLayout
+
+End Sub
+	Friend WithEvents GroupBox12 As GroupBox
+	Friend WithEvents cobFILE_TYPE As ComboBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents tckFILE_QUALITY As TrackBar
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents nudPICTURE_SIZE As NumericUpDown
+    Friend WithEvents Label1 As Label
+    Friend WithEvents tckPICTURE_SIZE As TrackBar
+    Friend WithEvents nudFILE_QUALITY As NumericUpDown
+    Friend WithEvents cmdEXEC As Button
+    Friend WithEvents cmdCANCEL As Button
+    Friend WithEvents lblFILTER_NAME As Label
+    Friend WithEvents txtALBUM_NAME As TextBox
+End Class

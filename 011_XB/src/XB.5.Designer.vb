@@ -1,0 +1,66 @@
+Partial Class XB
+    Inherits csCore.Forms.csXBForm
+
+    Friend WithEvents tsbDETAILDISP_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbDETAILDISP_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbDETAILDISP_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbINFO_FLOAT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tapTAG_LIST As System.Windows.Forms.TabPage
+    Friend WithEvents ListBox2 As System.Windows.Forms.ListBox
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents cmdTAG_LIST_CLEAR As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbEDIT_PICTURE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmPICTURE_FINDSIMILARFILE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmMINIALBUM As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents imlSYSTEM As System.Windows.Forms.ImageList
+    Friend WithEvents timRefresh As System.Windows.Forms.Timer
+    Friend WithEvents imlICON20 As System.Windows.Forms.ImageList
+    Friend WithEvents cmdMACONFIG As System.Windows.Forms.Button
+    Friend WithEvents ctmALBUM As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmALBUM_RENAME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmALBUM_DELETE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents timFileDragDropProc As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents プロパティToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbLOCATIONMOVE_PARENT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdEXEC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator55 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents pnlTOOL As System.Windows.Forms.Panel
+    Friend WithEvents TrackBar1 As System.Windows.Forms.TrackBar
+    Friend WithEvents imlICON45 As System.Windows.Forms.ImageList
+    Friend WithEvents StripContainer11 As csCore.Forms.StripContainer
+    Friend WithEvents lsvEXIF As csCore.Forms.csListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents mnuTOOL_LIBRARY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTOOL_LIBRARY_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctmLIBRARY As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ctmLIBRARY_ALBUM_MANAGER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmLIBRARY_TAG_MANAGER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmLIBRARY_KEYWORD_MANAGER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmLIBRARY_TRUSH_CLEAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTOOL_LIBRARY_TRUSH_CLEAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmLIBRARY_EXPORT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuTOOL_LIBRARY_REBUILD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMODE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMODE_LIBRARY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMODE_VIEWER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviewView1 As csView.PreviewView
+    Friend WithEvents ExplorerView1 As csView.ExplorerView
+    Friend WithEvents cobDISPFILEKEYWORD As csCore.Forms.csComboBox
+    Friend WithEvents tsmiTHUMBNAIL_UPD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents timSAVE_STATE As System.Windows.Forms.Timer
+    Friend WithEvents mnuFILE_PRINT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lblDISPFILEHASH As System.Windows.Forms.Label
+    Friend WithEvents mnuDISP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDISP_ALBUM As System.Windows.Forms.ToolStripMenuItem
+
+End Class
