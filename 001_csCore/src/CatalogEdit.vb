@@ -17,8 +17,8 @@ Public Class CatalogEdit
     Sub New(Path As String, Name As String, Optional ByVal ext As String = ".xif")
         FolderPath = Path
         FileName = Name
-        ' For example, ("C:\pics", "cat") with the default ext gives "C:\pics\cat.xif".
-        CatalogPath = FolderPath & "\" & FileName & ext
+        ' For example, ("/pics", "cat") with the default ext gives "/pics/cat.xif".
+        CatalogPath = FolderPath & "/" & FileName & ext
     End Sub
 
     Function Open(Optional ByVal AutoCreate As Boolean = True) As Boolean

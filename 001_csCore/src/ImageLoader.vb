@@ -159,7 +159,7 @@ Public Class ImageLoader
                         End If
                     End Using
                 Case ManagedImageLoadTypeInfo.SusieDLL
-                    Dim SpiLoader As New csCore.SpiLoader("system\library")
+                    Dim SpiLoader As New csCore.SpiLoader("system/library")
                     ' On failure ImageClose disposes img and sets it to Nothing. A resize then
                     ' throws and ends in _ex, and a plain load stores Nothing.
                     If SpiLoader.GetImage(_path, img) = False Then

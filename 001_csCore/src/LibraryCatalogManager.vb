@@ -57,13 +57,13 @@ Public Class LibraryCatalogManager
 
                         Dim AlbumID = act.DirectoryName
                         Dim Album = ProjectEdit.GetAlbumName(LibraryFolderPath, AlbumList, AlbumID)
-                        Dim AlbumFolderPath = LibraryFolderPath & "\" & AlbumID
+                        Dim AlbumFolderPath = LibraryFolderPath & "/" & AlbumID
                         prgValue += 1
                         dlg.PerformStep()
                         dlg.Msg = "カタログ読込中【" & Album & "】( " & prgValue & " / " & prgMax & " )"
                         dlg.Activate()
 
-                        Dim XIF As String = AlbumFolderPath & "\catalog.xif"
+                        Dim XIF As String = AlbumFolderPath & "/catalog.xif"
 
                         If System.IO.File.Exists(XIF) = True Then
                             Dim c As AlbumCatalogInfo
@@ -99,7 +99,7 @@ Public Class LibraryCatalogManager
 
     Private Function AddAlbumCatalog(AlbumID As String) As Boolean
         Try
-            Dim XIF As String = LibraryFolderPath & "\" & AlbumID & "\catalog.xif"
+            Dim XIF As String = LibraryFolderPath & "/" & AlbumID & "/catalog.xif"
 
             If System.IO.File.Exists(XIF) = True Then
                 Dim c As AlbumCatalogInfo
@@ -194,7 +194,7 @@ Public Class LibraryCatalogManager
                         End If
                         Dim c As AlbumCatalogInfo
                         c.AlbumID = AlbumID
-                        c.Path = LibraryFolderPath & "\" & AlbumID & "\catalog.xif"
+                        c.Path = LibraryFolderPath & "/" & AlbumID & "/catalog.xif"
                         c.Document = New XmlDocument
                         c.Document.XmlResolver = Nothing
                         c.Document.Load(c.Path)

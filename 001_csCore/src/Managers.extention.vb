@@ -726,18 +726,20 @@ Partial Public Class clsViewBoardControl
                                     ' replaced by "thumb". Replace is case-sensitive by
                                     ' default and replaces every occurrence in the path. A
                                     ' missing file loads nothing.
-                                    Dim fn As String = Replace(String.Concat(fileinfo.FolderPath, "\", fileinfo.FileName), "library", "thumb")
+                                    Dim fn As String = Replace(String.Concat(fileinfo.FolderPath, "/", fileinfo.FileName), "library", "thumb")
                                     If IO.File.Exists(fn) Then
                                         LoadCount = LoadCount + 1
+                                        JoinLoadComplete(CurrentBmp(C))
 
                                         CurrentBmp(C).LoadImage(fn, C, ASync)
 
                                     End If
 
                                 Case xbImageSource.original
-                                    Dim fn As String = String.Concat(fileinfo.FolderPath, "\", fileinfo.FileName)
+                                    Dim fn As String = String.Concat(fileinfo.FolderPath, "/", fileinfo.FileName)
                                     If IO.File.Exists(fn) Then
                                         LoadCount = LoadCount + 1
+                                        JoinLoadComplete(CurrentBmp(C))
 
                                         CurrentBmp(C).LoadImage(fn, C, ASync, PCLSize)
 
@@ -748,17 +750,19 @@ Partial Public Class clsViewBoardControl
                                     ' as large as the cell; otherwise the original is read and
                                     ' scaled to PCLSize.
                                     If (ThumbnailSize >= PCLSize) Then
-                                        Dim fn As String = Replace(String.Concat(fileinfo.FolderPath, "\", fileinfo.FileName), "library", "thumb")
+                                        Dim fn As String = Replace(String.Concat(fileinfo.FolderPath, "/", fileinfo.FileName), "library", "thumb")
                                         If IO.File.Exists(fn) Then
                                             LoadCount = LoadCount + 1
+                                            JoinLoadComplete(CurrentBmp(C))
 
                                             CurrentBmp(C).LoadImage(fn, C, ASync)
 
                                         End If
                                     Else
-                                        Dim fn As String = String.Concat(fileinfo.FolderPath, "\", fileinfo.FileName)
+                                        Dim fn As String = String.Concat(fileinfo.FolderPath, "/", fileinfo.FileName)
                                         If IO.File.Exists(fn) Then
                                             LoadCount = LoadCount + 1
+                                            JoinLoadComplete(CurrentBmp(C))
 
                                             CurrentBmp(C).LoadImage(fn, C, ASync, PCLSize)
 
@@ -795,9 +799,10 @@ Partial Public Class clsViewBoardControl
 
                                 Dim fileinfo = CurrentBmp(C).FileInfo
                                 '実物を読込む 
-                                Dim fn As String = String.Concat(fileinfo.FolderPath, "\", fileinfo.FileName)
+                                Dim fn As String = String.Concat(fileinfo.FolderPath, "/", fileinfo.FileName)
                                 If IO.File.Exists(fn) Then
                                     LoadCount = LoadCount + 1
+                                    JoinLoadComplete(CurrentBmp(C))
 
                                     CurrentBmp(C).LoadImage(fn, C, ASync, PCLSize)
 
@@ -1181,8 +1186,8 @@ Partial Public Class clsViewBoardControl
 
 
                                     ' The mark needs LastDispFilePath to equal the item's
-                                    ' folder path, "\" and file name exactly as built here.
-                                    If LastDispFilePath = String.Concat(CurrentBmp(C).FileInfo.FolderPath, "\", CurrentBmp(C).FileInfo.FileName) Then
+                                    ' folder path, "/" and file name exactly as built here.
+                                    If LastDispFilePath = String.Concat(CurrentBmp(C).FileInfo.FolderPath, "/", CurrentBmp(C).FileInfo.FileName) Then
 
                                         e.Graphics.CompositingQuality = CompositingQuality.HighQuality
                                         e.Graphics.DrawString("✓", LastFileFont, PaintForeBrush2, prevrec.X + 7, prevrec.Y + 15, PaintSF)
@@ -1450,6 +1455,15 @@ Partial Public Class clsViewBoardControl
     Private Sub Bitmap_LoadComplete(sender As Object, e As Integer)
         CompCount = CompCount + 1
 
+    End Sub
+
+    ''' <summary>
+    ''' Joins Bitmap_LoadComplete to an item whose image Paint starts loading; an earlier join to
+    ''' the same item is dropped first, so each finished load counts once.
+    ''' </summary>
+    Private Sub JoinLoadComplete(bi As BitmapInfo)
+        RemoveHandler bi.LoadComplete, AddressOf Bitmap_LoadComplete
+        AddHandler bi.LoadComplete, AddressOf Bitmap_LoadComplete
     End Sub
 
 

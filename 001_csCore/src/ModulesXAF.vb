@@ -9,9 +9,9 @@ Public Module ModulesXAF
     ''' </summary>
     Public Function CreateDefaultSortXAF(ByVal ProjectSettingPath As String) As Boolean
         Try
-            ' For example, "settings" gives "settings\sortdef.xaf". A Nothing or empty path gives
-            ' "\sortdef.xaf", which Windows resolves at the root of the current drive.
-            Dim path As String = ProjectSettingPath & "\sortdef.xaf"
+            ' For example, "settings" gives "settings/sortdef.xaf". A Nothing or empty path gives
+            ' "/sortdef.xaf", at the root of the file system.
+            Dim path As String = ProjectSettingPath & "/sortdef.xaf"
             Dim catalog As New CatalogEdit(path)
             ' Load below reads the file at path, so it has to exist after this call. A missing
             ' file raises FileNotFoundException and the function returns False.
@@ -107,7 +107,7 @@ Public Module ModulesXAF
     ''' </summary>
     Public Function CreateDetailColumnsDefinitionXAF(ByVal ProjectSettingPath As String) As Boolean
         Try
-            Dim path As String = ProjectSettingPath & "\detailcolsdefinition.xaf"
+            Dim path As String = ProjectSettingPath & "/detailcolsdefinition.xaf"
             Dim catalog As New CatalogEdit(path)
             catalog.Create()
 
@@ -298,7 +298,7 @@ Public Module ModulesXAF
     ''' </summary>
     Public Function CreateDefaultDetailColumnsXAF(ByVal ProjectSettingPath As String) As Boolean
         Try
-            Dim path As String = ProjectSettingPath & "\detailcolsdef.xaf"
+            Dim path As String = ProjectSettingPath & "/detailcolsdef.xaf"
             Dim catalog As New CatalogEdit(path)
             catalog.Create()
 
@@ -366,14 +366,14 @@ Public Module ModulesXAF
     End Function
 
     ''' <summary>
-    ''' Writes system\keymapdef.xaf relative to the process working directory, not to a project
+    ''' Writes system/keymapdef.xaf relative to the process working directory, not to a project
     ''' folder. Root is cleared first, so the file holds exactly the rows added below. Each row
     ''' gives a command name, a group (system or user) and up to four key names, with unused slots
     ''' as empty strings.
     ''' </summary>
     Public Function CreateDefaultKeymapXAF() As Boolean
         Try
-            Dim path As String = "system\keymapdef.xaf"
+            Dim path As String = "system/keymapdef.xaf"
             Dim catalog As New CatalogEdit(path)
             catalog.Create()
 
@@ -479,13 +479,13 @@ Public Module ModulesXAF
 
 
     ''' <summary>
-    ''' Writes system\image.xaf with five image types, appending without clearing root. Extension
+    ''' Writes system/image.xaf with five image types, appending without clearing root. Extension
     ''' holds extensions without dots, each followed by a semicolon, so "jpg;jpe;jpeg;" is three
     ''' entries. Only GIF has Animate true. Every type has LoadType system and an empty Path.
     ''' </summary>
     Public Function CreateDefaultImageXAF() As Boolean
         Try
-            Dim path As String = "system\image.xaf"
+            Dim path As String = "system/image.xaf"
             Dim catalog As New CatalogEdit(path)
             catalog.Create()
 
@@ -581,13 +581,13 @@ Public Module ModulesXAF
     End Function
 
     ''' <summary>
-    ''' Writes system\archiver.xaf with a single ZIP row, appending without clearing root. These
+    ''' Writes system/archiver.xaf with a single ZIP row, appending without clearing root. These
     ''' rows carry no Animate attribute, unlike image.xaf, but otherwise use the same Extension,
     ''' Use, LoadType and Path layout.
     ''' </summary>
     Public Function CreateDefaultArchiverXAF() As Boolean
         Try
-            Dim path As String = "system\archiver.xaf"
+            Dim path As String = "system/archiver.xaf"
             Dim catalog As New CatalogEdit(path)
             catalog.Create()
 
@@ -632,7 +632,7 @@ Public Module ModulesXAF
             If IO.Directory.Exists(path) = False Then
                 IO.Directory.CreateDirectory(path)
             End If
-            path = path & "\tagkeymapdef.xaf"
+            path = path & "/tagkeymapdef.xaf"
 
 
             Dim catalog As New CatalogEdit(path)
@@ -677,7 +677,7 @@ Public Module ModulesXAF
             If IO.Directory.Exists(path) = False Then
                 IO.Directory.CreateDirectory(path)
             End If
-            path = path & "\tagclickerdef.xaf"
+            path = path & "/tagclickerdef.xaf"
 
 
             Dim catalog As New CatalogEdit(path)
@@ -744,7 +744,7 @@ Public Module ModulesXAF
             If IO.Directory.Exists(path) = False Then
                 IO.Directory.CreateDirectory(path)
             End If
-            path = path & "\netlists.xaf"
+            path = path & "/netlists.xaf"
 
             Dim catalog As New CatalogEdit(path)
             catalog.Create()

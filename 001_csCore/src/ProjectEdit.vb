@@ -15,7 +15,7 @@ Public Module ProjectEdit
   ''' <returns>読み込みが成功したか</returns>
   ''' <remarks>読み込みが失敗した場合にも初期アルバムグループを設定する</remarks>
   Public Function LoadAlbumGroupInfo(ByVal DataFolderPath As String, ByRef AlbumGroupList As List(Of AlbumGroupInfo)) As Boolean
-    Dim wAlbumGroupPath As String = DataFolderPath & "\albumgroup.xif"
+    Dim wAlbumGroupPath As String = DataFolderPath & "/albumgroup.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wAGI As AlbumGroupInfo
     Dim wNode As Xml.XmlNode
@@ -49,7 +49,7 @@ Public Module ProjectEdit
   ''' <summary>表示アルバムリストの読み込み</summary>
   ''' <param name="DataFolderPath">dataフォルダーのパス</param>
   Public Function LoadAlbumInfo(ByVal DataFolderPath As String, ByRef AlbumList As List(Of AlbumInfo)) As Boolean
-    Dim wAlbumPath As String = DataFolderPath & "\album.xif"
+    Dim wAlbumPath As String = DataFolderPath & "/album.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wAI As AlbumInfo
@@ -182,7 +182,7 @@ Public Module ProjectEdit
 
 #Region "アルバムタググループの読み込み"
   Public Function LoadTagGroupInfo(ByVal DataFolderPath As String, ByRef TagGroupList As List(Of TagGroupInfo)) As Boolean
-    Dim wTagGroupPath As String = DataFolderPath & "\taggroup.xif"
+    Dim wTagGroupPath As String = DataFolderPath & "/taggroup.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wTGI As TagGroupInfo
     Dim wNode As Xml.XmlNode
@@ -215,7 +215,7 @@ Public Module ProjectEdit
              ByRef TagList As List(Of TagInfo), _
              Optional ByVal IndexFolderPath As String = "") As Boolean
 
-    Dim wTagPath As String = DataFolderPath & "\tag.xif"
+    Dim wTagPath As String = DataFolderPath & "/tag.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wTGI As TagInfo
@@ -253,12 +253,12 @@ Public Module ProjectEdit
           '以下はIDがまだない
           If Len(IndexFolderPath) <> 0 AndAlso Len(wTGI.TagID) = 0 Then
             wTGI.TagID = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
-            If IO.Directory.Exists(IndexFolderPath & "\tag") = False Then
-              IO.Directory.CreateDirectory(IndexFolderPath & "\tag")
+            If IO.Directory.Exists(IndexFolderPath & "/tag") = False Then
+              IO.Directory.CreateDirectory(IndexFolderPath & "/tag")
             End If
-            ' A catalog named after the new ID is opened and closed under IndexFolderPath\tag. The
+            ' A catalog named after the new ID is opened and closed under IndexFolderPath/tag. The
             ' folder is created first because it may not exist yet.
-            Dim wCatalogEdit As New CatalogEdit(IndexFolderPath & "\tag", wTGI.TagID, ".xif")
+            Dim wCatalogEdit As New CatalogEdit(IndexFolderPath & "/tag", wTGI.TagID, ".xif")
             wCatalogEdit.Open(True)
             wCatalogEdit.Close()
           End If
@@ -314,7 +314,7 @@ Public Module ProjectEdit
 
 #Region "キュー種別グループの読み込み"
   Public Function LoadQueueGroupInfo(ByVal DataFolderPath As String, ByRef QueueGroupList As List(Of QueueGroupInfo)) As Boolean
-    Dim wQueueGroupPath As String = DataFolderPath & "\queuegroup.xif"
+    Dim wQueueGroupPath As String = DataFolderPath & "/queuegroup.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wQGI As QueueGroupInfo
     Dim wNode As Xml.XmlNode
@@ -346,7 +346,7 @@ Public Module ProjectEdit
                                 ByRef QueueList As List(Of QueueInfo), _
                                 Optional ByVal IndexFolderPath As String = "") As Boolean
 
-    Dim wTagPath As String = DataFolderPath & "\queue.xif"
+    Dim wTagPath As String = DataFolderPath & "/queue.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wQI As QueueInfo
@@ -385,7 +385,7 @@ Public Module ProjectEdit
   Public Function LoadKeywordInfo(ByVal DataFolderPath As String, _
                                   ByRef KeywordList As List(Of KeywordInfo), _
                                   Optional ByVal IndexFolderPath As String = "") As Boolean
-    Dim wKeywordPath As String = DataFolderPath & "\keyword.xif"
+    Dim wKeywordPath As String = DataFolderPath & "/keyword.xif"
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wFI As KeywordInfo
@@ -435,7 +435,7 @@ Public Module ProjectEdit
 
 #Region "拡張子の読み込み"
   Public Function LoadExtInfo(ByVal DataFolderPath As String, ByRef ExtList As List(Of ExtInfo)) As Boolean
-    Dim wExtPath As String = DataFolderPath & "\ext.xif"
+    Dim wExtPath As String = DataFolderPath & "/ext.xif"
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wEI As ExtInfo
@@ -460,7 +460,7 @@ Public Module ProjectEdit
 
 #Region "解像度ファイルの読み込み"
   Public Function LoadSizeInfo(ByVal DataFolderPath As String, ByRef SizeList As List(Of SizeInfo)) As Boolean
-    Dim wSizePath As String = DataFolderPath & "\size.xif"
+    Dim wSizePath As String = DataFolderPath & "/size.xif"
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wSI As SizeInfo
@@ -494,7 +494,7 @@ Public Module ProjectEdit
   ''' <param name="TagKeymapList">tagkeymapのリスト</param>
   ''' <returns>読み込みに成功したか</returns>
   Public Function LoadTagKeymapListInfo(ByVal TagKeymapPath As String, ByRef TagKeymapList As List(Of TagKeymapInfo)) As Boolean
-    Dim wTagKeymapListPath As String = TagKeymapPath & "\list.xif"
+    Dim wTagKeymapListPath As String = TagKeymapPath & "/list.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wTKI As TagKeymapInfo
@@ -527,7 +527,7 @@ Public Module ProjectEdit
   ''' <param name="TagClickerList">tagclickerのリスト</param>
   ''' <returns>読み込みに成功したか</returns>
   Public Function LoadTagClickerListInfo(ByVal TagClickerPath As String, ByRef TagClickerList As List(Of TagClickerInfo)) As Boolean
-    Dim wTagClickerListPath As String = TagClickerPath & "\list.xif"
+    Dim wTagClickerListPath As String = TagClickerPath & "/list.xif"
     Dim wXmlDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wTCI As TagClickerInfo
@@ -560,7 +560,7 @@ Public Module ProjectEdit
   ''' <returns>読み込みに成功したか</returns>
   Public Function LoadNetListInfo(ByVal NetFolderPath As String) As Boolean
 
-    Dim wNetListPath As String = NetFolderPath & "\netlists.xaf"
+    Dim wNetListPath As String = NetFolderPath & "/netlists.xaf"
 
     Dim xDoc As Xml.XmlDocument
     Dim xNode As Xml.XmlNode
@@ -611,7 +611,7 @@ Public Module ProjectEdit
 
 #Region "ミニアルバムリストの読み込み"
   Public Function LoadMiniAlbumListInfo(ByVal MAFolderPath As String, ByRef MAList As List(Of MAInfo)) As Boolean
-    Dim wMAListPath As String = MAFolderPath & "\list.xif"
+    Dim wMAListPath As String = MAFolderPath & "/list.xif"
     Dim xDoc As Xml.XmlDocument
     Dim xNode As Xml.XmlNode
     Dim wMAI As MAInfo
@@ -643,7 +643,7 @@ Public Module ProjectEdit
                           ByVal AlbumName As String, _
                           ByVal AlbumID As String, _
                           Optional ByVal AlbumType As AlbumTypeInfo = AlbumTypeInfo.Album)
-    Dim wAlbumPath As String = DataFolderPath & "\album.xif"
+    Dim wAlbumPath As String = DataFolderPath & "/album.xif"
     ' Load below needs an existing file, and AppendChild needs a root element.
     CreateNullCatalog(wAlbumPath)
 
@@ -744,7 +744,7 @@ Public Module ProjectEdit
 
   Public Sub WriteAlbumGroupInfo(ByVal DataFolderPath As String, ByRef AlbumGroupList As List(Of AlbumGroupInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wAlbumGroupPath As String = DataFolderPath & "\albumgroup.xif"
+    Dim wAlbumGroupPath As String = DataFolderPath & "/albumgroup.xif"
     CreateNullCatalog(wAlbumGroupPath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -777,7 +777,7 @@ Write_Return:
   End Sub
   Public Sub WriteAlbumInfo(ByVal DataFolderPath As String, ByRef AlbumList As List(Of AlbumInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wAlbumPath As String = DataFolderPath & "\album.xif"
+    Dim wAlbumPath As String = DataFolderPath & "/album.xif"
     CreateNullCatalog(wAlbumPath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -898,7 +898,7 @@ Write_Return:
 
   Public Sub WriteTagGroupInfo(ByVal DataFolderPath As String, ByRef TagGroupList As List(Of TagGroupInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wTagGroupPath As String = DataFolderPath & "\taggroup.xif"
+    Dim wTagGroupPath As String = DataFolderPath & "/taggroup.xif"
     CreateNullCatalog(wTagGroupPath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -932,7 +932,7 @@ Write_Return:
 
   Public Sub WriteTagInfo(ByVal DataFolderPath As String, ByRef TagList As List(Of TagInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wTagPath As String = DataFolderPath & "\tag.xif"
+    Dim wTagPath As String = DataFolderPath & "/tag.xif"
     CreateNullCatalog(wTagPath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -1010,7 +1010,7 @@ Write_Return:
 
   Public Sub WriteQueueGroupInfo(ByVal DataFolderPath As String, ByRef QueueGroupList As List(Of QueueGroupInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wQueueGroupPath As String = DataFolderPath & "\queuegroup.xif"
+    Dim wQueueGroupPath As String = DataFolderPath & "/queuegroup.xif"
     CreateNullCatalog(wQueueGroupPath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -1044,7 +1044,7 @@ Write_Return:
 
   Public Sub WriteQueueInfo(ByVal DataFolderPath As String, ByRef QueueList As List(Of QueueInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wQueuePath As String = DataFolderPath & "\queue.xif"
+    Dim wQueuePath As String = DataFolderPath & "/queue.xif"
     CreateNullCatalog(wQueuePath)
 
     Dim wXmlDocument As Xml.XmlDocument = New Xml.XmlDocument
@@ -1104,7 +1104,7 @@ Write_Return:
 #Region "キーワード書き込み"
   Public Sub WriteKeywordInfo(ByVal DataFolderPath As String, ByRef KeywordList As List(Of KeywordInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wKeywordPath As String = DataFolderPath & "\keyword.xif"
+    Dim wKeywordPath As String = DataFolderPath & "/keyword.xif"
     CreateNullCatalog(wKeywordPath)
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlAttribute
@@ -1158,7 +1158,7 @@ Write_Return:
 #Region "拡張子書き込み"
   Public Sub WriteExtInfo(ByVal DataFolderPath As String, ByRef ExtList As List(Of ExtInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wExtPath As String = DataFolderPath & "\ext.xif"
+    Dim wExtPath As String = DataFolderPath & "/ext.xif"
     CreateNullCatalog(wExtPath)
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlAttribute
@@ -1191,7 +1191,7 @@ Write_Return:
 #Region "解像度ファイル書き込み"
   Public Sub WriteSizeInfo(ByVal DataFolderPath As String, ByRef SizeList As List(Of SizeInfo))
     If IO.Directory.Exists(DataFolderPath) = False Then IO.Directory.CreateDirectory(DataFolderPath)
-    Dim wSizePath As String = DataFolderPath & "\size.xif"
+    Dim wSizePath As String = DataFolderPath & "/size.xif"
     CreateNullCatalog(wSizePath)
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlAttribute
@@ -1230,7 +1230,7 @@ Write_Return:
 #Region "タグキーマップリストの書き込み"
   Public Sub WriteTagKeymapListInfo(ByVal TagKeymapFolderPath As String, ByRef TagKeymapList As List(Of TagKeymapInfo))
     If IO.Directory.Exists(TagKeymapFolderPath) = False Then IO.Directory.CreateDirectory(TagKeymapFolderPath)
-    Dim wTagKeymapListPath As String = TagKeymapFolderPath & "\list.xif"
+    Dim wTagKeymapListPath As String = TagKeymapFolderPath & "/list.xif"
     CreateNullCatalog(wTagKeymapListPath)
 
     Dim XMLDocument As New Xml.XmlDocument
@@ -1271,7 +1271,7 @@ Write_Return:
 #Region "タグクリッカーリストの書き込み"
   Public Sub WriteTagClickerListInfo(ByVal TagClickerFolderPath As String, ByRef TagClickerList As List(Of TagClickerInfo))
     If IO.Directory.Exists(TagClickerFolderPath) = False Then IO.Directory.CreateDirectory(TagClickerFolderPath)
-    Dim wTagClickerListPath As String = TagClickerFolderPath & "\list.xif"
+    Dim wTagClickerListPath As String = TagClickerFolderPath & "/list.xif"
     CreateNullCatalog(wTagClickerListPath)
 
     Dim XMLDocument As New Xml.XmlDocument
@@ -1312,7 +1312,7 @@ Write_Return:
 #Region "ミニアルバムリストの書き込み"
   Public Sub WriteMiniAlbumListInfo(ByVal MAFolderPath As String, ByRef MAList As List(Of MAInfo))
     If IO.Directory.Exists(MAFolderPath) = False Then IO.Directory.CreateDirectory(MAFolderPath)
-    Dim wMAListPath As String = MAFolderPath & "\list.xif"
+    Dim wMAListPath As String = MAFolderPath & "/list.xif"
     CreateNullCatalog(wMAListPath)
 
     Dim XMLDocument As New Xml.XmlDocument
@@ -1620,7 +1620,7 @@ Write_Return:
   ''' <param name="FileName">ファイル名</param>
   ''' <returns>ファイル情報</returns>
   Public Function GetFileInfo(ByVal LibraryFolderPath As String, ByRef AlbumList As List(Of AlbumInfo), ByVal FolderPath As String, ByVal FileName As String) As csFileInfo
-    Dim wCatalogFi As String = FolderPath & "\catalog.xif"
+    Dim wCatalogFi As String = FolderPath & "/catalog.xif"
     Dim XMLDocument As Xml.XmlDocument
     Dim wNode As Xml.XmlNode
     Dim wFI As csFileInfo
@@ -1656,9 +1656,9 @@ Write_Return:
       ' Only ImportDate, Key and Memo fall back to "".
       GetFileInfo.FileName = .GetNamedItem("Name").Value
       If NoAlbumInfo = False Then
-        ' AlbumId is the last path segment: "D:\lib\a01" gives "a01". A path without "\" gives the
+        ' AlbumId is the last path segment: "/lib/a01" gives "a01". A path without a separator gives the
         ' whole string, because InStrRev returns 0 and Mid starts at 1.
-        GetFileInfo.AlbumId = Mid(FolderPath, InStrRev(FolderPath, "\") + 1)
+        GetFileInfo.AlbumId = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
         GetFileInfo.AlbumName = GetAlbumName(LibraryFolderPath, AlbumList, FolderPath)
       End If
       GetFileInfo.Ext = .GetNamedItem("Ext").Value
@@ -1853,29 +1853,29 @@ GetLinkHashFileTag_Return:
   Public Function GetLinkHashPath(ByVal LinkFolderPath As String, ByVal Hash As String) As String
     ' Creating the hash and prefix folders is a side effect of building the path, even when the
     ' caller only reads.
-    Dim wHashFolderPath As String = LinkFolderPath & "\hash"
+    Dim wHashFolderPath As String = LinkFolderPath & "/hash"
     If IO.Directory.Exists(wHashFolderPath) = False Then IO.Directory.CreateDirectory(wHashFolderPath)
-    wHashFolderPath = wHashFolderPath & "\" & Left(Hash, 2)
+    wHashFolderPath = wHashFolderPath & "/" & Left(Hash, 2)
     If IO.Directory.Exists(wHashFolderPath) = False Then IO.Directory.CreateDirectory(wHashFolderPath)
     ' Many hashes share one file, because the file name uses only characters 3 to 6 of the hash.
-    ' For "abcdef0123" the path is hash\ab\cdef.xif. That is why each link element in the file
+    ' For "abcdef0123" the path is hash/ab/cdef.xif. That is why each link element in the file
     ' carries its own Hash attribute, and readers must match on it. A hash shorter than six
     ' characters gives a shorter name without an error, since Left and Mid do not throw on short
     ' strings.
-    Dim wHashXifPath As String = wHashFolderPath & "\" & Mid(Hash, 3, 4) & ".xif"
+    Dim wHashXifPath As String = wHashFolderPath & "/" & Mid(Hash, 3, 4) & ".xif"
     Return wHashXifPath
   End Function
   ''' <summary>リンクHash～jpgファイルのパスを返す</summary>
   ''' <param name="LinkFolderPath">Linkフォルダーのパス</param>
   ''' <returns>指定のHashのjpgファイルパス</returns>
   Public Function GetLinkThumbnailPath(ByVal LinkFolderPath As String, ByVal Hash As String) As String
-    Dim wThumbnailFolderPath As String = LinkFolderPath & "\thumb"
+    Dim wThumbnailFolderPath As String = LinkFolderPath & "/thumb"
     If IO.Directory.Exists(wThumbnailFolderPath) = False Then IO.Directory.CreateDirectory(wThumbnailFolderPath)
-    wThumbnailFolderPath = wThumbnailFolderPath & "\" & Left(Hash, 2)
+    wThumbnailFolderPath = wThumbnailFolderPath & "/" & Left(Hash, 2)
     If IO.Directory.Exists(wThumbnailFolderPath) = False Then IO.Directory.CreateDirectory(wThumbnailFolderPath)
     ' The thumbnail path uses the full hash, so each hash has its own jpg. Only the folder uses
     ' the first two characters.
-    Dim wThumbnailPath As String = wThumbnailFolderPath & "\" & Hash & ".jpg"
+    Dim wThumbnailPath As String = wThumbnailFolderPath & "/" & Hash & ".jpg"
     Return wThumbnailPath
   End Function
 
@@ -1883,11 +1883,11 @@ GetLinkHashFileTag_Return:
   ''' <param name="LinkFolderPath">Linkへのパス</param>
   ''' <param name="Hash">ハッシュ</param>
   Public Sub WriteLinkHashFileTag(ByVal LinkFolderPath As String, ByVal Hash As String, ByVal lstDISPFILETAG As System.Windows.Forms.CheckedListBox)
-    Dim wHashFolderPath As String = LinkFolderPath & "\hash"
+    Dim wHashFolderPath As String = LinkFolderPath & "/hash"
     If IO.Directory.Exists(wHashFolderPath) = False Then IO.Directory.CreateDirectory(wHashFolderPath)
-    wHashFolderPath = wHashFolderPath & "\" & Left(Hash, 2)
+    wHashFolderPath = wHashFolderPath & "/" & Left(Hash, 2)
     If IO.Directory.Exists(wHashFolderPath) = False Then IO.Directory.CreateDirectory(wHashFolderPath)
-    Dim wHashXifPath As String = wHashFolderPath & "\" & Mid(Hash, 3, 4) & ".xif"
+    Dim wHashXifPath As String = wHashFolderPath & "/" & Mid(Hash, 3, 4) & ".xif"
     Dim wCnt As Integer
     If IO.File.Exists(wHashXifPath) = False Then
       Dim wCatalogEdit As New CatalogEdit(wHashXifPath)
@@ -1945,7 +1945,7 @@ WriteLinkHashFileTag_Save:
   ''' <returns>csFileInfo</returns>
   ''' <remarks>ImportFolders専用</remarks>
   Public Function CreateNewFileInfo(ByVal AlbumID As String, ByVal AlbumName As String, ByVal FolderPath As String, ByVal FileName As String, ByVal Width As Integer, ByVal Height As Integer) As csFileInfo
-    Dim wFilePath As String = FolderPath & "\" & FileName
+    Dim wFilePath As String = FolderPath & "/" & FileName
     Dim wFileInfo As New IO.FileInfo(wFilePath)
     CreateNewFileInfo = New csFileInfo
     With CreateNewFileInfo
@@ -2003,9 +2003,9 @@ WriteLinkHashFileTag_Save:
   Public Function GetAlbumName(ByVal LibraryPath As String, ByRef AlbumList As List(Of AlbumInfo), ByVal Value As String) As String
     If AlbumList.Count = 0 Then Return ""
     ' Replace removes every occurrence of the library prefix, not only a leading one, using a
-    ' case-sensitive match. "D:\lib\a01" with LibraryPath "D:\lib" gives "a01". A folder outside
+    ' case-sensitive match. "/lib/a01" with LibraryPath "/lib" gives "a01". A folder outside
     ' the library keeps its full path and matches no album, which gives "".
-    Value = Replace(Value, LibraryPath & "\", "")
+    Value = Replace(Value, LibraryPath & IO.Path.DirectorySeparatorChar, "")
     For i As Integer = 0 To AlbumList.Count - 1
       Dim wAI As AlbumInfo = AlbumList(i)
       If wAI.DirectoryName = Value Then
@@ -2201,7 +2201,7 @@ GetNewTagID_New:
     ' IDs use four fractional digits, yyyy.MM.dd.HH.mm.ss.ffff. A clash with an existing file
     ' re-reads the clock until the value changes.
     Dim wNewID As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.ffff")
-    If IO.File.Exists(TagIndexPath & "\" & wNewID & ".xif") = True Then
+    If IO.File.Exists(TagIndexPath & "/" & wNewID & ".xif") = True Then
       GoTo GetNewTagID_New
     End If
     Return wNewID
@@ -2212,7 +2212,7 @@ GetNewTagID_New:
 GetNewQueueID_New:
     ' Same scheme as GetNewTagID: the clock is re-read until no file with that name exists.
     Dim wNewID As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.ffff")
-    If IO.File.Exists(QueueIndexPath & "\" & wNewID & ".xif") = True Then
+    If IO.File.Exists(QueueIndexPath & "/" & wNewID & ".xif") = True Then
       GoTo GetNewQueueID_New
     End If
     Return wNewID

@@ -489,7 +489,7 @@ Public Module SortModules
         Try
 
             ' ソート情報ファイルが保存されているパス
-            Path = SettingPath & "\" & SortFileName
+            Path = SettingPath & "/" & SortFileName
 
             ' ファイルがあるかどうか
             If File.Exists(Path) = False Then Return Nothing

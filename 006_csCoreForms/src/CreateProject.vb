@@ -14,7 +14,7 @@ Public Class CreateProject : Inherits csDialogBaseForm
 
 #Region "状態アクセスメソッド"
     ''' <summary>
-    ''' Full path of the new ProjectSetting.xpf, e.g. "C:\Images\Family\ProjectSetting.xpf". It is
+    ''' Full path of the new ProjectSetting.xpf, e.g. "/home/u/Images/Family/ProjectSetting.xpf". It is
     ''' meaningful only when the dialog closed with OK.
     ''' </summary>
     ReadOnly Property ProjectPath As String
@@ -79,10 +79,10 @@ Public Class CreateProject : Inherits csDialogBaseForm
                 End If
 
                 tmpPath = txtCRT_FOLDER.Text
-                ' Makes sure the name joins as a child folder, e.g. "C:\Images" becomes
-                ' "C:\Images\", then "C:\Images\Family". A drive root like "C:\" already ends in
-                ' "\" and is left alone.
-                If Right(tmpPath, 1) <> "\" Then tmpPath = tmpPath & "\"
+                ' Makes sure the name joins as a child folder, e.g. "/home/u/Images" becomes
+                ' "/home/u/Images/", then "/home/u/Images/Family". A root like "/" already ends in
+                ' "/" and is left alone.
+                If Strings.Right(tmpPath, 1) <> "/" Then tmpPath = tmpPath & "/"
 
             Catch ex As Exception
                 MsgBox("プロジェクトの保存先に指定された場所が不正です")
@@ -103,7 +103,7 @@ Public Class CreateProject : Inherits csDialogBaseForm
         End If
         ' This is set before anything is written. If a later step throws, it still holds a value,
         ' so only DialogResult OK marks a finished project.
-        c_ProjectPath = tmpPath & "\" & "ProjectSetting.xpf"
+        c_ProjectPath = tmpPath & "/" & "ProjectSetting.xpf"
 
         '---------------------------------------------------------------------------------------------
         'プロジェクトを作成
@@ -336,8 +336,8 @@ Public Class CreateProject : Inherits csDialogBaseForm
         WriteConfig(ProjectPath, "Current MA FileName", defCurrentMAFileName)
 
         '全てのアルバムのリストを作成
-        If System.IO.Directory.Exists(tmpPath & "\" & "ma") = False Then System.IO.Directory.CreateDirectory(tmpPath & "\" & "ma")
-        Dim listFilePath As String = tmpPath & "\" & "ma\list.xif"
+        If System.IO.Directory.Exists(tmpPath & "/" & "ma") = False Then System.IO.Directory.CreateDirectory(tmpPath & "/" & "ma")
+        Dim listFilePath As String = tmpPath & "/" & "ma/list.xif"
         ' Load needs the file to have a document element named root. Otherwise Item("root") is
         ' Nothing and the next line throws.
         CreateNullCatalog(listFilePath) 'ファイルを作成
@@ -374,20 +374,20 @@ Public Class CreateProject : Inherits csDialogBaseForm
         WriteConfig(ProjectPath, "Current TagKeymap FileName", defCurrentTagKeymapFileName)
 
         '既定のタグキーマップを作成
-        If System.IO.Directory.Exists(tmpPath & "\" & "tagkeymap") = False Then System.IO.Directory.CreateDirectory(tmpPath & "\" & "tagkeymap")
+        If System.IO.Directory.Exists(tmpPath & "/" & "tagkeymap") = False Then System.IO.Directory.CreateDirectory(tmpPath & "/" & "tagkeymap")
         ' The copy below reads tagkeymapdef.xaf from this folder. File.Copy throws if that source
         ' is missing.
-        CreateDefaultTagKeymapXAF(tmpPath & "\" & "tagkeymap") 'デフォルトのアイテムセットを作成
+        CreateDefaultTagKeymapXAF(tmpPath & "/" & "tagkeymap") 'デフォルトのアイテムセットを作成
 
-        If System.IO.File.Exists(tmpPath & "\" & "tagkeymap" & "\" & "tagkeymap.xif") = False Then
+        If System.IO.File.Exists(tmpPath & "/" & "tagkeymap" & "/" & "tagkeymap.xif") = False Then
             ' Copied under the timestamped name, so the settings value and the list entry's
             ' FileName point to the same file. File.Copy without overwrite throws if the
             ' destination already exists.
-            System.IO.File.Copy(tmpPath & "\" & "tagkeymap" & "\" & "tagkeymapdef.xaf", tmpPath & "\" & "tagkeymap" & "\" & defCurrentTagKeymapFileName)
+            System.IO.File.Copy(tmpPath & "/" & "tagkeymap" & "/" & "tagkeymapdef.xaf", tmpPath & "/" & "tagkeymap" & "/" & defCurrentTagKeymapFileName)
         End If
 
         'タグキーマップのリストを作成
-        Dim listTagKeymapFilePath As String = tmpPath & "\" & "tagkeymap\list.xif"
+        Dim listTagKeymapFilePath As String = tmpPath & "/" & "tagkeymap/list.xif"
         CreateNullCatalog(listTagKeymapFilePath) 'ファイルを作成
         xmlDoc = New System.Xml.XmlDocument
         xmlDoc.Load(listTagKeymapFilePath)
@@ -417,17 +417,17 @@ Public Class CreateProject : Inherits csDialogBaseForm
         WriteConfig(ProjectPath, "Current TagClicker FileName", defCurrentTagClickerFileName)
 
         '既定のタグクリッカーを作成
-        If System.IO.Directory.Exists(tmpPath & "\" & "tagclicker") = False Then System.IO.Directory.CreateDirectory(tmpPath & "\" & "tagclicker")
+        If System.IO.Directory.Exists(tmpPath & "/" & "tagclicker") = False Then System.IO.Directory.CreateDirectory(tmpPath & "/" & "tagclicker")
         ' The copy below reads tagclickerdef.xaf from this folder and throws if it is missing.
-        CreateDefaultTagClickerXAF(tmpPath & "\" & "tagclicker") 'デフォルトのアイテムセットを作成
+        CreateDefaultTagClickerXAF(tmpPath & "/" & "tagclicker") 'デフォルトのアイテムセットを作成
 
-        If System.IO.File.Exists(tmpPath & "\" & "tagclicker" & "\" & "tagclicker.xif") = False Then
+        If System.IO.File.Exists(tmpPath & "/" & "tagclicker" & "/" & "tagclicker.xif") = False Then
             ' The destination must not exist yet, since File.Copy is called without overwrite.
-            System.IO.File.Copy(tmpPath & "\" & "tagclicker" & "\" & "tagclickerdef.xaf", tmpPath & "\" & "tagclicker" & "\" & defCurrentTagClickerFileName)
+            System.IO.File.Copy(tmpPath & "/" & "tagclicker" & "/" & "tagclickerdef.xaf", tmpPath & "/" & "tagclicker" & "/" & defCurrentTagClickerFileName)
         End If
 
         'タグクリッカーのリストを作成
-        Dim listTagClickerFilePath As String = tmpPath & "\" & "tagclicker\list.xif"
+        Dim listTagClickerFilePath As String = tmpPath & "/" & "tagclicker/list.xif"
         CreateNullCatalog(listTagClickerFilePath) 'ファイルを作成
         xmlDoc = New System.Xml.XmlDocument
         xmlDoc.Load(listTagClickerFilePath)

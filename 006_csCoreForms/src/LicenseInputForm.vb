@@ -66,11 +66,11 @@ Public Class LicenseInputForm
     Private Sub cmdRUN_EVALUATION_MODE_Click(sender As Object, e As EventArgs) Handles cmdRUN_EVALUATION_MODE.Click
         ' Only this exit saves the address; Close and Register do not.
         WriteConfig(SystemSettingPath, "Mail Address", Me.txtMAIL_ADDRESS.Text)
-        c_LicenseMode = xbLicenseMode.EvaluationMode
+        c_LicenseMode = xbLicenseMode.Evaluation
         Me.Close()
     End Sub
     Private Sub cmdCLOSE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCLOSE.Click
-        c_LicenseMode = xbLicenseMode.NoAction
+        c_LicenseMode = xbLicenseMode.None
         Me.Close()
     End Sub
 
@@ -97,7 +97,7 @@ Public Class LicenseInputForm
                 objElem.InnerText = Me.txtLICENSE_KEY.Text
                 objXml("root").AppendChild(objElem)
                 objXml.Save("License.xlf")
-                c_LicenseMode = xbLicenseMode.RegisterdModeActive
+                c_LicenseMode = xbLicenseMode.Full
                 Me.Close()
             Else
                 MsgBox("ライセンスキーが不正です", MsgBoxStyle.Critical, "ライセンス登録エラー")

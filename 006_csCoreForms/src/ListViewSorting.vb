@@ -11,7 +11,7 @@ Public Class ListViewSorting
     ''' Sorts and groups a ListView by the clicked column. The group tables are built once in
     ''' the constructor, so items or columns added later belong to no group.
     ''' </summary>
-    Private myListView As ListView
+    Private WithEvents myListView As ListView
     Private isRunningXPOrLater As Boolean = OSFeature.Feature.IsPresent(OSFeature.Themes)
     Private groupTables() As Hashtable
     Private groupColumn As Integer = 0
@@ -67,7 +67,7 @@ Public Class ListViewSorting
 
     End Sub
 
-    Private Sub myListView_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs)
+    Private Sub myListView_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles myListView.ColumnClick
 
         If myListView.Sorting = SortOrder.Descending OrElse _
            (isRunningXPOrLater And e.Column <> groupColumn) Then

@@ -1,4 +1,4 @@
-Imports csLibrary
+Imports csCore
 ''' <summary>
 ''' Tag picking dialog. Set TagList before showing it. After OK, read TagID and TagName.
 ''' </summary>

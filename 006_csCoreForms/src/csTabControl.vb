@@ -19,8 +19,8 @@ Public Class csTabControl
 #Region "Public Property"
 
     Private c_ControlColor As Color
-    <ComponentModel.Browsable(True), _
-    ComponentModel.DefaultValue(GetType(Color), "SystemColors.Control")> _
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.DefaultValue(GetType(Color), "SystemColors.Control")> _
     Public Property ControlColor() As Color
         Get
             Return c_ControlColor
@@ -35,8 +35,8 @@ Public Class csTabControl
     End Property
 
     Private c_TabBackColor As Color
-    <ComponentModel.Browsable(True), _
-   ComponentModel.DefaultValue(GetType(Color), "Color.Gray")> _
+    <System.ComponentModel.Browsable(True), _
+   System.ComponentModel.DefaultValue(GetType(Color), "Color.Gray")> _
     Public Property TabBackColor() As Color
         Get
             Return c_TabBackColor
@@ -49,8 +49,8 @@ Public Class csTabControl
     End Property
 
     Private c_TabForeColor As Color
-    <ComponentModel.Browsable(True), _
-   ComponentModel.DefaultValue(GetType(Color), "Color.Red")> _
+    <System.ComponentModel.Browsable(True), _
+   System.ComponentModel.DefaultValue(GetType(Color), "Color.Red")> _
     Public Property TabForeColor() As Color
         Get
             Return c_TabForeColor

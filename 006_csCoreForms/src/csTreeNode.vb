@@ -1,4 +1,4 @@
-Imports xbLibrary
+Imports csCore
 
 Imports System.Windows.Forms
 

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-Imports xbLibrary
+Imports csCore
 
 ''' <summary>
 ''' Base form for library windows. Every member is an empty hook: properties return Nothing and subs
