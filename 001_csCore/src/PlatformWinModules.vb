@@ -34,9 +34,9 @@ Public Module PlatformWinModules
 
     ' 参照 http://pinvoke.net/default.aspx/kernel32/SearchPath.html
     Declare Auto Function SearchPath Lib "kernel32" ( _
-    ByVal lpPath As String, _
-    ByVal lpFileName As String, _
-    ByVal lpExtension As String, _
+    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpPath As String, _
+    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpFileName As String, _
+    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpExtension As String, _
     ByVal nBufferLength As UInteger, _
     ByVal lpBuffer As System.Text.StringBuilder, _
     ByRef lpFilePart As IntPtr) As UInteger

@@ -49,4 +49,8 @@ Public Enum csFileInfoType
     ''' Breaker is 99, above every other member.
     ''' </summary>
     Breaker = 99
+    ''' <summary>
+    ''' 書庫内ファイル
+    ''' </summary>
+    ArchiverFile = 23
 End Enum

@@ -66,4 +66,18 @@ Public Enum xbFindType
     Trush = 81
     TrushSub = 82
     TrushFile = 83
+    ''' <summary>
+    ''' 90-100: display types the main window names that no list above stands for.
+    ''' </summary>
+    Danbooru = 90
+    Maintenance = 91
+    Library_Setting = 92
+    IMPORT_BEFOREORGANIZEFILE = 93
+    IMPORT_IMAGEOPTIMIZE = 94
+    Search_Catalog_Tag = 95
+    Search_Catalog_Keyword = 96
+    ReFile = 97
+    SearchPharase = 98
+    PDFビューア = 99
+    音楽再生 = 100
 End Enum

@@ -16,4 +16,8 @@ Public Enum xbLicenseMode
     ''' 商用版 制限なし
     ''' </summary>
     Full = 9
+    ''' <summary>
+    ''' インストールモード
+    ''' </summary>
+    LM_Install = 2
 End Enum

@@ -18,4 +18,8 @@ Public Enum xbWindowMode
     ''' 通知領域アイコン化
     ''' </summary>
     [Notify] = 3
+    ''' <summary>
+    ''' 検索専用
+    ''' </summary>
+    SEARCHER = 4
 End Enum

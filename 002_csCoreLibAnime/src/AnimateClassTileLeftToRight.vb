@@ -22,6 +22,22 @@ Public Class AnimateClassTileLeftToRight
         FrameCount = 1.0F / 10
     End Sub
 
+    ''' <summary>
+    ''' Cuts the current image into ColumnCount x RowCount tiles, row by row, into CurrentRect.
+    ''' </summary>
+    Overrides Sub Init(ByRef CurrentImage As System.Drawing.Bitmap, ByRef NextImage As System.Drawing.Bitmap)
+        MyBase.Init(CurrentImage, NextImage)
+
+        Dim rects(ColumnCount * RowCount - 1) As Rectangle
+        For r As Integer = 0 To RowCount - 1
+            For c As Integer = 0 To ColumnCount - 1
+                rects(r * ColumnCount + c) = Rectangle.FromLTRB(CInt(Fix(CurrentImage.Width * c / ColumnCount)), CInt(Fix(CurrentImage.Height * r / RowCount)),
+                                                                CInt(Fix(CurrentImage.Width * (c + 1) / ColumnCount)), CInt(Fix(CurrentImage.Height * (r + 1) / RowCount)))
+            Next
+        Next
+        CurrentRect = rects
+    End Sub
+
     Overrides Sub Animate(ByRef e As System.Windows.Forms.PaintEventArgs, ByVal newFrame As Single)
 
         MyBase.Animate(e, newFrame)

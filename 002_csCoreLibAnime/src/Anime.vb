@@ -464,6 +464,38 @@ Public Class AnimateClassMozaic
         Me.FrameCount = 0.025F
     End Sub
 
+    ''' <summary>
+    ''' Prepares the mosaics of NextImage, one per step, with th workers: fine cells at index 0,
+    ''' coarser ones above, so Animate shows them from coarse to fine.
+    ''' </summary>
+    Public Overrides Sub Init(ByRef CurrentImage As Bitmap, ByRef NextImage As Bitmap)
+        MyBase.Init(CurrentImage, NextImage)
+
+        Lists = New List(Of Rectangle())
+        Images = New List(Of Bitmap)
+        Dim workers As New List(Of th)
+        Dim cell As Integer
+        For i As Integer = 0 To 9
+            cell = Math.Max(2, Math.Max(NextImage.Width, NextImage.Height) * (i + 1) \ 40)
+            Dim rects As New List(Of Rectangle)
+            For y As Integer = 0 To NextImage.Height - 1 Step cell
+                For x As Integer = 0 To NextImage.Width - 1 Step cell
+                    rects.Add(New Rectangle(x, y, cell, cell))
+                Next
+            Next
+            Lists.Add(rects.ToArray)
+            Images.Add(New Bitmap(NextImage.Width, NextImage.Height))
+            workers.Add(New th(Me, NextImage, Images(i), Lists(i), ia))
+            workers(i).Start()
+        Next
+        For Each w As th In workers
+            Do Until w.Complete
+                Threading.Thread.Sleep(1)
+            Loop
+        Next
+        ListIndex = Lists.Count
+    End Sub
+
     Public Overrides Sub Dispose()
         MyBase.Dispose()
 
@@ -531,14 +563,14 @@ Public Class AnimateClassMozaic
 
             Else
                 ' Each cell is filled with one source pixel stretched over the whole cell. The
-                ' pixel comes from the cell's left column and from row Y + Height of NextImage.
+                ' pixel comes from the cell's left column and its bottom row of NextImage.
                 For i = 0 To UBound(Lists(ListIndex))
                     With Lists(ListIndex)(i)
                         rect = New Rectangle(pos.X + .X, pos.Y + .Y, .Width, .Height)
 
                         e.Graphics.DrawImage(Me.NextImage,
                                           rect,
-                                          .X, .Y + .Height, 1, 1,
+                                          .X, .Y + .Height - 1, 1, 1,
                                           GraphicsUnit.Pixel, ia)
                     End With
                 Next
@@ -603,7 +635,7 @@ Public Class th
                     ' AnimateClassMozaic.Animate, but it draws without the image attributes.
                     g.DrawImage(SrcImage,
                             rect(i),
-                            rect(ri).X, rect(ri).Y + rect(ri).Height, 1, 1,
+                            rect(ri).X, rect(ri).Y + rect(ri).Height - 1, 1, 1,
                             GraphicsUnit.Pixel)
 
                 Next

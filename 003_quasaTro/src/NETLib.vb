@@ -317,26 +317,26 @@ Public Class NETLib
                 DOM = URL
             End If
 
-            If Not System.IO.Directory.Exists(NetFolderPath & "\temp") Then System.IO.Directory.CreateDirectory(NetFolderPath & "\temp")
-            If Not System.IO.Directory.Exists(NetFolderPath & "\history") Then System.IO.Directory.CreateDirectory(NetFolderPath & "\history")
+            If Not System.IO.Directory.Exists(NetFolderPath & "/temp") Then System.IO.Directory.CreateDirectory(NetFolderPath & "/temp")
+            If Not System.IO.Directory.Exists(NetFolderPath & "/history") Then System.IO.Directory.CreateDirectory(NetFolderPath & "/history")
 
             ' Each catalog file is set up here because LoadHistory, LoadHistoryItem and the Save
             ' functions do nothing when their file is absent.
-            Dim cat As New CatalogEdit(NetFolderPath & "\history", "catalog", ".xif")
+            Dim cat As New CatalogEdit(NetFolderPath & "/history", "catalog", ".xif")
             cat.Create()
             cat = Nothing
-            Dim itemCat As New CatalogEdit(NetFolderPath & "\history", CatalogName, ".xif")
+            Dim itemCat As New CatalogEdit(NetFolderPath & "/history", CatalogName, ".xif")
             itemCat.Create()
 
             itemCat = Nothing
-            Dim i As New CatalogEdit(NetFolderPath & "\history", ItemCatalogName, ".xif")
+            Dim i As New CatalogEdit(NetFolderPath & "/history", ItemCatalogName, ".xif")
             i.Create()
             i = Nothing
             ' History is loaded only when HistoryCheck is on. Otherwise the lists stay empty apart
             ' from what this run adds.
             If Me.HistoryCheck Then
-                Me.LoadHistory(NetFolderPath & "\history", Me.HistoryList)
-                Me.LoadHistoryItem(NetFolderPath & "\history", Me.HistoryItemList)
+                Me.LoadHistory(NetFolderPath & "/history", Me.HistoryList)
+                Me.LoadHistoryItem(NetFolderPath & "/history", Me.HistoryItemList)
 
             End If
             'リクエスト取得・解析処理
@@ -414,7 +414,7 @@ Public Class NETLib
     Private Function GetHtmlResponse(ByVal url As String, ByRef value As String) As Boolean
         Try
             ' Every page goes through the same temp.html, which each call overwrites.
-            TempFilePath = NetFolderPath & "\temp\temp.html"
+            TempFilePath = NetFolderPath & "/temp/temp.html"
             Dim wc As New WebClient
             wc.DownloadFile(url, TempFilePath)
             wc.Dispose()
@@ -528,11 +528,11 @@ Public Class NETLib
                                     If Microsoft.VisualBasic.Len(ahref) = 0 Then Exit For
 
                                     Select Case info.FilterType
-                                        Case HTTPImportFilterTypeInfo.Include
+                                        Case HTTPImportFilterTypeInfo.Add
                                             If InStr(ahref, info.FilterValue, CompareMethod.Text) > 0 Then
                                                 'フィルター対象が含まれている場合
                                                 For Each info2 As HTTPImportFilterInfo In Me.Filter
-                                                    If info2.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                    If info2.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                         If InStr(ahref, info2.FilterValue, CompareMethod.Text) > 0 Then
                                                             'フィルター除外が含まれている場合
                                                             ahref = ""
@@ -548,9 +548,9 @@ Public Class NETLib
 
                                             End If
 
-                                        Case HTTPImportFilterTypeInfo.Exclude
+                                        Case HTTPImportFilterTypeInfo.Delete
                                             For Each info2 As HTTPImportFilterInfo In Me.Filter
-                                                If info2.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                If info2.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                     If InStr(ahref, info2.FilterValue, CompareMethod.Text) > 0 Then
                                                         'フィルター除外が含まれている場合
                                                         ahref = ""
@@ -576,7 +576,7 @@ Public Class NETLib
                             If Microsoft.VisualBasic.Len(ahref) <> 0 Then
                                 ahref = Microsoft.VisualBasic.Mid(ahref, 1, InStr(ahref, hr) - 1)
                                 If HistoryCheck Then
-                                    If Me.CheckType = csCore.HTTPImportCheckType.Url Or CheckType = csCore.HTTPImportCheckType.Both Then
+                                    If Me.CheckType = csCore.HTTPImportCheckType.Header Or CheckType = csCore.HTTPImportCheckType.Full Then
 
                                         ' CheckHistory returns False for a URL already in history,
                                         ' so seen pages are not fetched again.
@@ -613,7 +613,7 @@ Public Class NETLib
 
 
     Function LoadHistory(ByVal FolderPath As String, ByRef Lists As List(Of HTMLInfo)) As Boolean
-        Dim Catalogpath As String = FolderPath & "\" & CatalogName & ".xif"
+        Dim Catalogpath As String = FolderPath & "/" & CatalogName & ".xif"
         Lists = New List(Of HTMLInfo)
 
         If System.IO.File.Exists(Catalogpath) = False Then Exit Function
@@ -635,7 +635,7 @@ Public Class NETLib
 
     End Function
     Function LoadHistoryItem(ByVal FolderPath As String, ByRef Lists As List(Of String)) As Boolean
-        Dim Catalogpath As String = FolderPath & "\" & ItemCatalogName & ".xif"
+        Dim Catalogpath As String = FolderPath & "/" & ItemCatalogName & ".xif"
         Lists = New List(Of String)
 
         If System.IO.File.Exists(Catalogpath) = False Then Exit Function
@@ -665,7 +665,7 @@ Public Class NETLib
         Return True
     End Function
     ''' <summary>
-    ''' Compares full URLs, not file names, though the FileName check type uses it.
+    ''' Compares full URLs, not file names, though the Item check type uses it.
     ''' </summary>
     Private Function CheckHistoryItem(ByVal url As String) As Boolean
         For Each info As String In Me.HistoryItemList
@@ -686,7 +686,7 @@ Public Class NETLib
 
     End Function
     Function SaveHistory() As Boolean
-        Dim Catalogpath As String = NetFolderPath & "\history\" & CatalogName & ".xif"
+        Dim Catalogpath As String = NetFolderPath & "/history/" & CatalogName & ".xif"
 
         If System.IO.File.Exists(Catalogpath) = False Then Exit Function
         Dim doc As New System.Xml.XmlDocument
@@ -717,7 +717,7 @@ Public Class NETLib
 
     End Function
     Function SaveHistoryItem() As Boolean
-        Dim Catalogpath As String = NetFolderPath & "\history\" & ItemCatalogName & ".xif"
+        Dim Catalogpath As String = NetFolderPath & "/history/" & ItemCatalogName & ".xif"
 
         If System.IO.File.Exists(Catalogpath) = False Then Exit Function
         Dim doc As New System.Xml.XmlDocument
@@ -826,11 +826,11 @@ Public Class NETLib
                                                 For Each info2 As HTTPImportFilterInfo In Me.NameFilter
                                                     If Microsoft.VisualBasic.Len(h) = 0 Then Exit For
                                                     Select Case info2.FilterType
-                                                        Case HTTPImportFilterTypeInfo.Include
+                                                        Case HTTPImportFilterTypeInfo.Add
                                                             If InStr(h, info2.FilterValue) > 0 Then
                                                                 'フィルター対象が含まれている場合
                                                                 For Each info3 As HTTPImportFilterInfo In Me.NameFilter
-                                                                    If info3.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                                    If info3.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                                         If InStr(h, info3.FilterValue) > 0 Then
                                                                             'フィルター除外が含まれている場合
                                                                             h = ""
@@ -846,9 +846,9 @@ Public Class NETLib
 
                                                             End If
 
-                                                        Case HTTPImportFilterTypeInfo.Exclude
+                                                        Case HTTPImportFilterTypeInfo.Delete
                                                             For Each info3 As HTTPImportFilterInfo In Me.NameFilter
-                                                                If info3.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                                If info3.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                                     If InStr(h, info3.FilterValue) > 0 Then
                                                                         'フィルター除外が含まれている場合
                                                                         h = ""
@@ -864,7 +864,7 @@ Public Class NETLib
 
                                             If Microsoft.VisualBasic.Len(h) <> 0 Then
                                                 If HistoryCheck Then
-                                                    If Me.CheckType = csCore.HTTPImportCheckType.FileName Or CheckType = csCore.HTTPImportCheckType.Both Then
+                                                    If Me.CheckType = csCore.HTTPImportCheckType.Item Or CheckType = csCore.HTTPImportCheckType.Full Then
                                                         If Me.CheckHistoryItem(h) = False Then
                                                             h = ""
                                                         End If
@@ -908,11 +908,11 @@ Public Class NETLib
                                         For Each info2 As HTTPImportFilterInfo In Me.NameFilter
                                             If Microsoft.VisualBasic.Len(h) = 0 Then Exit For
                                             Select Case info2.FilterType
-                                                Case HTTPImportFilterTypeInfo.Include
+                                                Case HTTPImportFilterTypeInfo.Add
                                                     If InStr(h, info2.FilterValue) > 0 Then
                                                         'フィルター対象が含まれている場合
                                                         For Each info3 As HTTPImportFilterInfo In Me.NameFilter
-                                                            If info3.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                            If info3.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                                 If InStr(h, info3.FilterValue) > 0 Then
                                                                     'フィルター除外が含まれている場合
                                                                     h = ""
@@ -928,9 +928,9 @@ Public Class NETLib
 
                                                     End If
 
-                                                Case HTTPImportFilterTypeInfo.Exclude
+                                                Case HTTPImportFilterTypeInfo.Delete
                                                     For Each info3 As HTTPImportFilterInfo In Me.NameFilter
-                                                        If info3.FilterType = HTTPImportFilterTypeInfo.Exclude Then
+                                                        If info3.FilterType = HTTPImportFilterTypeInfo.Delete Then
                                                             If InStr(h, info3.FilterValue) > 0 Then
                                                                 'フィルター除外が含まれている場合
                                                                 h = ""
@@ -946,7 +946,7 @@ Public Class NETLib
 
                                     If Microsoft.VisualBasic.Len(h) <> 0 Then
                                         If HistoryCheck Then
-                                            If Me.CheckType = csCore.HTTPImportCheckType.FileName Or CheckType = csCore.HTTPImportCheckType.Both Then
+                                            If Me.CheckType = csCore.HTTPImportCheckType.Item Or CheckType = csCore.HTTPImportCheckType.Full Then
                                                 If Me.CheckHistoryItem(h) = False Then
                                                     h = ""
                                                 End If
@@ -1004,8 +1004,8 @@ Public Class NETLib
             ' stored in Ex.
             c_SavedImagePath = ""
             Dim FileName As String = FileDim(Index).FileName
-            Dim BaseFullPath As String = System.IO.Path.GetFullPath(SaveFolderPath & "\")
-            Dim TargetFullPath As String = System.IO.Path.GetFullPath(SaveFolderPath & "\" & FileName)
+            Dim BaseFullPath As String = System.IO.Path.GetFullPath(SaveFolderPath & "/")
+            Dim TargetFullPath As String = System.IO.Path.GetFullPath(SaveFolderPath & "/" & FileName)
             ' Full paths are resolved first. A file name such as "..\x.jpg" that lands outside
             ' SaveFolderPath, or an empty name that resolves to the folder itself, returns False
             ' before any download.
@@ -1013,9 +1013,9 @@ Public Class NETLib
                 Return False
             End If
             Dim wc As New WebClient
-            wc.DownloadFile(FileDim(Index).URL, SaveFolderPath & "\" & FileName)
+            wc.DownloadFile(FileDim(Index).URL, SaveFolderPath & "/" & FileName)
             wc.Dispose()
-            c_SavedImagePath = SaveFolderPath & "\" & FileName
+            c_SavedImagePath = SaveFolderPath & "/" & FileName
             Return True
 
         Catch ex As Exception

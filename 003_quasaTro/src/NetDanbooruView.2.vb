@@ -209,13 +209,13 @@ Partial Public Class NetDanbooruView
 
         ' NetFolderPath and NetID must be set before this call. For example, "C:\net" and
         ' "danbooru" give "C:\net\danbooru\cache", "C:\net\danbooru\history", and so on.
-        CurrentPath = NetFolderPath + "\" + NetID
-        CurrentCachePath = CurrentPath + "\cache"
-        CurrentHistoryPath = CurrentPath + "\history"
-        CurrentTemporaryPath = CurrentPath + "\temporary"
-        CurrentSettingPath = CurrentPath + "\setting.xif"
-        CurrentTagConvertPath = CurrentPath + "\tagconvert.xif"
-        CurrentTagRemovePath = CurrentPath + "\tagremove.xif"
+        CurrentPath = NetFolderPath + "/" + NetID
+        CurrentCachePath = CurrentPath + "/cache"
+        CurrentHistoryPath = CurrentPath + "/history"
+        CurrentTemporaryPath = CurrentPath + "/temporary"
+        CurrentSettingPath = CurrentPath + "/setting.xif"
+        CurrentTagConvertPath = CurrentPath + "/tagconvert.xif"
+        CurrentTagRemovePath = CurrentPath + "/tagremove.xif"
 
         BaseURL = ""
         ' The loop does not stop at a match, so the last entry with the selected name sets
@@ -257,7 +257,7 @@ Partial Public Class NetDanbooruView
             TextWriter.Close()
         End If
         ' The XML readers and writers below all index the "root" element of these catalogs.
-        CreateNullCatalog(CurrentPath + "\searchword.xif")
+        CreateNullCatalog(CurrentPath + "/searchword.xif")
         CreateNullCatalog(CurrentTagConvertPath)
         CreateNullCatalog(CurrentTagRemovePath)
 
@@ -332,7 +332,7 @@ Partial Public Class NetDanbooruView
 
             ' One history file is used per HistoryID group. It must exist with a root element
             ' before Load is called.
-            FileName = CurrentHistoryPath + "\" + HistoryID + ".xif"
+            FileName = CurrentHistoryPath + "/" + HistoryID + ".xif"
             CreateNullCatalog(FileName)
 
             xmlHistoryWrite.Load(FileName)
@@ -353,7 +353,7 @@ Partial Public Class NetDanbooruView
 
     Private Sub LoadSearchWordList()
         Try
-            Dim FileName As String = CurrentPath + "\searchword.xif"
+            Dim FileName As String = CurrentPath + "/searchword.xif"
             cobSEARCH_WORD.Items.Clear()
             If System.IO.File.Exists(FileName) Then
                 Dim xmlDocument As New System.Xml.XmlDocument
@@ -374,7 +374,7 @@ Partial Public Class NetDanbooruView
 
     Private Sub AddSearchWord(ByVal SearchWord As String)
         Try
-            Dim FileName As String = CurrentPath + "\searchword.xif"
+            Dim FileName As String = CurrentPath + "/searchword.xif"
             Dim xmlDocument As New System.Xml.XmlDocument
             Dim xmlElement As System.Xml.XmlElement
             Dim xmlAttribute As System.Xml.XmlAttribute

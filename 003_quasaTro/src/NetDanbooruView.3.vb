@@ -23,13 +23,13 @@ Partial Public Class NetDanbooruView
     Private Function GetResponse(Optional ByVal SearchWord As String = "", Optional ByVal PageNo As Integer = 0) As Boolean
         ' Chooses the parser for the current site type.
         Select Case NetType
-            Case xbNetType.eDanbooru
+            Case xbNetType.Danbooru
                 GetResponse1(SearchWord, PageNo)
-            Case xbNetType.eImageBoard
+            Case xbNetType.AnimePictures
                 GetResponse2(SearchWord, PageNo)
             Case xbNetType.yanDere
                 GetResponse3(SearchWord, PageNo)
-            Case xbNetType.avDanbooru
+            Case xbNetType.Konachan
                 GetResponse4(SearchWord, PageNo)
         End Select
     End Function
@@ -86,7 +86,7 @@ Partial Public Class NetDanbooruView
             ProgressBar.Msg = "ページを読込中・・・"
             ProgressBar.Show(Me)
 
-            TmpFilePath = NetFolderPath & "\" & NetID & "\temp.html"
+            TmpFilePath = NetFolderPath & "/" & NetID & "/temp.html"
 
             If PageNo = 0 Then
                 SearchUrl = BaseURL & "/posts?utf8=%E2%9C%93&tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2
@@ -267,9 +267,9 @@ Partial Public Class NetDanbooruView
                             .Text = DataId
                             ' Ids in HistoryList are marked as old.
                             If HistoryList.Contains(DataId) Then
-                                .StatusFlg = StatusFlgInfo.eOld
+                                .StatusFlg = StatusFlgInfo.Complete
                             Else
-                                .StatusFlg = StatusFlgInfo.eNone
+                                .StatusFlg = StatusFlgInfo.None
                             End If
                             .Checked = False
                             .Type = "file"
@@ -311,7 +311,7 @@ Partial Public Class NetDanbooruView
             ProgressBar.Msg = "画像情報を解析中・・・"
             ProgressBar.Refresh()
 
-            SetScrollBar(0, xbFindType.eNone)
+            SetScrollBar(0, xbFindType.None)
 
             If CurrentBmp.Count <> 0 Then
 
@@ -334,13 +334,13 @@ Partial Public Class NetDanbooruView
                                 Responce.Close()
 
                             Catch ex As Exception
-                                CurrentBmp(cntIndex).StatusFlg = StatusFlgInfo.eCanNotDownload
+                                CurrentBmp(cntIndex).StatusFlg = StatusFlgInfo.Error
                             End Try
                         End If
 
                         ' Saving runs whether the image came from the cache or the network, and is
                         ' skipped only for failed downloads.
-                        If CurrentBmp(cntIndex).StatusFlg <> StatusFlgInfo.eCanNotDownload Then
+                        If CurrentBmp(cntIndex).StatusFlg <> StatusFlgInfo.Error Then
                             If isSaveCache = True Then
                                 SaveCache(cntIndex)
                             End If

@@ -61,7 +61,7 @@ Partial Public Class NetDanbooruView
             SplForm.Msg = "ページを読込中・・・"
             SplForm.Show(Me)
 
-            Dim TempHTML As String = NetFolderPath & "\" & NetID & "\" & "temp.html"
+            Dim TempHTML As String = NetFolderPath & "/" & NetID & "/" & "temp.html"
             Dim SearchURL As String
             If PageNo = 0 Then
                 SearchURL = BaseURL & "/pictures/view_posts/0?search_tag=" & SearchWord & "&lang=jp"
@@ -277,10 +277,10 @@ Partial Public Class NetDanbooruView
                             ' Posts whose ID is in the history are marked as already viewed.
                             If HistoryList.Contains(TempUrl) = True Then
                                 '閲覧済み
-                                imgInfo.StatusFlg = StatusFlgInfo.GoodFileChecked
+                                imgInfo.StatusFlg = StatusFlgInfo.Complete
                             Else
                                 '未読
-                                imgInfo.StatusFlg = StatusFlgInfo.NoneChecked
+                                imgInfo.StatusFlg = StatusFlgInfo.None
                             End If
                             imgInfo.Checked = False
                             imgInfo.Type = "file"
@@ -373,10 +373,10 @@ Partial Public Class NetDanbooruView
 
                             Catch ex As Exception
                                 '取得に失敗した場合
-                                CurrentBmp(i).StatusFlg = StatusFlgInfo.ErrorFile
+                                CurrentBmp(i).StatusFlg = StatusFlgInfo.Error
                             End Try
                         End If
-                        If CurrentBmp(i).StatusFlg <> StatusFlgInfo.ErrorFile Then
+                        If CurrentBmp(i).StatusFlg <> StatusFlgInfo.Error Then
                             If isSaveCache = True Then
                                 SaveCache(i)
                             End If

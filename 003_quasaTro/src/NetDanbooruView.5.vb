@@ -70,7 +70,7 @@ Partial Public Class NetDanbooruView
             Dim lpFname As String
 
             '### キャッシュファイル
-            lpFname = NetFolderPath & "\" & NetID & "\" & "temp" & ".html"
+            lpFname = NetFolderPath & "/" & NetID & "/" & "temp" & ".html"
 
             If PageNo = 0 Then
                 stSearchURL = BaseURL & "/post/?tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2
@@ -346,9 +346,9 @@ Partial Public Class NetDanbooruView
 
                                 ' Ids already in HistoryList are marked Dropped.
                                 If HistoryList.Contains(dId) Then
-                                    .StatusFlg = csCore.StatusFlgInfo.Dropped
+                                    .StatusFlg = csCore.StatusFlgInfo.Complete
                                 Else
-                                    .StatusFlg = csCore.StatusFlgInfo.Normal
+                                    .StatusFlg = csCore.StatusFlgInfo.None
                                 End If
 
                                 .Checked = False

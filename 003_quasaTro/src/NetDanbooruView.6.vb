@@ -65,7 +65,7 @@ Partial Public Class NetDanbooruView
             objSplash.Show(Me)
 
             '一時ファイルパス
-            Dim TempPath As String = NetFolderPath & "\" & NetID & "\" & "temp.html"
+            Dim TempPath As String = NetFolderPath & "/" & NetID & "/" & "temp.html"
 
             '■HTML取得対象ページURLの作成
             Dim URL As String
@@ -270,7 +270,7 @@ Partial Public Class NetDanbooruView
                             BmpInfo.Text = DataID
                             ' Ids listed in HistoryList are marked History.
                             If HistoryList.Contains(DataID) Then
-                                BmpInfo.StatusFlg = StatusFlgInfo.History
+                                BmpInfo.StatusFlg = StatusFlgInfo.Complete
                             Else
                                 BmpInfo.StatusFlg = StatusFlgInfo.None
                             End If
@@ -411,12 +411,12 @@ Partial Public Class NetDanbooruView
             ' The cache path is CurrentCachePath\<history id>\<DataID><extension of the preview
             ' URL>, so a picture is found again under the same name on a later search. A file that
             ' already exists is never overwritten.
-            Dim SaveFile As String = CurrentCachePath & "\" & tHistoryID & "\" & DataID & IO.Path.GetExtension(CurrentBmp.Item(Index).FileInfo.FileName)
+            Dim SaveFile As String = CurrentCachePath & "/" & tHistoryID & "/" & DataID & IO.Path.GetExtension(CurrentBmp.Item(Index).FileInfo.FileName)
             If IsInCacheFolder(SaveFile) = False Then
                 Exit Sub
             End If
-            If IO.Directory.Exists(CurrentCachePath & "\" & tHistoryID) = False Then
-                IO.Directory.CreateDirectory(CurrentCachePath & "\" & tHistoryID)
+            If IO.Directory.Exists(CurrentCachePath & "/" & tHistoryID) = False Then
+                IO.Directory.CreateDirectory(CurrentCachePath & "/" & tHistoryID)
             End If
             If IO.File.Exists(SaveFile) = False Then
                 CurrentBmp.Item(Index).SourceBmp.Save(SaveFile)
@@ -430,7 +430,7 @@ Partial Public Class NetDanbooruView
             'File存在確認
             Dim DataID As String = CurrentBmp.Item(Index).Text
             Dim tHistoryID As String = GetHistoryID(DataID)
-            Dim SaveFile As String = CurrentCachePath & "\" & tHistoryID & "\" & DataID & IO.Path.GetExtension(CurrentBmp.Item(Index).FileInfo.FileName)
+            Dim SaveFile As String = CurrentCachePath & "/" & tHistoryID & "/" & DataID & IO.Path.GetExtension(CurrentBmp.Item(Index).FileInfo.FileName)
             If IsInCacheFolder(SaveFile) = False Then
                 Return False
             End If
@@ -452,7 +452,7 @@ Partial Public Class NetDanbooruView
     ''' matching C:\cache.
     ''' </summary>
     Private Function IsInCacheFolder(ByVal FilePath As String) As Boolean
-        Dim BasePath As String = IO.Path.GetFullPath(CurrentCachePath & "\")
+        Dim BasePath As String = IO.Path.GetFullPath(CurrentCachePath & "/")
         Dim FullPath As String = IO.Path.GetFullPath(FilePath)
         Return FullPath.StartsWith(BasePath, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -466,18 +466,18 @@ Partial Public Class NetDanbooruView
             Dim CacheName As String
             'File存在確認
             Dim tHistoryID As String = GetHistoryID(DataID)
-            Dim SaveFile As String = CurrentCachePath & "\" & tHistoryID & "\" & DataID & ".html"
+            Dim SaveFile As String = CurrentCachePath & "/" & tHistoryID & "/" & DataID & ".html"
             If IsInCacheFolder(SaveFile) = False Then
                 Return ""
             End If
-            If IO.Directory.Exists(CurrentCachePath & "\" & tHistoryID) = False Then
-                IO.Directory.CreateDirectory(CurrentCachePath & "\" & tHistoryID)
+            If IO.Directory.Exists(CurrentCachePath & "/" & tHistoryID) = False Then
+                IO.Directory.CreateDirectory(CurrentCachePath & "/" & tHistoryID)
             End If
-            ' This local BaseURL hides the member of the same name. It is only set for AnimeNet,
+            ' This local BaseURL hides the member of the same name. It is only set for AnimePictures,
             ' and that is the only branch that calls this function.
             Dim BaseURL As String
             Select Case NetType
-                Case xbNetType.AnimeNet
+                Case xbNetType.AnimePictures
                     BaseURL = "http://anime-pictures.net/pictures/view_post/" & DataID & "?lang=jp"
                 Case Else
 
@@ -557,7 +557,7 @@ Partial Public Class NetDanbooruView
                 Dim tsmiAdd As ToolStripMenuItem
                 Dim tsmiDel As ToolStripMenuItem
                 Select Case NetType
-                    Case xbNetType.DanbooruNet, xbNetType.YandereNet, xbNetType.IljustNet
+                    Case xbNetType.Danbooru, xbNetType.Yandere, xbNetType.Konachan
                         For Each Tag In CurrentBmp.Item(Index).FileInfo.Tag
                             tsmiOpen = New ToolStripMenuItem(Tag.TagName)
                             tsmiAdd = New ToolStripMenuItem(Tag.TagName)
@@ -578,11 +578,11 @@ Partial Public Class NetDanbooruView
                             AddHandler tsmiDel.Click, AddressOf ContextTagDel
                             tsmTAG_DEL.DropDownItems.Add(tsmiDel)
                         Next
-                    Case xbNetType.AnimeNet
+                    Case xbNetType.AnimePictures
                         '全てを読込みAnimeタグカテゴリの内容を読込み表示する
                         Me.Cursor = Cursors.WaitCursor
                         Try
-                            ' For AnimeNet, tags come from the cached post page and not from the
+                            ' For AnimePictures, tags come from the cached post page and not from the
                             ' list data.
                             Dim FilePath As String = SaveCacheHTML(CurrentBmp.Item(Index).Text)
                             If Len(FilePath) <> 0 Then

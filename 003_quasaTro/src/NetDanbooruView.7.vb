@@ -59,7 +59,7 @@ Partial Public Class NetDanbooruView
         clsFLPCon.CurrentBmp = CurrentBmp
         clsFLPCon.pnlViewBoard = pnlVIEWBOARD
         clsFLPCon.vsbFLP = vsbFLP
-        clsFLPCon.ViewBoardPaintCourseOption = pvViewCource.sLeftTop
+        clsFLPCon.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
 
         clsFLPCon.ViewBoardPaddingLeft = 10      'Default 10
         clsFLPCon.ViewBoardPaddingTop = 10       'Default 10
@@ -104,7 +104,7 @@ Partial Public Class NetDanbooruView
         clsFLPCon.DisplayImageSize = False
         clsFLPCon.DisplayImageTagInfo = False
         clsFLPCon.DisplayImageStatusInfo = True
-        clsFLPCon.DisplayType = xbFindType.File
+        clsFLPCon.DisplayType = xbFindType.FindFile
 
         clsFLPCon.ThumbnailTextForeColor = Color.Blue
         clsFLPCon.ThumbnailTextBackColor = Color.White
@@ -113,12 +113,12 @@ Partial Public Class NetDanbooruView
         clsFLPCon.DispLastFileMark = False
         clsFLPCon.LastDispFilePath = ""
         clsFLPCon.ViewScrollDirection = pvViewScrollDirection.Vertical
-        clsFLPCon.isThumbBitmapMemory = xbThumbnailBitmapMemory.CreateBmp
+        clsFLPCon.isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
         clsFLPCon.TargetIndex = -1
         ' The rectangle table is handed to the painter and read back after Paint, so the field
         ' keeps what the last paint left there.
         clsFLPCon.hasBmpRect = hasBmpRect
-        clsFLPCon.ImageSourceOption = xbImageSource.Fix
+        clsFLPCon.ImageSourceOption = xbImageSource.thumbnail
         clsFLPCon.e = e
         clsFLPCon.Paint(-1)
         hasBmpRect = clsFLPCon.hasBmpRect
@@ -133,7 +133,7 @@ Partial Public Class NetDanbooruView
         clsFLPCon.CurrentBmp = CurrentBmp
         clsFLPCon.pnlViewBoard = pnlVIEWBOARD
         clsFLPCon.vsbFLP = vsbFLP
-        clsFLPCon.ViewBoardPaintCourseOption = pvViewCource.sLeftTop
+        clsFLPCon.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
 
         clsFLPCon.ViewBoardPaddingLeft = 10      'Default 10
         clsFLPCon.ViewBoardPaddingTop = 10       'Default 10
@@ -155,7 +155,7 @@ Partial Public Class NetDanbooruView
         End Select
 
         clsFLPCon.ViewScrollDirection = pvViewScrollDirection.Vertical
-        clsFLPCon.ImageSourceOption = xbImageSource.Fix
+        clsFLPCon.ImageSourceOption = xbImageSource.thumbnail
         ' For an Integer, Nothing is 0, so a count of 0 (as the resize handler passes) falls
         ' through to CurrentBmp.Count.
         If count <> Nothing Then

@@ -147,7 +147,7 @@ Partial Public Class NetDanbooruView
                     ' When chkCOMPLETE_NO is checked, items already marked Already are skipped.
                     ' Otherwise every item is downloaded again.
                     If Me.chkCOMPLETE_NO.Checked = False OrElse _
-                            (Me.chkCOMPLETE_NO.Checked = True AndAlso Info.StatusFlg <> csCore.StatusFlgInfo.Already) Then
+                            (Me.chkCOMPLETE_NO.Checked = True AndAlso Info.StatusFlg <> csCore.StatusFlgInfo.Complete) Then
                         Select Case Me.NetType
                             Case csCore.xbNetType.Danbooru
                                 ' The full-size URL is taken from the preview path by removing
@@ -156,7 +156,7 @@ Partial Public Class NetDanbooruView
                                 DownloadURL = Info.FileInfo.FileName
                                 DownloadURL = Replace(DownloadURL, "ssd/", "")
                                 DownloadURL = Replace(DownloadURL, "preview/", "")
-                            Case csCore.xbNetType.Konachan
+                            Case csCore.xbNetType.AnimePictures
                                 DownloadURL = ""
                                 Try
                                     HTMLFilePath = Me.SaveCacheHTML(BmpName)
@@ -191,15 +191,15 @@ Partial Public Class NetDanbooruView
                                     DownloadURL = ""
                                     HTMLFilePath = ""
                                 End Try
-                            Case csCore.xbNetType.ZeroChan
+                            Case csCore.xbNetType.Yandere
                                 DownloadURL = Info.FileInfo.Key
-                            Case csCore.xbNetType.BlueChan
+                            Case csCore.xbNetType.Konachan
                                 DownloadURL = Info.FileInfo.Key
                         End Select
 
                         ' The temporary file name is the image name plus the extension of the
                         ' download URL, so a ".png" URL saves as name.png.
-                        HTMLFilePath = Me.CurrentTemporaryPath & "\" & BmpName & System.IO.Path.GetExtension(DownloadURL)
+                        HTMLFilePath = Me.CurrentTemporaryPath & "/" & BmpName & System.IO.Path.GetExtension(DownloadURL)
                         Try
                             '通信対応(ここから)
                             If Len(DownloadURL) <> 0 Then
@@ -298,7 +298,7 @@ Partial Public Class NetDanbooruView
                                 End Select
                                 TagSetLists.Add(TagSetFileInfo)
                                 '通信対応(ここまで)
-                                Info.StatusFlg = csCore.StatusFlgInfo.Already
+                                Info.StatusFlg = csCore.StatusFlgInfo.Complete
                             End If
                         Catch ex As Exception
 
@@ -311,7 +311,7 @@ Partial Public Class NetDanbooruView
                                 DownloadURL = Replace(DownloadURL, "ssd/", "")
                                 DownloadURL = Replace(DownloadURL, "preview/", "")
                                 DownloadURL = Replace(DownloadURL, ".jpg", ".png")
-                                HTMLFilePath = Me.CurrentTemporaryPath & "\" & BmpName & System.IO.Path.GetExtension(DownloadURL)
+                                HTMLFilePath = Me.CurrentTemporaryPath & "/" & BmpName & System.IO.Path.GetExtension(DownloadURL)
                                 Try
                                     Dim Client As New System.Net.WebClient()
                                     Client.DownloadFile(DownloadURL, HTMLFilePath)
@@ -406,7 +406,7 @@ Partial Public Class NetDanbooruView
                                             'なにもしない
                                     End Select
                                     TagSetLists.Add(TagSetFileInfo)
-                                    Info.StatusFlg = csCore.StatusFlgInfo.Already
+                                    Info.StatusFlg = csCore.StatusFlgInfo.Complete
                                 Catch ex3 As Exception
 
                                 End Try

@@ -43,6 +43,11 @@ Partial Class PDFImportOption
         CType(Me.tckFILE_QUALITY, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
+        ' The track bars get their range before the number boxes, whose ValueChanged handlers set them.
+        Me.tckPICTURE_SIZE.Maximum = 100
+        Me.tckPICTURE_SIZE.Minimum = 50
+        Me.tckFILE_QUALITY.Maximum = 100
+        Me.tckFILE_QUALITY.Minimum = 50
         '
         'GroupBox12
         '
@@ -103,8 +108,6 @@ Partial Class PDFImportOption
         '
         Me.tckPICTURE_SIZE.AutoSize = False
         Me.tckPICTURE_SIZE.Location = New System.Drawing.Point(177, 48)
-        Me.tckPICTURE_SIZE.Maximum = 100
-        Me.tckPICTURE_SIZE.Minimum = 50
         Me.tckPICTURE_SIZE.Name = "tckPICTURE_SIZE"
         Me.tckPICTURE_SIZE.Size = New System.Drawing.Size(104, 17)
         Me.tckPICTURE_SIZE.SmallChange = 5
@@ -135,8 +138,6 @@ Partial Class PDFImportOption
         '
         Me.tckFILE_QUALITY.AutoSize = False
         Me.tckFILE_QUALITY.Location = New System.Drawing.Point(177, 22)
-        Me.tckFILE_QUALITY.Maximum = 100
-        Me.tckFILE_QUALITY.Minimum = 50
         Me.tckFILE_QUALITY.Name = "tckFILE_QUALITY"
         Me.tckFILE_QUALITY.Size = New System.Drawing.Size(104, 17)
         Me.tckFILE_QUALITY.SmallChange = 5

@@ -730,7 +730,7 @@ Public Class PDFLib
             Dim img As Image = Image.FromStream(ms)
 
             If zoom = 100 Then
-                img.Save(SaveFolderPath & "\" & FileName, ici, eps)
+                img.Save(SaveFolderPath & "/" & FileName, ici, eps)
             Else
                 ' zoom / 100 is floating-point division, and the product is rounded to Integer
                 ' with halves to even. 1000 x 750 at zoom 50 gives 500 x 375. A zoom that yields a
@@ -744,7 +744,7 @@ Public Class PDFLib
                 g.Dispose()
                 g = Nothing
 
-                ibuf.Save(SaveFolderPath & "\" & FileName, ici, eps)
+                ibuf.Save(SaveFolderPath & "/" & FileName, ici, eps)
                 Call ImageClose(ibuf)
             End If
 
@@ -753,7 +753,7 @@ Public Class PDFLib
             ms.Close()
             Call ImageClose(CType(img, Drawing.Bitmap))
 
-            c_SavedImagePath = SaveFolderPath & "\" & FileName
+            c_SavedImagePath = SaveFolderPath & "/" & FileName
 
             Return True
         Catch ex As Exception

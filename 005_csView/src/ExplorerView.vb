@@ -440,9 +440,10 @@ Public Class ExplorerView
     Public Sub InitForm()
 
         imlEXPLORER.Images.Clear()
-        ' Requires C:\ to exist and contain at least one subdirectory, because the (0) index
+        ' Requires the system drive root (the root of the user's documents folder, C:\ on
+        ' Windows, / elsewhere) to contain at least one subdirectory, because the (0) index
         ' throws otherwise.
-        imlEXPLORER.Images.Add(GetFolderIcon(System.IO.Directory.GetDirectories("C:\")(0)))
+        imlEXPLORER.Images.Add(GetFolderIcon(System.IO.Directory.GetDirectories(System.IO.Path.GetPathRoot(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)))(0)))
 
         ' CreateExplorerTree replaces this ImageList with its own, sized to the tree's ItemHeight.
         trvEXPLORER.ImageList = imlEXPLORER
@@ -588,9 +589,9 @@ Public Class ExplorerView
             End If
             Select Case DirectCast(e.Node, csTreeNode).Type
                 Case "win_drive"
-                    Call FindFileForExplorer(xbFindType.xbExplorerDrive, e.Node.Tag)
+                    Call FindFileForExplorer(xbFindType.WinDrive, e.Node.Tag)
                 Case "win_folder"
-                    Call FindFileForExplorer(xbFindType.xbExplorerCurrentDirectory, e.Node.Tag)
+                    Call FindFileForExplorer(xbFindType.WinFolder, e.Node.Tag)
             End Select
             Me.Cursor = Cursors.Default
         End If
@@ -602,6 +603,35 @@ Public Class ExplorerView
         Return FindFileForExplorer(FindType, path, Nothing)
     End Function
     Private Function FindFileForExplorer(ByVal FindType As xbFindType, ByVal path As String, UserOption As UserOptionInfo) As Boolean
+        ' The folder's pictures are found as the main window's explorer finds them. Each becomes
+        ' a thumbnail in ContainerBmp, and its path goes to ContainerDim for ImageDisp.
+        Dim s As New clsSearch
+        s.LibraryPath = LibraryPath
+        ' The project's link folder (thumbnails and tags of outside files) sits beside its library
+        ' folder, as XB lays a project out.
+        s.LinkPath = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(LibraryPath), "link")
+        s.Dir = New String() {path}
+        s.FindType = FindType
+        If s.SearchExplorer(True, True) = False Then Return False
+        Dim Bms As New List(Of BitmapInfo)
+        Dim Paths As New List(Of String)
+        For Each fi As csFileInfo In s.dsFileInfo
+            Dim bi As New BitmapInfo
+            bi.FileInfo = fi
+            bi.Type = "file"
+            bi.Text = fi.FileName
+            bi.FolderPath = fi.FolderPath
+            bi.FileName = fi.FileName
+            bi.LoadImage(fi.FolderPath & "/" & fi.FileName, Bms.Count, False, ThumbnailPCLSize)
+            Bms.Add(bi)
+            Paths.Add(fi.FolderPath & "/" & fi.FileName)
+        Next
+        ContainerBmp = Bms
+        ContainerDim = Paths.ToArray
+        Index = 0
+        SetThumbnailScrollBar()
+        pnlTHUMBNAIL.Refresh()
+        Return True
     End Function
 
     ''' <summary>
@@ -768,7 +798,9 @@ Public Class ExplorerView
     End Sub
 
     Private Sub Form_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
-        Me.ActiveControl = CsTableLayoutPanel1
+        ' Mono fires Enter again while ActiveControl is being set; setting it only when it
+        ' differs ends that loop (setting the same control does nothing on .NET).
+        If Me.ActiveControl IsNot CsTableLayoutPanel1 Then Me.ActiveControl = CsTableLayoutPanel1
     End Sub
 
 
@@ -791,7 +823,7 @@ Public Class ExplorerView
             .pnlViewBoard = pnlVIEW
             .vsbFLP = vsbFLP
             .ViewScrollDirection = pvViewScrollDirection.Vertical
-            .ViewBoardPaintCourseOption = pvViewCource.Vertical_Right_Down
+            .ViewBoardPaintCourseOption = pvViewCource.TopToBottom
             .ViewBoardPaddingLeft = 20
             .ViewBoardPaddingTop = 5
             .ViewBoardPaddingRight = 20
@@ -872,7 +904,7 @@ Public Class ExplorerView
             .CurrentBmp = ContainerBmp
             .pnlViewBoard = pnlTHUMBNAIL
             .vsbFLP = vsbFLP_THUMBNAIL
-            .ViewBoardPaintCourseOption = pvViewCource.Horizonal_Down_Right
+            .ViewBoardPaintCourseOption = pvViewCource.LeftToRight
             .ViewScrollDirection = pvViewScrollDirection.Vertical
             .ViewBoardPaddingLeft = 0
             .ViewBoardPaddingTop = 5
@@ -943,7 +975,7 @@ Public Class ExplorerView
             .CurrentBmp = ContainerBmp
             .pnlViewBoard = pnlTHUMBNAIL
             .vsbFLP = vsbFLP_THUMBNAIL
-            .ViewBoardPaintCourseOption = pvViewCource.Horizonal_Down_Right
+            .ViewBoardPaintCourseOption = pvViewCource.LeftToRight
             .ViewScrollDirection = pvViewScrollDirection.Vertical
             .ViewBoardPaddingLeft = 0
             .ViewBoardPaddingTop = 5

@@ -121,6 +121,36 @@ Public Class PictureView
         End Get
         Set(ByVal Value As PictureViewTool)
             c_pvtMAIN = Value
+            ' The toolbar's buttons are joined one to one to the tsb*_Click handlers below.
+            If IsNothing(c_pvtMAIN) Then Exit Property
+            With c_pvtMAIN
+                AddHandler .tsbVIEWCLOSE.Click, AddressOf tsbVIEWCLOSE_Click
+                AddHandler .tsbVIEWMODE.ButtonClick, AddressOf tsbVIEWMODE_ButtonClick
+                AddHandler .tsbVIEWMODE_PAGE.Click, AddressOf tsbVIEWMODE_PAGE_Click
+                AddHandler .tsbVIEWMODE_SCROLL.Click, AddressOf tsbVIEWMODE_SCROLL_Click
+                AddHandler .tsbVIEWSTYLE.ButtonClick, AddressOf tsbVIEWSTYLE_ButtonClick
+                AddHandler .tsbVIEWSTYLE_SINGLE.Click, AddressOf tsbVIEWSTYLE_SINGLE_Click
+                AddHandler .tsbVIEWSTYLE_DOUBLE.Click, AddressOf tsbVIEWSTYLE_DOUBLE_Click
+                AddHandler .tsbPAINTCOURCE.ButtonClick, AddressOf tsbPAINTCOURCE_ButtonClick
+                AddHandler .tsbPAINTCOURCE_LEFT_TO_RIGHT.Click, AddressOf tsbPAINTCOURCE_LEFT_TO_RIGHT_Click
+                AddHandler .tsbPAINTCOURCE_RIGHT_TO_LEFT.Click, AddressOf tsbPAINTCOURCE_RIGHT_TO_LEFT_Click
+                AddHandler .tsbTHUMBNAILDISP.ButtonClick, AddressOf tsbTHUMBNAILDISP_ButtonClick
+                AddHandler .tsbTHUMBNAILDISP_SHOW.Click, AddressOf tsbTHUMBNAILDISP_SHOW_Click
+                AddHandler .tsbTHUMBNAILDISP_HIDDEN.Click, AddressOf tsbTHUMBNAILDISP_HIDDEN_Click
+                AddHandler .tsbTHUMBNAILPOSITION.ButtonClick, AddressOf tsbTHUMBNAILPOSITION_ButtonClick
+                AddHandler .tsbTHUMBNAILPOSITION_LEFT.Click, AddressOf tsbTHUMBNAILPOSITION_LEFT_Click
+                AddHandler .tsbTHUMBNAILPOSITION_RIGHT.Click, AddressOf tsbTHUMBNAILPOSITION_RIGHT_Click
+                AddHandler .tsbTHUMBNAILPOSITION_BOTTOM.Click, AddressOf tsbTHUMBNAILPOSITION_BOTTOM_Click
+                AddHandler .tsbBOOKMARKDISP.ButtonClick, AddressOf tsbBOOKMARKDISP_ButtonClick
+                AddHandler .tsbBOOKMARKDISP_SHOW.Click, AddressOf tsbBOOKMARKDISP_SHOW_Click
+                AddHandler .tsbBOOKMARKDISP_HIDDEN.Click, AddressOf tsbBOOKMARKDISP_HIDDEN_Click
+                AddHandler .tsbMOVE_LEFT.Click, AddressOf tsbMOVE_LEFT_Click
+                AddHandler .tsbMOVE_LEFT_ONE.Click, AddressOf tsbMOVE_LEFT_ONE_Click
+                AddHandler .tsbMOVE_LEFT_MAX.Click, AddressOf tsbMOVE_LEFT_MAX_Click
+                AddHandler .tsbMOVE_RIGHT.Click, AddressOf tsbMOVE_RIGHT_Click
+                AddHandler .tsbMOVE_RIGHT_ONE.Click, AddressOf tsbMOVE_RIGHT_ONE_Click
+                AddHandler .tsbMOVE_RIGHT_MAX.Click, AddressOf tsbMOVE_RIGHT_MAX_Click
+            End With
         End Set
     End Property
 #End Region
@@ -236,7 +266,7 @@ Public Class PictureView
                             BMI.Type = "file"
                             BMI.FileInfo.FolderPath = c_ContainerBmp.Item(b).FileInfo.FolderPath
                             BMI.FileInfo.FileName = c_ContainerBmp.Item(b).FileInfo.FileName
-                            BMI.FStream = New FileStream(c_ContainerBmp.Item(b).FileInfo.FolderPath & "\" & c_ContainerBmp.Item(b).FileInfo.FileName, FileMode.Open, FileAccess.Read)
+                            BMI.FStream = New FileStream(c_ContainerBmp.Item(b).FileInfo.FolderPath & "/" & c_ContainerBmp.Item(b).FileInfo.FileName, FileMode.Open, FileAccess.Read)
                             BMI.SourceBmp = Image.FromStream(BMI.FStream, False, False)
                             c_OriginalBmp.Add(BMI)
                         Next
@@ -271,13 +301,13 @@ Public Class PictureView
                     ' Single style centres one picture with no gap. Double style aligns the spread
                     ' to the right with a 10-pixel gap between the pages, and ImageDisp and
                     ' SetIndex rely on that gap.
-                    ViewPosition = csCore.pvViewPosition.Center
+                    ViewPosition = csCore.pvViewPosition.Center1
                     ViewMargin = 0
                 Case csCore.pvViewStyle.Double
                     If Not IsNothing(pvtMAIN) Then
                         pvtMAIN.tsbVIEWSTYLE.ImageKey = "detailview-style-2"
                     End If
-                    ViewPosition = csCore.pvViewPosition.Right
+                    ViewPosition = csCore.pvViewPosition.Center2
                     ViewMargin = 10
                 Case Else
                     ViewStyle = csCore.pvViewStyle.Single
@@ -295,16 +325,16 @@ Public Class PictureView
         Set(ByVal Value As csCore.pvViewCource)
             c_ViewCource = Value
             Select Case c_ViewCource
-                Case csCore.pvViewCource.Left_to_Right
+                Case csCore.pvViewCource.LeftToRight
                     If Not IsNothing(pvtMAIN) Then
                         pvtMAIN.tsbPAINTCOURCE.ImageKey = "detailview-viewcource-1"
                     End If
-                Case csCore.pvViewCource.Right_to_Left
+                Case csCore.pvViewCource.RightToLeft
                     If Not IsNothing(pvtMAIN) Then
                         pvtMAIN.tsbPAINTCOURCE.ImageKey = "detailview-viewcource-2"
                     End If
                 Case Else
-                    ViewCource = csCore.pvViewCource.Left_to_Right
+                    ViewCource = csCore.pvViewCource.LeftToRight
             End Select
         End Set
     End Property
@@ -450,7 +480,7 @@ Public Class PictureView
             CBmp.Type = "file"
             CBmp.FileInfo.FolderPath = c_ContainerBmp.Item(b).FileInfo.FolderPath
             CBmp.FileInfo.FileName = c_ContainerBmp.Item(b).FileInfo.FileName
-            CBmp.FStream = New FileStream(c_ContainerBmp.Item(b).FileInfo.FolderPath & "\" & c_ContainerBmp.Item(b).FileInfo.FileName, FileMode.Open, FileAccess.Read)
+            CBmp.FStream = New FileStream(c_ContainerBmp.Item(b).FileInfo.FolderPath & "/" & c_ContainerBmp.Item(b).FileInfo.FileName, FileMode.Open, FileAccess.Read)
             CBmp.SourceBmp = Image.FromStream(CBmp.FStream, False, False)
             CBmp.FStream.Close()
             c_OriginalBmp.Add(CBmp)
@@ -1387,13 +1417,159 @@ Public Class PictureView
     End Sub
 
     ''' <summary>
+    ''' Draws the shown picture(s) on pnlVIEW. In Scroll mode the whole strip of OriginalBmp is
+    ''' drawn through the board painter, laid out as SetMainScrollBar lays it out. In Page mode
+    ''' CurrentBm1 (and CurrentBm2 in Double style) is fitted to its frame, kept in CurrentCi1 and
+    ''' CurrentCi2 until ImageDisp, FormSize or a new GIF frame drops them, scaled by ZoomRatio,
+    ''' and placed by ViewCource and ViewPosition. hasBmpRect maps each drawn rectangle to its
+    ''' picture, relative to Index in Page mode.
+    ''' </summary>
+    Private Sub pnlVIEW_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        '-----Background------------------------------------------------------------------------------------------
+        Dim BackBrush As New SolidBrush(IMVBackColor)
+        e.Graphics.FillRectangle(BackBrush, e.ClipRectangle)
+        BackBrush.Dispose()
+        If ViewMode = csCore.pvViewMode.Scroll Then
+            If IsNothing(OriginalBmp) Then Exit Sub
+            Dim ScrollVC As New csCore.clsViewBoardControl
+            ScrollVC.CurrentBmp = OriginalBmp
+            ScrollVC.pnlViewBoard = Me.pnlVIEW
+            ScrollVC.vsbFLP = vsbFLP
+            ScrollVC.ViewScrollDirection = csCore.pvViewScrollDirection.Vertical
+            ScrollVC.ViewBoardPaintCourseOption = csCore.pvViewCource.TopToBottom
+            ScrollVC.ZoomRatio = ZoomRatio
+            ScrollVC.ViewBoardPaddingLeft = 20
+            ScrollVC.ViewBoardPaddingTop = 5
+            ScrollVC.ViewBoardPaddingRight = 20
+            ScrollVC.ViewBoardPaddingBottom = 5
+            ScrollVC.PCLSize = CInt(Me.pnlVIEW.Width * ZoomRatio)
+            ScrollVC.PCLSizeWidth = Me.pnlVIEW.Width
+            ScrollVC.PCLSizeHeight = Me.pnlVIEW.Width
+            ScrollVC.PCLPadding = 5
+            ScrollVC.PCLMargin = 0
+            ScrollVC.PCLBackColor = IMVBackColor
+            ScrollVC.PCLBackColorOpacityOption = IMVBackColorOpacityOption
+            ScrollVC.PCLBackColorOpacityValue = IMVBackColorOpacityValue
+            ScrollVC.ThumbnailTextBackColor = ThumbnailTextBackColor
+            ScrollVC.ThumbnailTextForeColor = ThumbnailTextForeColor
+            ScrollVC.PictureInterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+            ScrollVC.hasBmpRect = Me.hasBmpRect
+            ScrollVC.e = e
+            ScrollVC.Paint(-1)
+            Me.hasBmpRect = ScrollVC.hasBmpRect
+            Exit Sub
+        End If
+        ' With no picture only the background is drawn.
+        If IsNothing(CurrentBm1) Then Exit Sub
+        Dim Rects As New Hashtable
+        If ViewStyle = csCore.pvViewStyle.Single AndAlso isOriginalSizePaint = True Then
+            ' Original size: the picture is drawn 1:1 and moved by the scroll bars that ImageDisp
+            ' sized to its overflow. A picture smaller than the panel is centred.
+            Dim OrgRect As New Rectangle(-Me.hsbFLP.Value, -Me.vsbFLP.Value, CurrentBm1.Width, CurrentBm1.Height)
+            If CurrentBm1.Width < pnlVIEW.Width Then OrgRect.X = CInt((pnlVIEW.Width - CurrentBm1.Width) / 2)
+            If CurrentBm1.Height < pnlVIEW.Height Then OrgRect.Y = CInt((pnlVIEW.Height - CurrentBm1.Height) / 2)
+            e.Graphics.DrawImage(CurrentBm1, OrgRect)
+            Rects.Add(OrgRect, 0)
+        Else
+            ' Each page has a frame: the whole panel in Single style, or half of it less the gap
+            ' (ViewMargin) in Double style.
+            Dim FrameWidth As Integer = pnlVIEW.Width
+            If ViewStyle = csCore.pvViewStyle.Double Then FrameWidth = CInt((pnlVIEW.Width - ViewMargin) / 2)
+            Dim FrameHeight As Integer = pnlVIEW.Height
+            If IsNothing(CurrentCi1) Then CurrentCi1 = CreateFitBitmap(CurrentBm1, FrameWidth, FrameHeight)
+            If IsNothing(CurrentCi2) AndAlso Not IsNothing(CurrentBm2) Then CurrentCi2 = CreateFitBitmap(CurrentBm2, FrameWidth, FrameHeight)
+            e.Graphics.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+            Dim PageBmp As Bitmap
+            Dim PageWidth, PageHeight, PageX As Integer
+            For p As Integer = 0 To 1
+                If p = 0 Then PageBmp = CurrentCi1 Else PageBmp = CurrentCi2
+                If IsNothing(PageBmp) Then Exit For
+                PageWidth = CInt(PageBmp.Width * ZoomRatio)
+                PageHeight = CInt(PageBmp.Height * ZoomRatio)
+                If ViewStyle = csCore.pvViewStyle.Single Then
+                    PageX = CInt((pnlVIEW.Width - PageWidth) / 2)
+                Else
+                    ' LeftToRight puts the first page on the left, RightToLeft on the right. As a
+                    ' spread (Center2) both pages meet at the gap; otherwise each is centred in
+                    ' its own half.
+                    If (p = 0) = (ViewCource = csCore.pvViewCource.LeftToRight) Then
+                        If ViewPosition = csCore.pvViewPosition.Center2 Then
+                            PageX = FrameWidth - PageWidth
+                        Else
+                            PageX = CInt((FrameWidth - PageWidth) / 2)
+                        End If
+                    Else
+                        If ViewPosition = csCore.pvViewPosition.Center2 Then
+                            PageX = FrameWidth + ViewMargin
+                        Else
+                            PageX = FrameWidth + ViewMargin + CInt((FrameWidth - PageWidth) / 2)
+                        End If
+                    End If
+                End If
+                Dim PageRect As New Rectangle(PageX, CInt((FrameHeight - PageHeight) / 2), PageWidth, PageHeight)
+                e.Graphics.DrawImage(PageBmp, PageRect)
+                Rects.Add(PageRect, p)
+            Next
+        End If
+        Me.hasBmpRect = Rects
+        '-----Zoom bar, shown while the pointer is near the right edge (pnlVIEW_MouseMove)---------------------------
+        If isDrawBar = True Then
+            Dim BarBrush As New SolidBrush(Color.FromArgb(160, Color.Black))
+            Dim BarFont As New Font(pnlVIEW.Font.Name, 10)
+            Dim BarSF As New StringFormat
+            BarSF.Alignment = StringAlignment.Center
+            BarSF.LineAlignment = StringAlignment.Center
+            Dim BarX As Integer = pnlVIEW.Width - 90
+            Dim BarY As Integer = CInt(pnlVIEW.Height / 2) - 80
+            DrawRectZoomRatio = New Rectangle(BarX, BarY, 80, 30)
+            DrawRectOrgSize = New Rectangle(BarX, BarY + 40, 80, 30)
+            DrawRectPlus = New Rectangle(BarX, BarY + 80, 80, 30)
+            DrawRectMinus = New Rectangle(BarX, BarY + 120, 80, 30)
+            e.Graphics.FillRectangle(BarBrush, New Rectangle(BarX - 5, BarY - 5, 90, 160))
+            e.Graphics.DrawString(CInt(ZoomRatio * 100) & "%", BarFont, Brushes.White, DrawRectZoomRatio, BarSF)
+            If isOriginalSizePaint = True Then
+                e.Graphics.DrawString("ウィンドウ", BarFont, Brushes.White, DrawRectOrgSize, BarSF)
+            Else
+                e.Graphics.DrawString("原寸", BarFont, Brushes.White, DrawRectOrgSize, BarSF)
+            End If
+            e.Graphics.DrawString("＋", BarFont, Brushes.White, DrawRectPlus, BarSF)
+            e.Graphics.DrawString("－", BarFont, Brushes.White, DrawRectMinus, BarSF)
+            e.Graphics.DrawRectangle(Pens.White, DrawRectOrgSize)
+            e.Graphics.DrawRectangle(Pens.White, DrawRectPlus)
+            e.Graphics.DrawRectangle(Pens.White, DrawRectMinus)
+            BarSF.Dispose()
+            BarFont.Dispose()
+            BarBrush.Dispose()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A copy of Source fitted to the frame with its aspect ratio kept, by the rule of
+    ''' ImageInfo.FileRead.
+    ''' </summary>
+    Private Function CreateFitBitmap(ByVal Source As Bitmap, ByVal FrameWidth As Integer, ByVal FrameHeight As Integer) As Bitmap
+        Dim ResWidth As Integer = FrameWidth
+        Dim ResHeight As Integer = CInt(Fix(Source.Height * (FrameWidth / Source.Width)))
+        If ResHeight > FrameHeight Then
+            ResWidth = CInt(Fix(ResWidth * (FrameHeight / ResHeight)))
+            ResHeight = FrameHeight
+        End If
+        Dim FitBmp As New Bitmap(Math.Max(ResWidth, 1), Math.Max(ResHeight, 1))
+        Dim g As Graphics = Graphics.FromImage(FitBmp)
+        g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+        g.DrawImage(Source, 0, 0, ResWidth, ResHeight)
+        g.Dispose()
+        Return FitBmp
+    End Function
+
+    ''' <summary>
     ''' The "previous" buttons are turned off at Index 0, and the "next" buttons at the end of the
     ''' list. In Right_to_Left the left and right buttons swap roles, because the right button moves
     ''' backward.
     ''' </summary>
     Private Sub EnableChangeLocationButtons()
         Select Case ViewCource
-            Case csCore.pvViewCource.Left_to_Right
+            Case csCore.pvViewCource.LeftToRight
                 '-------------------------------------------------------------------------------------------
                 '[前へボタンの処理]最初に到達している場合は、前への移動をボタンを無効にする
                 If Index = 0 Then
@@ -1446,7 +1622,7 @@ Public Class PictureView
                         pvtMAIN.tsbMOVE_RIGHT_MAX.Enabled = True
                     End If
                 End If
-            Case csCore.pvViewCource.Right_to_Left
+            Case csCore.pvViewCource.RightToLeft
                 '-------------------------------------------------------------------------------------------
                 '[前へボタンの処理]最初に到達している場合は、前への移動をボタンを無効にする
                 If Index = 0 Then
@@ -1500,7 +1676,9 @@ Public Class PictureView
     End Sub
 
     Private Sub Form_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
-        Me.ActiveControl = Me.CsTableLayoutPanel1
+        ' Mono fires Enter again while ActiveControl is being set; setting it only when it
+        ' differs ends that loop (setting the same control does nothing on .NET).
+        If Me.ActiveControl IsNot Me.CsTableLayoutPanel1 Then Me.ActiveControl = Me.CsTableLayoutPanel1
     End Sub
 
     Private Sub Form_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -1659,21 +1837,21 @@ Public Class PictureView
 #Region " tsbPAINTCOURCE "
     Public Sub tsbPAINTCOURCE_ButtonClick(ByVal sender As Object, ByVal e As EventArgs)
         Select Case ViewCource
-            Case csCore.pvViewCource.Left_to_Right
-                ViewCource = csCore.pvViewCource.Right_to_Left
-            Case csCore.pvViewCource.Right_to_Left
-                ViewCource = csCore.pvViewCource.Left_to_Right
+            Case csCore.pvViewCource.LeftToRight
+                ViewCource = csCore.pvViewCource.RightToLeft
+            Case csCore.pvViewCource.RightToLeft
+                ViewCource = csCore.pvViewCource.LeftToRight
         End Select
         RaiseEvent ViewCourceChanged(sender, e)
         ImageDisp()
     End Sub
     Public Sub tsbPAINTCOURCE_LEFT_TO_RIGHT_Click(ByVal sender As Object, ByVal e As EventArgs)
-        ViewCource = csCore.pvViewCource.Left_to_Right
+        ViewCource = csCore.pvViewCource.LeftToRight
         RaiseEvent ViewCourceChanged(sender, e)
         ImageDisp()
     End Sub
     Public Sub tsbPAINTCOURCE_RIGHT_TO_LEFT_Click(ByVal sender As Object, ByVal e As EventArgs)
-        ViewCource = csCore.pvViewCource.Right_to_Left
+        ViewCource = csCore.pvViewCource.RightToLeft
         RaiseEvent ViewCourceChanged(sender, e)
         ImageDisp()
     End Sub
@@ -1766,7 +1944,7 @@ Public Class PictureView
         ' In Right_to_Left the page buttons act in the opposite direction, so the offset changes
         ' sign. For example, Index 3 with value -2 moves to 5. The result is then clamped to the
         ' range 0 to UBound, so the MAX buttons, which move by UBound, always land on an end.
-        If ViewCource = csCore.pvViewCource.Left_to_Right Then
+        If ViewCource = csCore.pvViewCource.LeftToRight Then
             NewIndex = Index + value
         Else
             NewIndex = Index + value * (-1)
@@ -1847,7 +2025,7 @@ Public Class PictureView
         CurrentVC.pnlViewBoard = Me.pnlVIEW
         CurrentVC.vsbFLP = vsbFLP
         CurrentVC.ViewScrollDirection = csCore.pvViewScrollDirection.Vertical
-        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.Vertical
+        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.TopToBottom
         CurrentVC.ZoomRatio = ZoomRatio
         CurrentVC.ViewBoardPaddingLeft = 20
         CurrentVC.ViewBoardPaddingTop = 5
@@ -1919,7 +2097,7 @@ Public Class PictureView
         CurrentVC.pnlViewBoard = Me.pnlVIEW
         CurrentVC.vsbFLP = vsbFLP
         CurrentVC.ViewScrollDirection = csCore.pvViewScrollDirection.Vertical
-        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.Vertical
+        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.TopToBottom
         CurrentVC.ZoomRatio = ZoomRatio
         CurrentVC.ViewBoardPaddingLeft = 20
         CurrentVC.ViewBoardPaddingTop = 5
@@ -1982,7 +2160,7 @@ Public Class PictureView
         CurrentVC.pnlViewBoard = Me.pnlTHUMBNAIL
         CurrentVC.vsbFLP = vsbFLP_THUMBNAIL
         CurrentVC.hsbFLP = hsbFLP_THUMBNAIL
-        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.Left_to_Right
+        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.LeftToRight
         ' A thumbnail bar docked left or right scrolls vertically, and one docked at the bottom or
         ' top scrolls horizontally. Only the bar for the active direction is shown.
         Select Case ThumbnailPosition
@@ -2087,7 +2265,7 @@ Public Class PictureView
         CurrentVC.pnlViewBoard = Me.pnlTHUMBNAIL
         CurrentVC.vsbFLP = vsbFLP_THUMBNAIL
         CurrentVC.hsbFLP = hsbFLP_THUMBNAIL
-        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.Left_to_Right
+        CurrentVC.ViewBoardPaintCourseOption = csCore.pvViewCource.LeftToRight
         Select Case ThumbnailPosition
             Case csCore.pvThumbnailPosition.Left, csCore.pvThumbnailPosition.Right
                 CurrentVC.ViewScrollDirection = csCore.pvViewScrollDirection.Vertical
@@ -2109,8 +2287,8 @@ Public Class PictureView
         CurrentVC.PCLSelectBackColor = csCore.DrawingModules.GetColor("FFC0CB")
         CurrentVC.hasBmpRect = Me.hasBmpRect_Thumb
         '-----------------------------------------------------------------------------------------------
-        CurrentVC.isThumbBitmapMemory = csCore.xbThumbnailBitmapMemory.ThumbnailCloneBitmap
-        CurrentVC.ImageSourceOption = csCore.xbImageSource.OriginalImage
+        CurrentVC.isThumbBitmapMemory = csCore.xbThumbnailBitmapMemory.yes
+        CurrentVC.ImageSourceOption = csCore.xbImageSource.original
         '-----------------------------------------------------------------------------------------------
         CurrentVC.e = e
         CurrentVC.Paint(-1)
@@ -2162,7 +2340,7 @@ Public Class PictureView
                 Select Case ViewMode
                     Case csCore.pvViewMode.Page
                         Select Case ViewCource
-                            Case csCore.pvViewCource.Left_to_Right
+                            Case csCore.pvViewCource.LeftToRight
                                 ' A positive wheel delta means the wheel was turned up. In
                                 ' Left_to_Right that moves back, and in the other direction it
                                 ' moves forward. Double style moves by a full spread of two.
@@ -2324,7 +2502,7 @@ Public Class PictureView
         Dim FileList As List(Of csCore.csFileInfo)
         FileList = New List(Of csCore.csFileInfo)
         CFI = New csCore.csFileInfo
-        CFI.InfoType = csCore.csFileInfoType.Vir_SearchResult
+        CFI.InfoType = csCore.csFileInfoType.Tag
         ' The Tag index is added to Index, so it is taken as relative to the first picture on
         ' screen. The same rule applies in the add handler.
         CFI.AlbumId = ContainerBmp(Index + ClickPictureIndex).FileInfo.AlbumId
@@ -2346,7 +2524,7 @@ Public Class PictureView
         Dim FileList As List(Of csCore.csFileInfo)
         FileList = New List(Of csCore.csFileInfo)
         CFI = New csCore.csFileInfo
-        CFI.InfoType = csCore.csFileInfoType.Vir_SearchResult
+        CFI.InfoType = csCore.csFileInfoType.Tag
         CFI.AlbumId = ContainerBmp(Index + ClickPictureIndex).FileInfo.AlbumId
         CFI.FileName = ContainerBmp(Index + ClickPictureIndex).FileInfo.FileName
         FileList.Add(CFI)

@@ -204,7 +204,9 @@ Public Class PreviewView
     Private Sub Form_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
         ' Focus goes to the table panel, whose MouseWheel handler scrolls the list under the
         ' cursor.
-        Me.ActiveControl = CsTableLayoutPanel1
+        ' Mono fires Enter again while ActiveControl is being set; setting it only when it
+        ' differs ends that loop (setting the same control does nothing on .NET).
+        If Me.ActiveControl IsNot CsTableLayoutPanel1 Then Me.ActiveControl = CsTableLayoutPanel1
     End Sub
 
     Private Sub Form_Resize(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -242,11 +244,11 @@ Public Class PreviewView
             Dim vc As New clsViewBoardControl
             Dim PI As PaintInfo
             vc.ViewScrollDirection = pvViewScrollDirection.VERTICAL
-            vc.ViewBoardPaintCourseOption = pvViewCource.ROW_FIRST
+            vc.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
             vc.CurrentBmp = Bms
             vc.pnlViewBoard = pnlROOT
             vc.vsbFLP = vsbFLP_ROOT
-            vc.ViewBoardPaintCourseOption = pvViewCource.ROW_FIRST
+            vc.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
             vc.ViewScrollDirection = pvViewScrollDirection.VERTICAL
             vc.PCLSize = ThumbnailPCLSize
             vc.PCLPadding = 5
@@ -319,7 +321,7 @@ Public Class PreviewView
         vc.CurrentBmp = Bms
         vc.pnlViewBoard = pnlTHUMBNAIL
         vc.vsbFLP = vsbFLP_THUMBNAIL
-        vc.ViewBoardPaintCourseOption = pvViewCource.ROW_FIRST
+        vc.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
         vc.ViewScrollDirection = pvViewScrollDirection.VERTICAL
         vc.PCLSize = ThumbnailPCLSize
         vc.PCLPadding = 5
@@ -383,8 +385,8 @@ Public Class PreviewView
                 Bms(j).Checked = False
             Next
             Me.pnlTHUMBNAIL.Refresh()
-            ' The full path is built from FolderPath and FileName with a backslash between them.
-            Image1 = Bms(kk).FileInfo.FolderPath & "\" & Bms(kk).FileInfo.FileName
+            ' The full path is built from FolderPath and FileName with a slash between them.
+            Image1 = Bms(kk).FileInfo.FolderPath & "/" & Bms(kk).FileInfo.FileName
             Me.pnlVIEW.Refresh()
         End If
     End Sub
@@ -472,12 +474,12 @@ Public Class PreviewView
         RootVC.CurrentBmp = Bms
         RootVC.pnlViewBoard = pnlROOT
         RootVC.vsbFLP = vsbFLP_ROOT
-        RootVC.ViewBoardPaintCourseOption = pvViewCource.ROW_FIRST
+        RootVC.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
         RootVC.ViewScrollDirection = pvViewScrollDirection.VERTICAL
         RootVC.PCLSize = ThumbnailPCLSize
         RootVC.PCLPadding = 5
         RootVC.PCLMargin = 0
-        RootVC.isThumbBitmapMemory = xbThumbnailBitmapMemory.TRANSPARENT
+        RootVC.isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
         RootVC.ImageSourceOption = xbImageSource.THUMBNAIL
         RootVC.ASync = False
         ' The rectangle table is passed in and read back, so clicks hit-test against what was just
@@ -509,7 +511,7 @@ Public Class PreviewView
         ThumbnialVC.CurrentBmp = Bms
         ThumbnialVC.pnlViewBoard = pnlTHUMBNAIL
         ThumbnialVC.vsbFLP = vsbFLP_THUMBNAIL
-        ThumbnialVC.ViewBoardPaintCourseOption = pvViewCource.ROW_FIRST
+        ThumbnialVC.ViewBoardPaintCourseOption = pvViewCource.LeftToRight
         ThumbnialVC.ViewScrollDirection = pvViewScrollDirection.VERTICAL
         ThumbnialVC.ViewBoardPaddingLeft = 0
         ThumbnialVC.ViewBoardPaddingTop = 5
@@ -525,7 +527,7 @@ Public Class PreviewView
         ThumbnialVC.PCLBorderColorOption = 2
         ThumbnialVC.PCLSelectBackColor = GetColor("FFC0CB")
 
-        ThumbnialVC.isThumbBitmapMemory = xbThumbnailBitmapMemory.TRANSPARENT
+        ThumbnialVC.isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
         ThumbnialVC.ImageSourceOption = xbImageSource.THUMBNAIL
         ThumbnialVC.ASync = False
         ' The rectangle table is passed in and read back, so clicks on file thumbnails match this

@@ -211,7 +211,9 @@ Public Class SetTagView
     ''' <param name="sender">イベント発生元のコントロール</param>
     ''' <param name="e">イベント</param>
     Private Sub Form_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
-        Me.ActiveControl = CsTableLayoutPanel1
+        ' Mono fires Enter again while ActiveControl is being set; setting it only when it
+        ' differs ends that loop (setting the same control does nothing on .NET).
+        If Me.ActiveControl IsNot CsTableLayoutPanel1 Then Me.ActiveControl = CsTableLayoutPanel1
     End Sub
     Private Sub Form_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.Visible = False Then Exit Sub
@@ -416,7 +418,7 @@ Public Class SetTagView
             pnlTHUMBNAIL.Refresh()
             ' The preview is loaded from the folder path and file name of the clicked photo, then
             ' repainted.
-            Image1 = _BitmapInfo(Index).FileInfo.FolderPath & "\" & _BitmapInfo(Index).FileInfo.FileName
+            Image1 = _BitmapInfo(Index).FileInfo.FolderPath & "/" & _BitmapInfo(Index).FileInfo.FileName
             pnlVIEW.Refresh()
         End If
     End Sub
@@ -529,8 +531,8 @@ Public Class SetTagView
                 .PCLSize = ThumbnailPCLSize
                 .PCLPadding = 5
                 .PCLMargin = 0
-                .isThumbBitmapMemory = xbThumbnailBitmapMemory.SetThumbnailBitmapMemory
-                .ImageSourceOption = xbImageSource.DCFThumbImage
+                .isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
+                .ImageSourceOption = xbImageSource.thumbnail
                 .ASync = False
 
                 ' The hit table is passed in and read back after Paint, so the click handlers
@@ -582,8 +584,8 @@ Public Class SetTagView
 
                 .PCLSelectBackColor = GetColor("FFC0CB")
 
-                .isThumbBitmapMemory = xbThumbnailBitmapMemory.SetThumbnailBitmapMemory
-                .ImageSourceOption = xbImageSource.DCFThumbImage
+                .isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
+                .ImageSourceOption = xbImageSource.thumbnail
                 .ASync = False
 
                 ' Same round trip as the group list: hasBmpRect_Thumb is what

@@ -432,7 +432,7 @@ Public Class EditBitmap
                 B(CByte(cColor.B)) = B(CByte(cColor.B)) + 1
 
                 '合計
-                Histogram_WTotal += CByte(CByte(cColor.R) + cColor.G) + cColor.B
+                Histogram_WTotal += CInt(cColor.R) + cColor.G + cColor.B
                 Histogram_RTotal += cColor.R
                 Histogram_GTotal += cColor.G
                 Histogram_BTotal += cColor.B

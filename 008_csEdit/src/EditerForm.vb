@@ -483,6 +483,48 @@ Public Class EditerForm
         ClickableButton = Windows.Forms.MouseButtons.None
     End Sub
 
+    ''' <summary>
+    ''' A press on the picture. In watch mode (ウォッチ) it holds the point the view is dragged by; in
+    ''' edit mode (エディット) it starts a new selection, a rectangle (四角) or a line drawn with the
+    ''' mouse (マウス).
+    ''' </summary>
+    Private Sub pnlPICTURE_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ClickableButton = e.Button
+        ClickablePoint = e.Location
+        If rdoMOUSEMODE_2.Checked Then
+            SelectedRect = Rectangle.Empty
+            InitPointArray()
+            PointCount = 0
+            If rdoSELECTMODE_2.Checked Then
+                PointArray(0) = e.Location
+                PointCount = 1
+            End If
+            pnlPICTURE.Refresh()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' While a button is held: watch mode scrolls the container so the grabbed point stays under
+    ''' the mouse; edit mode stretches the rectangle from the pressed point or adds the point to
+    ''' the mouse line.
+    ''' </summary>
+    Private Sub pnlPICTURE_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If ClickableButton = Windows.Forms.MouseButtons.None Then Exit Sub
+        If rdoMOUSEMODE_1.Checked Then
+            pnlPICTURECONTAINER.AutoScrollPosition = New Point(-pnlPICTURECONTAINER.AutoScrollPosition.X - (e.X - ClickablePoint.X),
+                                                               -pnlPICTURECONTAINER.AutoScrollPosition.Y - (e.Y - ClickablePoint.Y))
+        Else
+            If rdoSELECTMODE_1.Checked Then
+                SelectedRect = Rectangle.FromLTRB(Math.Min(ClickablePoint.X, e.X), Math.Min(ClickablePoint.Y, e.Y),
+                                                  Math.Max(ClickablePoint.X, e.X), Math.Max(ClickablePoint.Y, e.Y))
+            ElseIf PointCount <= UBound(PointArray) Then
+                PointArray(PointCount) = e.Location
+                PointCount += 1
+            End If
+            pnlPICTURE.Refresh()
+        End If
+    End Sub
+
     Private Sub pnlPICTURE_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlPICTURE.Paint
         Dim PB As Bitmap
         Select Case DispMode
@@ -757,7 +799,7 @@ Public Class EditerForm
     End Sub
 
     Private Sub cmdSAVEFILE_OTHERFILE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSAVEFILE_OTHERFILE.Click
-        PaintingBitmap.Save("c:\aaa.bmp")
+        PaintingBitmap.Save(c_FilePath)
     End Sub
 
     Private Sub rdoCOLOR_BALANCE_CONVERT_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rdoCOLOR_BALANCE_CONVERT.MouseClick

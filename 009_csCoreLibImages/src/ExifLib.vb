@@ -158,10 +158,8 @@ Public Class ExifLib
       End If
 
       '/// ビットマップ取得
-      fs = New FileStream(FilePath, FileMode.Open, FileAccess.Read)
-      bmp = Bitmap.FromStream(fs, True)
-      fs.Close()
-      fs = Nothing
+      ' Read from the file itself: libgdiplus (Mono) takes no Exif property items from a stream.
+      bmp = Bitmap.FromFile(FilePath, True)
       '/// Exif取得
       Return LoadExif(bmp)
     Catch ex As Exception
@@ -916,9 +914,9 @@ Public Class ExifLib
             '/// Endian取得
             If buf(ptr) = Asc("M") And buf(ptr + 1) = Asc("M") Then
               ' Only "MM" selects Motorola; any other pair, "II" included, is taken as Intel.
-              c_ByteOrder = enExifByteOrder.Motorola
+              c_ByteOrder = enExifByteOrder.BigEndian
             Else
-              c_ByteOrder = enExifByteOrder.Intel
+              c_ByteOrder = enExifByteOrder.LittleEndian
             End If
 
           End If

@@ -117,9 +117,9 @@ Public Class ArcBaseClass
     Private Sub SetFileName(ByVal Path As String)
         FileName = Path
 
-        If InStr(FileName, "\") > 0 Then
+        If InStr(FileName, IO.Path.DirectorySeparatorChar) > 0 Then
             FileName = Microsoft.VisualBasic.Mid(FileName, _
-                    InStrRev(FileName, "\") + 1)
+                    InStrRev(FileName, IO.Path.DirectorySeparatorChar) + 1)
         End If
 
         If InStr(FileName, ".") > 0 Then
@@ -128,14 +128,14 @@ Public Class ArcBaseClass
         End If
     End Sub
 
-    ''' <summary>パスを""で囲み、展開先ディレクトリの末尾に\を付ける</summary>
+    ''' <summary>パスを""で囲み、展開先ディレクトリの末尾に/を付ける</summary>
     ''' <param name="Path">書庫のパス</param>
     ''' <param name="ExtractPath">展開して保存するディレクトリ</param>
     Public Sub ModifyPath(ByRef Path As String, ByRef ExtractPath As String)
         Path = """" & Path & """"
 
-        If ExtractPath.EndsWith("\") = False Then
-            ExtractPath = ExtractPath & "\"
+        If ExtractPath.EndsWith("/") = False Then
+            ExtractPath = ExtractPath & "/"
         End If
 
         ExtractPath = """" & ExtractPath & """"

@@ -174,7 +174,7 @@ Public Class LHALib
         If isPassword = True Then
             Do
                 If ShowPasswordForm() = True Then
-                    If SaveImages(Path, "system\temporary", 0) = True Then
+                    If SaveImages(Path, "system/temporary", 0) = True Then
                         If System.IO.File.Exists(SavedImagePath) = True Then
                             System.IO.File.Delete(SavedImagePath)
                             Exit Do

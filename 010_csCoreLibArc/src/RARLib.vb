@@ -147,7 +147,7 @@ Public Class RARLib
                 Do
                     ' Entries rejected by CheckFile are skipped, but the scan still moves on to
                     ' the next entry.
-                    If csCoreModules.File.CheckFile(SubInfo.szFilename, False) Then
+                    If csCoreModulesFile.CheckFile(SubInfo.szFilename, False) Then
                         repImage = New arFileInfo
                         repImage.ArcFileName = SubInfo.szFilename
                         repImage.FileName = repImage.ArcFileName
@@ -180,7 +180,7 @@ Public Class RARLib
                 ' index 0 exists.
                 Do
                     If Me.ShowPasswordForm() Then
-                        If Me.SaveImages(Path, "system\temporary", 0) Then
+                        If Me.SaveImages(Path, "system/temporary", 0) Then
                             If System.IO.File.Exists(Me.SavedImagePath) Then
                                 ' The trial copy only proves the password and is removed at once.
                                 System.IO.File.Delete(Me.SavedImagePath)
@@ -257,8 +257,8 @@ Public Class RARLib
         End If
         ' The trailing separator stops a sibling folder from passing the prefix test: "C:\out"
         ' would otherwise accept "C:\outside\x".
-        If Not baseDir.EndsWith("\") Then
-            baseDir &= "\"
+        If Not baseDir.EndsWith(IO.Path.DirectorySeparatorChar) Then
+            baseDir &= IO.Path.DirectorySeparatorChar
         End If
 
         Dim SubInfo As tagINDIVIDUALINFO

@@ -123,8 +123,8 @@ Public Class UnCompressLib
                 archiveFile = """" & archiveFile & """"
             End If
             ' The separator is added before quoting so it stays inside the quotes.
-            If extractDir.EndsWith("\") = False Then
-                extractDir &= "\"
+            If extractDir.EndsWith("/") = False Then
+                extractDir &= "/"
             End If
             If extractDir.IndexOf(" "c) > 0 Then
                 extractDir = """" & extractDir & """"

@@ -189,7 +189,7 @@ Public Class ZIPLib
             ' パスワードファイルが存在する場合、
             While True
                 If ShowPasswordForm() Then    ' パスワードが設定されていなければ入力フォームを開く
-                    If SaveImages(Path, "system\temporary", 0) Then
+                    If SaveImages(Path, "system/temporary", 0) Then
                         If (IO.File.Exists(SavedImagePath)) Then
                             IO.File.Delete(SavedImagePath)
                             Exit While

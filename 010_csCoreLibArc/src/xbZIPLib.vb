@@ -161,7 +161,7 @@ Public Class xbZIPLib
                     If buf(j) = &H50 AndAlso buf(j + 1) = &H4B AndAlso buf(j + 2) = &H1 AndAlso buf(j + 3) = &H2 Then
                         'ヘッダーの終端
 
-                        zfi.Header(k - 1).Length = (j - zfi.Header(k - 1).Start) - 1
+                        zfi.Header(k - 1).Length = j - zfi.Header(k - 1).Start
                         Exit For
                     End If
                     ' A local file header signature (PK 03 04) counts only when the version-needed
@@ -170,10 +170,10 @@ Public Class xbZIPLib
                     If buf(j) = &H50 AndAlso buf(j + 1) = &H4B AndAlso buf(j + 2) = &H3 AndAlso buf(j + 3) = &H4 Then
                         If buf(j + 4) = &HA OrElse buf(j + 4) = &H14 OrElse buf(j + 4) = &H2D Then
                             If k <> 0 Then
-                                ' An entry's length runs from its header start to one byte before
-                                ' the next header. Example: headers at 100 and 400 give Length
-                                ' 299.
-                                zfi.Header(k - 1).Length = (j - zfi.Header(k - 1).Start) - 1
+                                ' An entry's length runs from its header start up to and including
+                                ' the byte before the next header. Example: headers at 100 and 400
+                                ' give Length 300.
+                                zfi.Header(k - 1).Length = j - zfi.Header(k - 1).Start
                             End If
                             zfi.Header(k).Start = j
                             Exit Do
@@ -295,8 +295,8 @@ Public Class xbZIPLib
                         ImageDim(c_ImageCount).Compression = .Compression
                         If .Compression = "None" Then
                             ' Stored data begins after the name and extra field. Example: header
-                            ' at 100 with Length 299, name at 130 of length 10 with padding 0,
-                            ' gives Start 140 and Length 259.
+                            ' at 100 with Length 300, name at 130 of length 10 with padding 0,
+                            ' gives Start 140 and Length 260.
                             ImageDim(c_ImageCount).Start = .FileNameStart + .FileNameLength + .NamePadding
                             ImageDim(c_ImageCount).Length = (.Start + .Length) - ImageDim(c_ImageCount).Start
                         Else
@@ -366,7 +366,7 @@ Public Class xbZIPLib
             fileName = ImageDim(Index).FileName
             ' Entry names come from the archive and may contain "..". A path that resolves outside
             ' the save folder is refused before any file is created.
-            If Not IsInsideFolder(SaveFolderPath, SaveFolderPath & "\" & fileName) Then
+            If Not IsInsideFolder(SaveFolderPath, SaveFolderPath & "/" & fileName) Then
                 Throw New System.IO.IOException("保存先フォルダの外には保存できません")
             End If
             Dim compstream As System.IO.Compression.DeflateStream
@@ -383,7 +383,7 @@ Public Class xbZIPLib
             Try
 
 
-                SaveFile = New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                SaveFile = New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
                 ' Read buffer of 1,048,577 bytes.
                 ReDim sBuf(0 To 1048576)
 
@@ -404,7 +404,7 @@ Public Class xbZIPLib
 
                 ' Opening the saved file as a bitmap confirms the data decoded. A failure leads to
                 ' the shifted retries.
-                Using stream2 As New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Using stream2 As New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     Dim imgtest As System.Drawing.Bitmap = System.Drawing.Bitmap.FromStream(stream2)
                     imgtest.Dispose()
                 End Using
@@ -419,7 +419,7 @@ Public Class xbZIPLib
                 If si <> -1 Then
 
 
-                    SaveFile = New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                    SaveFile = New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
                     Try
 
                         stream = New System.IO.MemoryStream(buf, ImageDim(Index).Start + si, ImageDim(Index).Length)
@@ -451,7 +451,7 @@ Public Class xbZIPLib
                     End Try
                     SaveFile.Close()
 
-                    Using stream2 As New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    Using stream2 As New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                         Dim imgtest As System.Drawing.Bitmap
                         Try
                             imgtest = System.Drawing.Bitmap.FromStream(stream2)
@@ -479,7 +479,7 @@ Public Class xbZIPLib
                             ReDim sBuf(0 To 1048576)
                             i = 0
                             l = 0
-                            SaveFile = New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                            SaveFile = New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
                             Do '正常終了するまで繰り返し 
                                 'バイナリモードでデータ読み込み
@@ -505,7 +505,7 @@ Public Class xbZIPLib
                             If l <= ImageDim(Index).Length - si Then
                                 Throw New Exception("ZIP展開再試行エラー")
                             End If
-                            Using stream2 As New System.IO.FileStream(SaveFolderPath & "\" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                            Using stream2 As New System.IO.FileStream(SaveFolderPath & "/" & fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                 Dim imgtest As System.Drawing.Bitmap
                                 Try
                                     imgtest = System.Drawing.Bitmap.FromStream(stream2)
@@ -542,7 +542,7 @@ Public Class xbZIPLib
                 compstream.Close()
             End If
             stream.Close()
-            c_SavedImagePath = SaveFolderPath & "\" & fileName
+            c_SavedImagePath = SaveFolderPath & "/" & fileName
             Return True
         Catch ex As Exception
             Return False
@@ -550,9 +550,9 @@ Public Class xbZIPLib
 
     End Function
     Private Shared Function IsInsideFolder(ByVal folderPath As String, ByVal filePath As String) As Boolean
-        ' The trailing "\" stops "C:\pics" from accepting "C:\pics2\a.jpg". The length check
+        ' The trailing "/" stops "C:\pics" from accepting "C:\pics2\a.jpg". The length check
         ' rejects the folder path itself.
-        Dim basePath As String = System.IO.Path.GetFullPath(folderPath & "\")
+        Dim basePath As String = System.IO.Path.GetFullPath(folderPath & "/")
         Dim fullPath As String = System.IO.Path.GetFullPath(filePath)
         Return fullPath.Length > basePath.Length AndAlso fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function

@@ -1,0 +1,77 @@
+Imports csEdit
+
+Public Class EditTests
+    Private Shared Function OpenGreyPicture(path As String) As EditerForm
+        Using bmp As New Bitmap(40, 30)
+            Using gr = Graphics.FromImage(bmp)
+                gr.Clear(Color.FromArgb(100, 100, 100))
+            End Using
+            bmp.Save(path, Imaging.ImageFormat.Png)
+        End Using
+        Dim f As New EditerForm
+        f.FilePath = path
+        f.Show()
+        Return f
+    End Function
+
+    ' The colour balance button's handler opens ColorBalanceConvertForm with ShowDialog; this
+    ' timer plays the user in that dialog (moves the sliders and presses 実施), so no test calls
+    ' ShowDialog itself.
+    Private Shared Sub AnswerColorBalance(r As Integer, g As Integer, b As Integer)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each frm In Application.OpenForms.OfType(Of ColorBalanceConvertForm).ToList
+                                   t.Stop()
+                                   frm.trkCOLOR_BALANCE_R.Value = r
+                                   frm.trkCOLOR_BALANCE_G.Value = g
+                                   frm.trkCOLOR_BALANCE_B.Value = b
+                                   frm.cmdEXEC.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' A grey picture opened in EditerForm (its histogram counts every pixel), corrected by +50 red
+    ' and -50 blue through the colour balance dialog, and saved: the picture's own file then holds
+    ' the corrected pixels.
+    <Fact>
+    Public Sub ColorBalanceChangesThePixelsAndSaveWritesThePictureFile()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".png")
+        Using f = OpenGreyPicture(path)
+            AnswerColorBalance(50, 0, -50)
+            GetType(EditerForm).GetMethod("rdoCOLOR_BALANCE_CONVERT_MouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(f, {f.rdoCOLOR_BALANCE_CONVERT, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            f.cmdSAVEFILE_OTHERFILE.PerformClick()
+        End Using
+        Using saved As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
+            Assert.Equal(Color.FromArgb(150, 100, 50).ToArgb, saved.GetPixel(20, 15).ToArgb)
+        End Using
+    End Sub
+
+    ' In edit mode with the rectangle selection, pressing on the picture and dragging draws the
+    ' dashed selection from the pressed point to the mouse; in watch mode a drag selects nothing.
+    <Fact>
+    Public Sub DraggingOnThePictureInEditModeDrawsTheSelection()
+        Using f = OpenGreyPicture(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".png"))
+            Dim mouse = Sub(name As String, x As Integer, y As Integer)
+                            GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                                .Invoke(f.pnlPICTURE, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                        End Sub
+            Dim edgeIsDrawn = Function()
+                                  Using shot As New Bitmap(f.pnlPICTURE.Width, f.pnlPICTURE.Height)
+                                      f.pnlPICTURE.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+                                      Return Enumerable.Range(12, 20).Any(Function(x) shot.GetPixel(x, 10).R < 50)
+                                  End Using
+                              End Function
+            mouse("OnMouseDown", 10, 10)
+            mouse("OnMouseMove", 40, 30)
+            mouse("OnMouseUp", 40, 30)
+            Assert.False(edgeIsDrawn())
+
+            f.rdoMOUSEMODE_2.Checked = True
+            mouse("OnMouseDown", 10, 10)
+            mouse("OnMouseMove", 40, 30)
+            Assert.True(edgeIsDrawn())
+        End Using
+    End Sub
+End Class
