@@ -61,7 +61,8 @@ Public Module PlatformWinModules
             Return folderIcon.ToBitmap()
         End If
 
-        Return Nothing
+        ' No icon: a blank one, since the callers add the result to an ImageList, which refuses Nothing.
+        Return New System.Drawing.Bitmap(16, 16)
 
     End Function
 End Module

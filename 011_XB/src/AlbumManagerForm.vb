@@ -227,9 +227,9 @@ Public Class AlbumManagerForm
                                  Replace(Mid(LibraryInfo.DirectoryName, 12, 5), ".", ":"))
 
                 Select Case LibraryInfo.Type
-                    Case AlbumTypeInfo.Normal
+                    Case AlbumTypeInfo.Album
                         lsv.SubItems.Add("アルバム")
-                    Case AlbumTypeInfo.Link
+                    Case AlbumTypeInfo.LinkAlbum
                         lsv.SubItems.Add("リンクアルバム")
                 End Select
 
@@ -657,7 +657,7 @@ Public Class AlbumManagerForm
             Dim lvi As ListViewItem = lsvAlbum.Items(CInt(txtSEL_ALBUMIDX.Text))
             Dim AlbumInfo As AlbumInfo = AlbumList(lvi.Tag)
             'サムネイル画像の存在パスを取得
-            Dim ImamgeFilePath As String = LibraryPath & "\" & AlbumInfo.DirectoryName & "\" & AlbumInfo.KeyPicture
+            Dim ImamgeFilePath As String = LibraryPath & "/" & AlbumInfo.DirectoryName & "/" & AlbumInfo.KeyPicture
             ' The thumbnail path is the library path with every "library" replaced by "thumb".
             ' This replace is case-sensitive and applies to the whole path, including LibraryPath.
             ' For example, "C:\x\library\d\a.jpg" becomes "C:\x\thumb\d\a.jpg".

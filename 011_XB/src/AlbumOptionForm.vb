@@ -151,7 +151,7 @@ Public Class AlbumOptionForm
             For Each al_info As AlbumInfo In AlbumList
                 If al_info.DirectoryName = AlbumID Then
                     'キーピクチャのサムネイル
-                    Dim fname As String = LibraryPath & "\" & al_info.DirectoryName & "\" & al_info.KeyPicture
+                    Dim fname As String = LibraryPath & "/" & al_info.DirectoryName & "/" & al_info.KeyPicture
                     ' Replaces every case-sensitive "library" in the whole path, including in the
                     ' album directory or file name.
                     fname = Replace(fname, "library", "thumb")

@@ -10,9 +10,10 @@ Public Class AppInfoForm
     Private Sub InitForm()
         Dim CP As Process = Process.GetCurrentProcess
          CP.Refresh()
-        ' Version details come from the running executable's file resource, so the designer's
+        ' Version details come from the program file's version resource (under Mono the process's
+        ' main module is the runtime, not the program), so the designer's
         ' placeholder text in these labels is always overwritten.
-        Dim FVI As FileVersionInfo = CP.MainModule.FileVersionInfo
+        Dim FVI As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
 
         'アプリケーション名
         Me.lblAPP_NAME.Text = FVI.ProductName

@@ -43,8 +43,8 @@ Public Class ExportForm
             Dim CHK_FILE As Boolean
 
             EXPORT_FOLDER = txtEXPORT_FOLDER.Text
-            ' Paths below are built by concatenation, so the folder must end with a backslash.
-            If Right(EXPORT_FOLDER, 1) <> "\" Then EXPORT_FOLDER = EXPORT_FOLDER & "\"
+            ' Paths below are built by concatenation, so the folder must end with a path separator.
+            If Strings.Right(EXPORT_FOLDER, 1) <> IO.Path.DirectorySeparatorChar Then EXPORT_FOLDER = EXPORT_FOLDER & "/"
 
             '画像ファイルのエクスポート？
             '-------------------------------------------
@@ -87,7 +87,7 @@ Public Class ExportForm
 
                                 ' The source keeps its original name; only the target name gets
                                 ' the counter.
-                                System.IO.File.Copy(workPath & "\" & NEW_FILE_NAME, EXPORT_FOLDER & Work_New_File_Name)
+                                System.IO.File.Copy(workPath & "/" & NEW_FILE_NAME, EXPORT_FOLDER & Work_New_File_Name)
 
                             End With
                         End If

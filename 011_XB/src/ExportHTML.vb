@@ -45,25 +45,25 @@ Public Class ExportHTML
 
             Dim ExportPath As String = ExportFolderPath
 
-            ' Later paths are built by plain concatenation, so the folder must end in a backslash.
-            If Right(ExportPath, 1) <> "\" Then
-                ExportPath = ExportPath & "\"
+            ' Later paths are built by plain concatenation, so the folder must end in a path separator.
+            If Right(ExportPath, 1) <> IO.Path.DirectorySeparatorChar Then
+                ExportPath = ExportPath & "/"
             End If
 
             ' catalog.html sits in the export folder and links to catalog/thumbnail/ and
             ' catalog/image/ by relative path.
-            Dim catExPath As String = ExportPath & "catalog\"
+            Dim catExPath As String = ExportPath & "catalog/"
 
             If Not IO.Directory.Exists(catExPath) Then
                 IO.Directory.CreateDirectory(catExPath)
             End If
 
-            Dim thumPath As String = catExPath & "thumbnail\"
+            Dim thumPath As String = catExPath & "thumbnail/"
 
             If Not IO.Directory.Exists(thumPath) Then
                 IO.Directory.CreateDirectory(thumPath)
             End If
-            Dim imgPath As String = catExPath & "image\"
+            Dim imgPath As String = catExPath & "image/"
 
             If Not IO.Directory.Exists(imgPath) Then
                 IO.Directory.CreateDirectory(imgPath)
@@ -164,7 +164,7 @@ Public Class ExportHTML
                         n += 1
                     Loop
 
-                    Dim f As New IO.FileStream(fPath & "\" & fName, IO.FileMode.Open, IO.FileAccess.Read)
+                    Dim f As New IO.FileStream(fPath & "/" & fName, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim img As Bitmap = Bitmap.FromStream(f, True)
                     f.Close()
 
@@ -182,7 +182,7 @@ Public Class ExportHTML
                     img.Dispose()
 
                     ' The loop above ensured this name is free, so no overwrite is needed.
-                    IO.File.Copy(fPath & "\" & fName, imgPath & fName2)
+                    IO.File.Copy(fPath & "/" & fName, imgPath & fName2)
 
                     htmlW.WriteLine("<td>")
                     htmlW.WriteLine("<div align=""center"">")

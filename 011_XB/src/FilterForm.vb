@@ -9,7 +9,7 @@ Imports csCore
 ''' </summary>
 Public Class FilterForm
     ''' <summary>
-    ''' Folder of the filter file. The file path is this value, a "\" and FilterFileName.
+    ''' Folder of the filter file. The file path is this value, a "/" and FilterFileName.
     ''' </summary>
     Private c_FilterPath As String '現在のフィルタリストファイルのパス
     Private c_FilterID As String '現在のフィルタリストID
@@ -799,7 +799,7 @@ Public Class FilterForm
             lsvJOKEN1.Items.Clear()
 
             ' Built the same way as in WriteFilterCatalog, so both functions use the same file.
-            path = FilterPath & "\" & FilterFileName
+            path = FilterPath & "/" & FilterFileName
             'ファイルが存在しない場合
             If System.IO.File.Exists(path) = False Then
                 ' Returns before CatalogEdit is touched.
@@ -981,7 +981,7 @@ Public Class FilterForm
         Dim item As ListViewItem
         Try
             '対象のカタログファイルを操作
-            Dim path As String = FilterPath + "\" + FilterFileName
+            Dim path As String = FilterPath + "/" + FilterFileName
             Dim ce As New CatalogEdit(path)
             ce.Create()
             'XMLにてリストを判別する

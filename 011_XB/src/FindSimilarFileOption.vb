@@ -471,7 +471,7 @@ Public Class FindSimilarFileOption
 		' selectable blank item.
 		Target.Items.Add("")
 
-		Dim TagInfoXifFilePath As String = c_CurrentProjectDataFolder & "\tag.xif"
+		Dim TagInfoXifFilePath As String = c_CurrentProjectDataFolder & "/tag.xif"
 
 		If Not IO.File.Exists(TagInfoXifFilePath) Then
 			Return False
@@ -498,7 +498,7 @@ Public Class FindSimilarFileOption
 	'アルバム情報の読み込み
 	'-----------------------------------------------------------------------
 	Private Function LoadAlbumInfo(ByVal cb2 As ComboBox) As Boolean
-		Dim strAlbumInfoXifFilePath As String = c_CurrentProjectDataFolder & "\album.xif"
+		Dim strAlbumInfoXifFilePath As String = c_CurrentProjectDataFolder & "/album.xif"
 		Dim xmlAlbumInfo As New XmlDocument
 		xmlAlbumInfo.XmlResolver = Nothing
 		' album.xif must exist here, since this method skips the existence check that LoadTagInfo

@@ -117,7 +117,7 @@ Public Class LibraryInfo
         Dim AlbumCount As Integer
         Dim c_Path As String
 
-        c_Path = DataFolder & "\album.xif"
+        c_Path = DataFolder & "/album.xif"
         ' -1 marks a missing album.xif, which the check in cmdGETINFO_Click treats as invalid.
         If System.IO.File.Exists(c_Path) = False Then Return -1
 
@@ -167,7 +167,7 @@ Public Class LibraryInfo
         Dim FileCount As Integer
         Dim c_Path As String
 
-        c_Path = FolderPath & "\catalog.xif"
+        c_Path = FolderPath & "/catalog.xif"
         If System.IO.File.Exists(c_Path) = False Then Return -1
 
         Dim xDocument As New System.Xml.XmlDocument

@@ -39,7 +39,7 @@ Public Class LibraryReBuild
 
 #Region "プロパティ"
     ''' <summary>
-    ''' All six paths must be set before a run. Folders are joined with "\", so they are given
+    ''' All six paths must be set before a run. Folders are joined with "/", so they are given
     ''' without a trailing separator: "lib" and "A1" give "lib\A1".
     ''' </summary>
     Public WriteOnly Property ProjectConfigPath() As String
@@ -240,7 +240,7 @@ Public Class LibraryReBuild
             BackUpFolder = System.IO.Path.GetDirectoryName(Me.c_ProjectConfigPath)
             ' The backup goes next to the config file, in backup\ under a folder named by the time
             ' to the second, pattern yyyy.MM.dd.HH.mm.ss.
-            BackUpFolder = BackUpFolder & "\backup\" & BackupName
+            BackUpFolder = BackUpFolder & "/backup/" & BackupName
 
             Me.prgSTEP.Value = 0
             ' Twelve steps in all. Skipped steps still advance the bar, except step 4, which
@@ -264,33 +264,33 @@ Public Class LibraryReBuild
 
                     strTemp = BackUpFolder
                     If System.IO.Directory.Exists(strTemp) = False Then System.IO.Directory.CreateDirectory(strTemp)
-                    strTemp = BackUpFolder & "\data"
+                    strTemp = BackUpFolder & "/data"
                     If System.IO.Directory.Exists(strTemp) = False Then System.IO.Directory.CreateDirectory(strTemp)
-                    strTemp = BackUpFolder & "\library"
+                    strTemp = BackUpFolder & "/library"
                     If System.IO.Directory.Exists(strTemp) = False Then System.IO.Directory.CreateDirectory(strTemp)
 
                     '全アルバムフォルダを生成
                     For Each strTemp In System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder)
                         Application.DoEvents()
-                        If System.IO.Directory.Exists(BackUpFolder & "\library\" & System.IO.Path.GetFileName(strTemp)) = False Then
-                            System.IO.Directory.CreateDirectory(BackUpFolder & "\library\" & System.IO.Path.GetFileName(strTemp))
+                        If System.IO.Directory.Exists(BackUpFolder & "/library/" & System.IO.Path.GetFileName(strTemp)) = False Then
+                            System.IO.Directory.CreateDirectory(BackUpFolder & "/library/" & System.IO.Path.GetFileName(strTemp))
                         End If
                     Next
 
                     '全dataファイルをコピー
                     For Each strTemp In System.IO.Directory.GetFiles(Me.c_ProjectDataFolder)
                         Application.DoEvents()
-                        System.IO.File.Copy(strTemp, BackUpFolder & "\data\" & System.IO.Path.GetFileName(strTemp))
+                        System.IO.File.Copy(strTemp, BackUpFolder & "/data/" & System.IO.Path.GetFileName(strTemp))
                     Next
 
                     '全カタログをコピー
                     For Each strTemp In System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder)
-                        If System.IO.File.Exists(strTemp & "\catalog.xif") Then
+                        If System.IO.File.Exists(strTemp & "/catalog.xif") Then
                             Application.DoEvents()
                             ' GetFileName of GetDirectoryName gives the album folder name.
                             ' "library\A1\catalog.xif" is copied to
                             ' "<backup>\library\A1\catalog.xif".
-                            System.IO.File.Copy(strTemp & "\catalog.xif", BackUpFolder & "\library\" & System.IO.Path.GetFileName(System.IO.Path.GetDirectoryName(strTemp & "\catalog.xif")) & "\" & System.IO.Path.GetFileName(strTemp & "\catalog.xif"))
+                            System.IO.File.Copy(strTemp & "/catalog.xif", BackUpFolder & "/library/" & System.IO.Path.GetFileName(System.IO.Path.GetDirectoryName(strTemp & "/catalog.xif")) & "/" & System.IO.Path.GetFileName(strTemp & "/catalog.xif"))
                         End If
                     Next
 
@@ -419,7 +419,7 @@ Public Class LibraryReBuild
                         Me.lblMSG.Refresh()
 
                         '不正アルバム探索
-                        If System.IO.File.Exists(strTemp & "\catalog.xif") Then
+                        If System.IO.File.Exists(strTemp & "/catalog.xif") Then
                             ' Sets how many files a folder may hold and still count as empty. With
                             ' catalog.xif present, a folder holding only that catalog is deleted
                             ' with it. Without a catalog, only a folder with no files at all is
@@ -461,7 +461,7 @@ Public Class LibraryReBuild
                         Dim JJJ As Integer = 0
                         For Each aiTemp In lstAlbum
                             If Len(aiTemp.DirectoryName) <> 0 Then
-                                If Not (System.IO.Directory.Exists(Me.c_ProjectLibraryFolder & "\" & aiTemp.DirectoryName)) Then
+                                If Not (System.IO.Directory.Exists(Me.c_ProjectLibraryFolder & "/" & aiTemp.DirectoryName)) Then
                                     ' Removing one entry and leaving the For Each at once keeps
                                     ' the enumerator off a changed list. The Do loop then starts a
                                     ' new scan from the top.
@@ -568,9 +568,9 @@ Public Class LibraryReBuild
                                 aiTemp.KeyPicture = ""
                                 aiTemp.LibraryVisible = True
                                 aiTemp.ListVisible = True
-                                aiTemp.ImageViewOption.ViewStyle = csCore.pvViewStyle.SingleImage
-                                aiTemp.ImageViewOption.ViewScrollMode = csCore.pvViewScrollMode.SinglePageScroll
-                                aiTemp.ImageViewOption.ViewCource = csCore.pvViewCource.Right
+                                aiTemp.ImageViewOption.ViewStyle = csCore.pvViewStyle.Single
+                                aiTemp.ImageViewOption.ViewScrollMode = csCore.pvViewScrollMode.Page
+                                aiTemp.ImageViewOption.ViewCource = csCore.pvViewCource.LeftToRight
                                 aiTemp.ImageViewOption.ViewThumbnailDisp = False
                                 aiTemp.ImageViewOption.ViewThumbnailPosition = csCore.pvThumbnailPosition.Bottom
                                 aiTemp.ImageViewOption.ViewBookmarkDisp = False
@@ -647,14 +647,14 @@ Public Class LibraryReBuild
                     Me.lblMSG.Text = "インデックスファイルの削除中・・・"
                     Me.lblMSG.Refresh()
 
-                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\tag") Then
-                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "\tag")
+                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/tag") Then
+                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "/tag")
                             Application.DoEvents()
                             System.IO.File.Delete(strTemp2)
                         Next
                     End If
-                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\keyword") Then
-                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "\keyword")
+                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/keyword") Then
+                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "/keyword")
                             Application.DoEvents()
                             System.IO.File.Delete(strTemp2)
                         Next
@@ -682,7 +682,7 @@ Public Class LibraryReBuild
                 strErrInfo = New List(Of String)
 
                 'Temp
-                TempFile = Me.c_ProjectDataFolder & "\temp.xif"
+                TempFile = Me.c_ProjectDataFolder & "/temp.xif"
                 ' Creates an empty catalog as a template. The Finally below deletes it whether the
                 ' step succeeds or fails.
                 Dim p As New csCore.CatalogEdit(TempFile)
@@ -785,11 +785,11 @@ Public Class LibraryReBuild
                         aiTempAlbum = lstAlbum(intAlbumIndex)
                         aiTempAlbum.Count = 0
                         '編集用のパスを生成
-                        strAllbumFolder = Me.c_ProjectLibraryFolder & "\" & strTemp2
+                        strAllbumFolder = Me.c_ProjectLibraryFolder & "/" & strTemp2
 
                         'お掃除フォルダがカレントアルバム分生成されていない場合は生成する
-                        If System.IO.Directory.Exists(Me.c_ProjectThumbFolder & "\" & strTemp2) = False Then
-                            System.IO.Directory.CreateDirectory(Me.c_ProjectThumbFolder & "\" & strTemp2)
+                        If System.IO.Directory.Exists(Me.c_ProjectThumbFolder & "/" & strTemp2) = False Then
+                            System.IO.Directory.CreateDirectory(Me.c_ProjectThumbFolder & "/" & strTemp2)
                         End If
 
                         'ファイルロード
@@ -797,7 +797,7 @@ Public Class LibraryReBuild
                         ' Every album folder must hold catalog.xif at this point. Otherwise Load
                         ' throws and the outer Catch ends step 12 with False, leaving earlier
                         ' albums already rewritten.
-                        xmlLibraryCatalog.Load(strTemp & "\catalog.xif")
+                        xmlLibraryCatalog.Load(strTemp & "/catalog.xif")
 
                         '既にカタログに登録済みのファイルのリスト
                         Dim l_GetFileList As New List(Of String)
@@ -961,7 +961,7 @@ Public Class LibraryReBuild
                                             exifTemp = New ExifLib
 
                                             ' FileInfo
-                                            Dim fInfo As New System.IO.FileInfo(strAllbumFolder & "\" & strTemp4)
+                                            Dim fInfo As New System.IO.FileInfo(strAllbumFolder & "/" & strTemp4)
 
                                             'ファイル情報の読込み
                                             fiTemp.FileSize = CType(fInfo.Length, Integer)
@@ -981,7 +981,7 @@ Public Class LibraryReBuild
                                         ' extension included, but is always JPEG-encoded.
                                         If Me.isAllRebuild OrElse
                                            Me.isThumbnailRebuid OrElse
-                                           Not System.IO.File.Exists(Me.c_ProjectThumbFolder & "\" & strTemp2 & "\" & strTemp4) Then
+                                           Not System.IO.File.Exists(Me.c_ProjectThumbFolder & "/" & strTemp2 & "/" & strTemp4) Then
                                             '規定のサイズにリサイズ
                                             Dim sizResize As Size = csCore.ImageModules.GetResize(Me.ThumbnailSize, imgTemp.Size, False)
                                             Using imgThumbnail As New Bitmap(sizResize.Width, sizResize.Height)
@@ -992,7 +992,7 @@ Public Class LibraryReBuild
                                                     g.DrawImage(imgTemp, 0, 0, sizResize.Width, sizResize.Height)
 
                                                     'リサイズした物を保存
-                                                    imgThumbnail.Save(Me.c_ProjectThumbFolder & "\" & strTemp2 & "\" & strTemp4, jpgInfo, qualityParams)
+                                                    imgThumbnail.Save(Me.c_ProjectThumbFolder & "/" & strTemp2 & "/" & strTemp4, jpgInfo, qualityParams)
                                                 End Using
                                             End Using
                                         End If
@@ -1062,14 +1062,14 @@ Public Class LibraryReBuild
                                                             .KeyPicture = tiTemp.KeyPicture
                                                         End If
                                                         'ID生成
-                                                        .TagID = csCore.ProjectEdit.GetNewTagID(Me.c_ProjectIndexFolder & "\tag")
+                                                        .TagID = csCore.ProjectEdit.GetNewTagID(Me.c_ProjectIndexFolder & "/tag")
                                                         lstTagNew.Add(tiTemp2)
-                                                        If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\tag") = False Then
-                                                            System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "\tag")
+                                                        If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/tag") = False Then
+                                                            System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "/tag")
                                                         End If
 
                                                         'タグカタログ生成
-                                                        p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "\tag", tiTemp2.TagID, ".xif")
+                                                        p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "/tag", tiTemp2.TagID, ".xif")
                                                         p.Create()
                                                         intTemp = tntTemp
                                                     End With
@@ -1122,12 +1122,12 @@ Public Class LibraryReBuild
                                                     .ID = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
                                                     lstKeywordNew.Add(kiTemp2)
 
-                                                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\keyword") = False Then
-                                                        System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "\keyword")
+                                                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/keyword") = False Then
+                                                        System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "/keyword")
                                                     End If
 
                                                     'キーワードカタログ生成
-                                                    p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "\keyword", .ID, ".xif")
+                                                    p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "/keyword", .ID, ".xif")
                                                     p.Create()
                                                     intKW_Count = tntTemp
                                                 End With
@@ -1156,7 +1156,7 @@ Public Class LibraryReBuild
                         'アルバムカウントを記録
                         lstAlbum(intAlbumIndex) = aiTempAlbum
                         'Temp.xifのファイルをcatalog.xifとして書出
-                        xmlTempCatalog.Save(strTemp & "\catalog.xif")
+                        xmlTempCatalog.Save(strTemp & "/catalog.xif")
 
                         Me.prgSTATUS.PerformStep()
                         Me.prgSTATUS.Refresh()
@@ -1290,7 +1290,7 @@ Public Class LibraryReBuild
                 ' repeats until a whole pass counts every entry as present.
                 For Each aiTemp In lstAlbum.ToArray()
                     If Len(aiTemp.DirectoryName) <> 0 Then
-                        If Not (System.IO.Directory.Exists(Me.c_ProjectLibraryFolder & "\" & aiTemp.DirectoryName)) Then
+                        If Not (System.IO.Directory.Exists(Me.c_ProjectLibraryFolder & "/" & aiTemp.DirectoryName)) Then
                             lstAlbum.Remove(aiTemp)
                             Err += 1
                         Else
@@ -1356,13 +1356,13 @@ Public Class LibraryReBuild
                     xmlData = New Xml.XmlDocument
                     ' Each album folder must hold catalog.xif. Otherwise Load throws and the
                     ' method stops, with earlier albums already saved.
-                    xmlData.Load(strTemp2 & "\catalog.xif")
+                    xmlData.Load(strTemp2 & "/catalog.xif")
 
                     For Each xnodeTemp As Xml.XmlNode In xmlData("root").GetElementsByTagName("file")
                         'アプリケーションにdoeventsを発行
                         Application.DoEvents()
                         '処理中の情報をLabelに表示
-                        strTemp = strTemp2 & "\" & xnodeTemp.Attributes.GetNamedItem("Name").Value
+                        strTemp = strTemp2 & "/" & xnodeTemp.Attributes.GetNamedItem("Name").Value
                         Me.lblMSG.Text = strTemp & "を処理中"
                         Me.lblMSG.Refresh()
 
@@ -1410,9 +1410,9 @@ Public Class LibraryReBuild
                         Select Case exiflibTemp.ByteOrder
                             Case enExifByteOrder.none
                                 xAttribie.Value = "n"
-                            Case enExifByteOrder.Big
+                            Case enExifByteOrder.BigEndian
                                 xAttribie.Value = "b"
-                            Case enExifByteOrder.Little
+                            Case enExifByteOrder.LittleEndian
                                 xAttribie.Value = "l"
                         End Select
                         ' Appending an attribute whose name already exists replaces the old one,
@@ -1422,7 +1422,7 @@ Public Class LibraryReBuild
                         Me.prgSTATUS.Value += 1
                         Me.prgSTATUS.Refresh()
                     Next
-                    xmlData.Save(strTemp2 & "\catalog.xif")
+                    xmlData.Save(strTemp2 & "/catalog.xif")
                 Next
             End If
             isRebuilded = True
@@ -1463,7 +1463,7 @@ Public Class LibraryReBuild
 
         Try
             BackUpFolder = System.IO.Path.GetDirectoryName(Me.c_ProjectConfigPath)
-            BackUpFolder = BackUpFolder & "\backup\" & BackupName
+            BackUpFolder = BackUpFolder & "/backup/" & BackupName
 
             Me.prgSTEP.Value = 0
             Me.prgSTEP.Maximum = 12
@@ -1502,8 +1502,8 @@ Public Class LibraryReBuild
                     Me.lblMSG.Text = "インデックスファイルの削除中・・・"
                     Me.lblMSG.Refresh()
 
-                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\tag") Then
-                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "\tag")
+                    If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/tag") Then
+                        For Each strTemp2 In System.IO.Directory.GetFiles(Me.c_ProjectIndexFolder & "/tag")
                             Application.DoEvents()
                             System.IO.File.Delete(strTemp2)
                         Next
@@ -1531,7 +1531,7 @@ Public Class LibraryReBuild
                 strErrInfo = New List(Of String)
 
                 'Temp
-                TempFile = Me.c_ProjectDataFolder & "\temp.xif"
+                TempFile = Me.c_ProjectDataFolder & "/temp.xif"
                 Dim p As New csCore.CatalogEdit(TempFile)
                 p.Create()
                 p = Nothing
@@ -1597,16 +1597,16 @@ Public Class LibraryReBuild
                         aiTempAlbum = lstAlbum(intAlbumIndex)
                         aiTempAlbum.Count = 0
                         '編集用のパスを生成
-                        strAllbumFolder = Me.c_ProjectLibraryFolder & "\" & strTemp2
+                        strAllbumFolder = Me.c_ProjectLibraryFolder & "/" & strTemp2
 
                         'お掃除フォルダがカレントアルバム分生成されていない場合は生成する
-                        If System.IO.Directory.Exists(Me.c_ProjectThumbFolder & "\" & strTemp2) = False Then
-                            System.IO.Directory.CreateDirectory(Me.c_ProjectThumbFolder & "\" & strTemp2)
+                        If System.IO.Directory.Exists(Me.c_ProjectThumbFolder & "/" & strTemp2) = False Then
+                            System.IO.Directory.CreateDirectory(Me.c_ProjectThumbFolder & "/" & strTemp2)
                         End If
 
                         'ファイルロード
                         Dim xmlLibraryCatalog As New Xml.XmlDocument
-                        xmlLibraryCatalog.Load(strTemp & "\catalog.xif")
+                        xmlLibraryCatalog.Load(strTemp & "/catalog.xif")
 
                         '既にカタログに登録済みのファイルのリスト
                         Dim l_GetFileList As New List(Of String)
@@ -1705,7 +1705,7 @@ Public Class LibraryReBuild
                                                 exifTemp = New ExifLib
 
                                                 ' FileInfo
-                                                Dim fInfo As New System.IO.FileInfo(strAllbumFolder & "\" & strTemp4)
+                                                Dim fInfo As New System.IO.FileInfo(strAllbumFolder & "/" & strTemp4)
 
                                                 'ファイル情報の読込み
                                                 fiTemp.FileSize = CType(fInfo.Length, Integer)
@@ -1724,7 +1724,7 @@ Public Class LibraryReBuild
                                                         g.DrawImage(imgTemp, 0, 0, sizResize.Width, sizResize.Height)
 
                                                         'リサイズした物を保存
-                                                        imgThumbnail.Save(Me.c_ProjectThumbFolder & "\" & strTemp2 & "\" & strTemp4, jpgInfo, qualityParams)
+                                                        imgThumbnail.Save(Me.c_ProjectThumbFolder & "/" & strTemp2 & "/" & strTemp4, jpgInfo, qualityParams)
                                                     End Using
                                                 End Using
                                             End If
@@ -1789,14 +1789,14 @@ Public Class LibraryReBuild
                                                             .KeyPicture = tiTemp.KeyPicture
                                                         End If
                                                         'ID生成
-                                                        .TagID = csCore.ProjectEdit.GetNewTagID(Me.c_ProjectIndexFolder & "\tag")
+                                                        .TagID = csCore.ProjectEdit.GetNewTagID(Me.c_ProjectIndexFolder & "/tag")
                                                         lstTagNew.Add(tiTemp2)
-                                                        If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "\tag") = False Then
-                                                            System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "\tag")
+                                                        If System.IO.Directory.Exists(Me.c_ProjectIndexFolder & "/tag") = False Then
+                                                            System.IO.Directory.CreateDirectory(Me.c_ProjectIndexFolder & "/tag")
                                                         End If
 
                                                         'タグカタログ生成
-                                                        p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "\tag", tiTemp2.TagID, ".xif")
+                                                        p = New csCore.CatalogEdit(Me.c_ProjectIndexFolder & "/tag", tiTemp2.TagID, ".xif")
                                                         p.Create()
                                                         intTemp = tntTemp
                                                     End With
@@ -1822,7 +1822,7 @@ Public Class LibraryReBuild
                         'アルバムカウントを記録
                         lstAlbum(intAlbumIndex) = aiTempAlbum
                         'Temp.xifのファイルをcatalog.xifとして書出
-                        xmlTempCatalog.Save(strTemp & "\catalog.xif")
+                        xmlTempCatalog.Save(strTemp & "/catalog.xif")
 
                         Me.prgSTATUS.PerformStep()
                         Me.prgSTATUS.Refresh()

@@ -219,15 +219,15 @@ Public Class MiniAlbumOptionForm
         ' The colour is stored as six hex digits in RGB order, and alpha is dropped. Right("00" &
         ' Hex(x), 2) pads each channel to two digits. For example, R=255, G=8, B=0 gives "FF0800".
         c_UserOption.ViewBoardOption1BackColor = _
-        Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.R), 2) & _
-        Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.G), 2) & _
-        Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.B), 2)
+        Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.R), 2) & _
+        Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.G), 2) & _
+        Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.B), 2)
 
         ' InStr finds the startup folder anywhere in the text, and Replace removes every
         ' occurrence. For example, with a startup path of C:\App, "C:\App\img\bg.png" is stored as
         ' "img\bg.png". Paths outside that folder are stored exactly as typed.
-        If InStr(txtVIEWBACKOPT3_1.Text, Application.StartupPath & "\") > 0 Then
-            c_UserOption.ViewBoardOption3FilePath = Replace(txtVIEWBACKOPT3_1.Text, Application.StartupPath & "\", "")
+        If InStr(txtVIEWBACKOPT3_1.Text, Application.StartupPath & IO.Path.DirectorySeparatorChar) > 0 Then
+            c_UserOption.ViewBoardOption3FilePath = Replace(txtVIEWBACKOPT3_1.Text, Application.StartupPath & IO.Path.DirectorySeparatorChar, "")
         Else
             c_UserOption.ViewBoardOption3FilePath = txtVIEWBACKOPT3_1.Text
         End If
@@ -283,9 +283,9 @@ Public Class MiniAlbumOptionForm
         ' The picked colour is saved even when option "1" is selected, so it is still there if
         ' option "2" is chosen later.
         c_UserOption.PCLBackColorOption2BackColor = _
-        Right("00" & Hex(lblPCLBACKCLR_2.BackColor.R), 2) & _
-        Right("00" & Hex(lblPCLBACKCLR_2.BackColor.G), 2) & _
-        Right("00" & Hex(lblPCLBACKCLR_2.BackColor.B), 2)
+        Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.R), 2) & _
+        Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.G), 2) & _
+        Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.B), 2)
 
         If chkPCLBACKCLR_2.Checked = True Then
             c_UserOption.PCLBackColorOption2Opacity = True
@@ -303,9 +303,9 @@ Public Class MiniAlbumOptionForm
         End If
 
         c_UserOption.PCLBorderColorOption2BackColor = _
-        Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.R), 2) & _
-        Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.G), 2) & _
-        Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.B), 2)
+        Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.R), 2) & _
+        Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.G), 2) & _
+        Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.B), 2)
 
         '選択色
         If rdoPCLSELECTCLR_1.Checked = True Then
@@ -314,21 +314,21 @@ Public Class MiniAlbumOptionForm
             c_UserOption.PCLSelectBackColorOption = "2"
         End If
         c_UserOption.PCLSelectBackColorOption2BackColor = _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.R), 2) & _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.G), 2) & _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.B), 2)
+        Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.R), 2) & _
+        Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.G), 2) & _
+        Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.B), 2)
 
 
-        '選択色
-        If rdoPCLSELECTCLR_1.Checked = True Then
-            c_UserOption.PCLSelectBackColorOption = "1"
+        'ハイライト色
+        If rdoPCLHIGHLIGHTCLR_1.Checked = True Then
+            c_UserOption.PCLHighLightColorOption = "1"
         Else
-            c_UserOption.PCLSelectBackColorOption = "2"
+            c_UserOption.PCLHighLightColorOption = "2"
         End If
-        c_UserOption.PCLSelectBackColorOption2BackColor = _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.R), 2) & _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.G), 2) & _
-        Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.B), 2)
+        c_UserOption.PCLHighLightColorOption2Color = _
+        Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.R), 2) & _
+        Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.G), 2) & _
+        Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.B), 2)
 
         ' Under ShowDialog, setting DialogResult already ends the modal loop. Close also ends the
         ' form when it is shown modelessly.

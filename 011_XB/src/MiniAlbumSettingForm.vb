@@ -128,7 +128,7 @@ Public Class MiniAlbumSettingForm
       '確定された
       Dim MiniAlbumFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
       ' Writes an album file holding an empty root/node tree, for albums created from scratch.
-      Dim sw As IO.TextWriter = IO.File.CreateText(MAFolderPath & "\" & MiniAlbumFileName)
+      Dim sw As IO.TextWriter = IO.File.CreateText(MAFolderPath & "/" & MiniAlbumFileName)
       sw.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>")
       sw.WriteLine("<root>")
       sw.WriteLine("<node>")
@@ -170,7 +170,7 @@ Public Class MiniAlbumSettingForm
       Dim MiniAlbumFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
       ' The copy keeps the source album's contents; only the name, display name and file name are
       ' new.
-      FileCopy(MAFolderPath & "\" & tempName, MAFolderPath & "\" & MiniAlbumFileName)
+      FileCopy(MAFolderPath & "/" & tempName, MAFolderPath & "/" & MiniAlbumFileName)
 
       Dim MA As MAInfo
       MA.Name = objForm.MiniAlbumName
@@ -228,10 +228,10 @@ Public Class MiniAlbumSettingForm
 
     ' Both folders are created first so the move below has a destination.
     If IO.Directory.Exists(MAFolderPath) = False Then IO.Directory.CreateDirectory(MAFolderPath)
-    If IO.Directory.Exists(MAFolderPath & "\backup") = False Then IO.Directory.CreateDirectory(MAFolderPath & "\backup")
+    If IO.Directory.Exists(MAFolderPath & "/backup") = False Then IO.Directory.CreateDirectory(MAFolderPath & "/backup")
 
     'バックアップフォルダへ移動
-    IO.File.Move(MAFolderPath & "\" & MAList(currentMAIndex).FileName, MAFolderPath & "\backup\" & MAList(currentMAIndex).FileName)
+    IO.File.Move(MAFolderPath & "/" & MAList(currentMAIndex).FileName, MAFolderPath & "/backup/" & MAList(currentMAIndex).FileName)
 
     ' The entry is removed only after the move succeeds, so a failed move leaves the list and
     ' combo unchanged.

@@ -47,7 +47,7 @@ Public Module Module1
     ' -1 means no match.
     For i = 0 To UBound(ds)
       '選択されているリストビューへ格納されているタグと一致するインデックスを調べる
-      If sender.Tag = ds(i).FolderPath & "\" & ds(i).FileName Then
+      If sender.Tag = ds(i).FolderPath & "/" & ds(i).FileName Then
         Return i
       End If
     Next i

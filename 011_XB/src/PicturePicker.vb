@@ -77,7 +77,7 @@ Public Class PicturePicker
         cPCL.CurrentBmp = CurrentBmp
         cPCL.pnlViewBoard = Me.pnlVIEWBOARD
         cPCL.vsbFLP = Me.vsbFLP
-        cPCL.ViewBoardPaintCourseOption = pvViewCource.TopDown
+        cPCL.ViewBoardPaintCourseOption = pvViewCource.TopToBottom
         cPCL.ViewBoardPaddingLeft = 10
         cPCL.ViewBoardPaddingTop = 10
         cPCL.ViewBoardPaddingRight = 10
@@ -156,7 +156,7 @@ Public Class PicturePicker
         cPCL.CurrentBmp = Me.CurrentBmp
         cPCL.pnlViewBoard = Me.pnlVIEWBOARD
         cPCL.vsbFLP = Me.vsbFLP
-        cPCL.ViewBoardPaintCourseOption = pvViewCource.TopDown
+        cPCL.ViewBoardPaintCourseOption = pvViewCource.TopToBottom
         cPCL.ViewBoardPaddingLeft = 10
         cPCL.ViewBoardPaddingTop = 10
         cPCL.ViewBoardPaddingRight = 10
@@ -201,9 +201,9 @@ Public Class PicturePicker
             SelectedItemCount = 0
         End If
         If SelectedItemCount = 1 Then
-            ' The path is FolderPath and FileName joined with a backslash. When the click
+            ' The path is FolderPath and FileName joined with a path separator. When the click
             ' unchecked the item, the path becomes empty and the select button is disabled.
-            Me.c_SelectedFilePath = Me.CurrentBmp(tmp_ClickedPictureIndex).FolderPath + "\" + Me.CurrentBmp(tmp_ClickedPictureIndex).FileName
+            Me.c_SelectedFilePath = Me.CurrentBmp(tmp_ClickedPictureIndex).FolderPath + "/" + Me.CurrentBmp(tmp_ClickedPictureIndex).FileName
             Me.cmdSELECT.Enabled = True
         Else
             Me.c_SelectedFilePath = ""

@@ -15,7 +15,7 @@ Partial Public Class ProjectOptionForm
     '****************************************************************************
     ' フォームロード
     '****************************************************************************
-    Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'プロジェクトの再読込フラグ = False
         c_ProjectReload = False
@@ -333,7 +333,7 @@ Partial Public Class ProjectOptionForm
         txtEDITER_APP_2_PATH.Text = ReadConfig(c_ProjectConfigPath, "Editer App 2 Path")
 
         'ライセンスモードによってはさわれないようにする
-        If c_LicenseMode = xbLicenseMode.Other Then
+        If c_LicenseMode = xbLicenseMode.Evaluation Then
             ' This must stay after the editor option is read, so that in this licence mode the
             ' saved value cannot re-select option 1; option 2 is forced whatever the project file
             ' holds.

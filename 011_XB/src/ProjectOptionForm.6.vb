@@ -23,10 +23,10 @@ Partial Public Class ProjectOptionForm
                 txtOPEN_APP_2_PATH.Select()
                 Return
             Else
-                ' A value containing a backslash is checked as given. A bare name is looked up
+                ' A value containing a path separator is checked as given. A bare name is looked up
                 ' only in the Windows system folder, so "notepad.exe" passes if that folder holds
                 ' it. A program found only elsewhere on the PATH is rejected.
-                If InStr(txtOPEN_APP_2_PATH.Text, "\") > 0 Then
+                If InStr(txtOPEN_APP_2_PATH.Text, IO.Path.DirectorySeparatorChar) > 0 Then
                     If File.Exists(txtOPEN_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
                         tabOPTION.SelectedIndex = 3
@@ -35,8 +35,8 @@ Partial Public Class ProjectOptionForm
                     End If
                 Else
                     ' This is the Windows system directory from Environment.SpecialFolder.System,
-                    ' with the name appended after a backslash.
-                    If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "\" & txtOPEN_APP_2_PATH.Text) = False Then
+                    ' with the name appended after a path separator.
+                    If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "/" & txtOPEN_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
                         tabOPTION.SelectedIndex = 3
                         txtOPEN_APP_2_PATH.Select()
@@ -56,9 +56,9 @@ Partial Public Class ProjectOptionForm
                 txtEDITER_APP_2_PATH.Select()
                 Return
             Else
-                ' Same path rule as the open-app check: a backslash means check the path as typed,
+                ' Same path rule as the open-app check: a path separator means check the path as typed,
                 ' otherwise check the system folder.
-                If InStr(txtEDITER_APP_2_PATH.Text, "\") > 0 Then
+                If InStr(txtEDITER_APP_2_PATH.Text, IO.Path.DirectorySeparatorChar) > 0 Then
                     If File.Exists(txtEDITER_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
                         tabOPTION.SelectedIndex = 2
@@ -66,7 +66,7 @@ Partial Public Class ProjectOptionForm
                         Return
                     End If
                 Else
-                    If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "\" & txtEDITER_APP_2_PATH.Text) = False Then
+                    If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "/" & txtEDITER_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
                         tabOPTION.SelectedIndex = 2
                         txtEDITER_APP_2_PATH.Select()
@@ -87,21 +87,21 @@ Partial Public Class ProjectOptionForm
 
         '★環境設定画面にて、フォームカラー設定
         'フォーム
-        WriteConfig(c_ProjectConfigPath, "Form BackColor", Right("00" & Hex(lblFORMBACKCOLOR.BackColor.R), 2) & Right("00" & Hex(lblFORMBACKCOLOR.BackColor.G), 2) & Right("00" & Hex(lblFORMBACKCOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Form BackColor", Strings.Right("00" & Hex(lblFORMBACKCOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblFORMBACKCOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblFORMBACKCOLOR.BackColor.B), 2))
         ' Colours are stored as six uppercase hex digits RRGGBB, and alpha is dropped. Right("00"
         ' & Hex(x), 2) pads single digits. For example, R=10, G=200, B=255 gives "0AC8FF".
-        WriteConfig(c_ProjectConfigPath, "Form ForeColor", Right("00" & Hex(lblFORMFORECOLOR.BackColor.R), 2) & Right("00" & Hex(lblFORMFORECOLOR.BackColor.G), 2) & Right("00" & Hex(lblFORMFORECOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Form ForeColor", Strings.Right("00" & Hex(lblFORMFORECOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblFORMFORECOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblFORMFORECOLOR.BackColor.B), 2))
 
         'タブ
-        WriteConfig(c_ProjectConfigPath, "Tab BackColor A", Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.R), 2) & Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.G), 2) & Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.B), 2))
-        WriteConfig(c_ProjectConfigPath, "Tab ForeColor A", Right("00" & Hex(lblTAB_FORECOLOR.BackColor.R), 2) & Right("00" & Hex(lblTAB_FORECOLOR.BackColor.G), 2) & Right("00" & Hex(lblTAB_FORECOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Tab BackColor A", Strings.Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblTAB_BACKCOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Tab ForeColor A", Strings.Right("00" & Hex(lblTAB_FORECOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblTAB_FORECOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblTAB_FORECOLOR.BackColor.B), 2))
 
         'サムネイル
-        WriteConfig(c_ProjectConfigPath, "Thumbnail Text ForeColor", Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.R), 2) & Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.G), 2) & Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.B), 2))
-        WriteConfig(c_ProjectConfigPath, "Thumbnail Text BackColor", Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.R), 2) & Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.G), 2) & Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Thumbnail Text ForeColor", Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_FORECOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "Thumbnail Text BackColor", Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblTHUMBNAIL_TEXT_BACKCOLOR.BackColor.B), 2))
 
         '表示枠
-        WriteConfig(c_ProjectConfigPath, "View Board Target BorderColor", Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.R), 2) & Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.G), 2) & Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "View Board Target BorderColor", Strings.Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblTARGET_BORDER_COLOR.BackColor.B), 2))
 
         'アイコンテーマ
         WriteConfig(c_ProjectConfigPath, "theme", cobICONTHEME.Text)
@@ -114,12 +114,12 @@ Partial Public Class ProjectOptionForm
             Case rdoVIEWBACKOPT_3.Checked
                 WriteConfig(c_ProjectConfigPath, "View Board Option", "3")
         End Select
-        WriteConfig(c_ProjectConfigPath, "View Board Option 1 BackColor", Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.R), 2) & Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.G), 2) & Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "View Board Option 1 BackColor", Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.R), 2) & Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.G), 2) & Strings.Right("00" & Hex(lblVIEWBACKOPT1_1.BackColor.B), 2))
         ' A background image under the application folder is saved with that folder prefix
         ' removed. For example, with a startup path of C:\App, "C:\App\bg\a.png" is saved as
         ' "bg\a.png". Other paths are saved unchanged.
-        If InStr(txtVIEWBACKOPT3_1.Text, Application.StartupPath & "\") > 0 Then
-            WriteConfig(c_ProjectConfigPath, "View Board Option 3 FilePath", Replace(txtVIEWBACKOPT3_1.Text, Application.StartupPath & "\", ""))
+        If InStr(txtVIEWBACKOPT3_1.Text, Application.StartupPath & IO.Path.DirectorySeparatorChar) > 0 Then
+            WriteConfig(c_ProjectConfigPath, "View Board Option 3 FilePath", Replace(txtVIEWBACKOPT3_1.Text, Application.StartupPath & IO.Path.DirectorySeparatorChar, ""))
         Else
             WriteConfig(c_ProjectConfigPath, "View Board Option 3 FilePath", txtVIEWBACKOPT3_1.Text)
         End If
@@ -179,7 +179,7 @@ Partial Public Class ProjectOptionForm
         End If
         ' The option 2 colour is saved even when option 1 is selected, so the chosen colour
         ' survives switching options. The same pattern holds for the colour keys below.
-        WriteConfig(c_ProjectConfigPath, "PCL BackColor Option 2 BackColor", Right("00" & Hex(lblPCLBACKCLR_2.BackColor.R), 2) & Right("00" & Hex(lblPCLBACKCLR_2.BackColor.G), 2) & Right("00" & Hex(lblPCLBACKCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL BackColor Option 2 BackColor", Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblPCLBACKCLR_2.BackColor.B), 2))
         ' Booleans here are lowercase "true"/"false", while "Hidden File Disp" and "DispFile
         ' Limit" use "True"/"False". The casing differs per key.
         If chkPCLBACKCLR_2.Checked Then
@@ -194,28 +194,28 @@ Partial Public Class ProjectOptionForm
         Else
             WriteConfig(c_ProjectConfigPath, "PCL BorderColor Option", "2")
         End If
-        WriteConfig(c_ProjectConfigPath, "PCL BorderColor Option 2 BackColor", Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.R), 2) & Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.G), 2) & Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL BorderColor Option 2 BackColor", Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblPCLBORDERCLR_2.BackColor.B), 2))
 
         If rdoPCLSELECTCLR_1.Checked Then
             WriteConfig(c_ProjectConfigPath, "PCL SelectBackColor Option", "1")
         Else
             WriteConfig(c_ProjectConfigPath, "PCL SelectBackColor Option", "2")
         End If
-        WriteConfig(c_ProjectConfigPath, "PCL SelectBackColor Option 2 BackColor", Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.R), 2) & Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.G), 2) & Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL SelectBackColor Option 2 BackColor", Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblPCLSELECTCLR_2.BackColor.B), 2))
 
         If rdoPCLHIGHLIGHTCLR_1.Checked Then
             WriteConfig(c_ProjectConfigPath, "PCL HighLightColor Option", "1")
         Else
             WriteConfig(c_ProjectConfigPath, "PCL HighLightColor Option", "2")
         End If
-        WriteConfig(c_ProjectConfigPath, "PCL HighLightColor Option 2 Color", Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.R), 2) & Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.G), 2) & Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL HighLightColor Option 2 Color", Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblPCLHIGHLIGHTCLR_2.BackColor.B), 2))
 
         If rdoPCLIMAGEBORDERCLR_1.Checked Then
             WriteConfig(c_ProjectConfigPath, "PCL Image BorderColor Option", "1")
         Else
             WriteConfig(c_ProjectConfigPath, "PCL Image BorderColor Option", "2")
         End If
-        WriteConfig(c_ProjectConfigPath, "PCL Image BorderColor Option 2 BackColor", Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.R), 2) & Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.G), 2) & Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL Image BorderColor Option 2 BackColor", Strings.Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblPCLIMAGEBORDERCLR_2.BackColor.B), 2))
 
         Select Case True
             Case rdoPCLDRAWSHADOW_1.Checked
@@ -244,14 +244,14 @@ Partial Public Class ProjectOptionForm
         End If
         WriteConfig(c_ProjectConfigPath, "PCL MiniSlideView Size", tckMINISLIDEVIEW_SIZE.Value)
         WriteConfig(c_ProjectConfigPath, "PCL MiniSlideView Time", tckMINISLIDEVIEW_SLIDETIME.Value)
-        WriteConfig(c_ProjectConfigPath, "PCL MiniSlideView BackColor", Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.R), 2) & Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.G), 2) & Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "PCL MiniSlideView BackColor", Strings.Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.R), 2) & Strings.Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.G), 2) & Strings.Right("00" & Hex(lblMINISLIDEVIEW_BACKCOLOR.BackColor.B), 2))
 
         If rdoIMVBACKCLR_1.Checked Then
             WriteConfig(c_ProjectConfigPath, "IMV BackColor Option", "1")
         Else
             WriteConfig(c_ProjectConfigPath, "IMV BackColor Option", "2")
         End If
-        WriteConfig(c_ProjectConfigPath, "IMV BackColor Option 2 BackColor", Right("00" & Hex(lblIMVBACKCLR_2.BackColor.R), 2) & Right("00" & Hex(lblIMVBACKCLR_2.BackColor.G), 2) & Right("00" & Hex(lblIMVBACKCLR_2.BackColor.B), 2))
+        WriteConfig(c_ProjectConfigPath, "IMV BackColor Option 2 BackColor", Strings.Right("00" & Hex(lblIMVBACKCLR_2.BackColor.R), 2) & Strings.Right("00" & Hex(lblIMVBACKCLR_2.BackColor.G), 2) & Strings.Right("00" & Hex(lblIMVBACKCLR_2.BackColor.B), 2))
         If chkIMVBACKCLR_2.Checked Then
             WriteConfig(c_ProjectConfigPath, "IMV BackColor Option 2 Opacity", "true")
         Else

@@ -19,7 +19,7 @@ Public Class QueueExportForm
     Private Sub InitForm()
         '対象オブジェクト名
         Select Case DisplayType
-            Case Is = xbFindType.xbQUEUE
+            Case Is = xbFindType.Queue
                 Me.lblEXPORT_OBJECT_NAME.Text = "キュー【" & ExportObjectName & "】"
             ' Any other type leaves the label with its designer text.
             Case Else

@@ -90,12 +90,12 @@ Public Class RenameForm
             Cnt = 0
             ' Directory.GetFiles does not guarantee a sort order, so the numbering follows
             ' whatever order it returns.
-            For Each tFile In IO.Directory.GetFiles(LibraryPath & "\" & Me.AlbumID)
+            For Each tFile In IO.Directory.GetFiles(LibraryPath & "/" & Me.AlbumID)
                 If CheckFile(tFile, True) Then
                     renameFile = New xbRenameFileInfo
                     renameFile.NowFileName = tFile
                     renameFile.NewFileName =
-                        System.IO.Path.GetDirectoryName(renameFile.NowFileName) & "\" &
+                        System.IO.Path.GetDirectoryName(renameFile.NowFileName) & "/" &
                         Format(Cnt + 1, FMT) &
                         System.IO.Path.GetExtension(renameFile.NowFileName)
                     renameFiles.Add(renameFile)
@@ -120,7 +120,7 @@ Public Class RenameForm
                     ' The temporary name is the current time down to the microsecond, keeping the
                     ' original extension.
                     renameFile.TempFileName =
-                        System.IO.Path.GetDirectoryName(renameFile.NowFileName) & "\" &
+                        System.IO.Path.GetDirectoryName(renameFile.NowFileName) & "/" &
                         Format(Now(), "yyyy.MM.dd.HH.mm.ss.ffffff") &
                         Path.GetExtension(renameFile.NowFileName)
 

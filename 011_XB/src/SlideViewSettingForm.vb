@@ -125,7 +125,7 @@ Public Class SlideViewSettingForm
                 Case rdoANIMATE_OPTION_1.Checked          ' ランダム
                     mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.Random
                 Case rdoANIMATE_OPTION_2.Checked          ' カスタム
-                    mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.CB_RL_TL_TR_BLBR
+                    mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.SwipeRightOut
             End Select
 
             ' The track bar limits this to 5 to 120 seconds.
@@ -149,7 +149,7 @@ Public Class SlideViewSettingForm
                 End Select
 
                 If mNeedExport = True Then
-                    mFileName = mImage.FileInfo.FolderPath & "\" & mImage.FileInfo.FileName
+                    mFileName = mImage.FileInfo.FolderPath & "/" & mImage.FileInfo.FileName
                     Call mScreenAnimate.Add(mFileName)
                 End If
 

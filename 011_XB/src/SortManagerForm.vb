@@ -133,7 +133,7 @@ Public Class SortManagerForm
             lsvORDLST.Items.Clear()
 
             'ファイル有無チェック
-            Dim ls_FileName As String = SettingPath + "\" + SortFileName
+            Dim ls_FileName As String = SettingPath + "/" + SortFileName
             If System.IO.File.Exists(ls_FileName) = False Then Return False
 
             '■単一カタログの開始
@@ -218,7 +218,7 @@ Public Class SortManagerForm
 
         Try
             'ファイル指定
-            Dim ls_FileName As String = SettingPath + "\" + SortFileName
+            Dim ls_FileName As String = SettingPath + "/" + SortFileName
 
             '■単一カタログの開始
             Dim lo_CatalogEdit As New CatalogEdit(ls_FileName)

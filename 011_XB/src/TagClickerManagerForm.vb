@@ -218,7 +218,7 @@ Public Class TagClickerManagerForm
             Me.CurrentFilePath = Me.TagClickerList(Me.cobTAGCLICKER.SelectedIndex).FileName
             CatalogModules.WriteConfig(Me.ProjectPath, "Current TagClicker FileName", Me.CurrentFilePath)
 
-            CoreModules.TagClickerLoad(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+            CoreModules.TagClickerLoad(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
             ListViewSet()
 
@@ -257,7 +257,7 @@ Public Class TagClickerManagerForm
         ProjectEdit.WriteTagClickerListInfo(Me.TagClickerPath, Me.TagClickerList)
 
         ' A new set starts as a copy of the tagclickerdef.xaf file in the same folder.
-        FileCopy(Me.TagClickerPath & "\tagclickerdef.xaf", Me.TagClickerPath & "\" & add.FileName)
+        FileCopy(Me.TagClickerPath & "/tagclickerdef.xaf", Me.TagClickerPath & "/" & add.FileName)
 
         ' This must come before ListSet, which selects the entry matching CurrentFilePath.
         Me.CurrentFilePath = add.FileName
@@ -268,7 +268,7 @@ Public Class TagClickerManagerForm
 
         CatalogModules.WriteConfig(Me.ProjectPath, "Current TagClicker FileName", Me.CurrentFilePath)
 
-        CoreModules.TagClickerLoad(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+        CoreModules.TagClickerLoad(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
         ListViewSet()
 
@@ -320,7 +320,7 @@ Public Class TagClickerManagerForm
 
         CatalogModules.WriteConfig(Me.ProjectPath, "Current TagClicker FileName", Me.CurrentFilePath)
 
-        CoreModules.TagClickerLoad(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+        CoreModules.TagClickerLoad(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
         ListViewSet()
 
@@ -359,7 +359,7 @@ Public Class TagClickerManagerForm
 
         ' Copies the file of the currently selected set. CurrentFilePath must still hold the
         ' source name here, before it is replaced.
-        FileCopy(Me.TagClickerPath & "\" & Me.CurrentFilePath, Me.TagClickerPath & "\" & add.FileName)
+        FileCopy(Me.TagClickerPath & "/" & Me.CurrentFilePath, Me.TagClickerPath & "/" & add.FileName)
 
         Me.CurrentFilePath = add.FileName
 
@@ -369,7 +369,7 @@ Public Class TagClickerManagerForm
 
         CatalogModules.WriteConfig(Me.ProjectPath, "Current TagClicker FileName", Me.CurrentFilePath)
 
-        CoreModules.TagClickerLoad(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+        CoreModules.TagClickerLoad(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
         ListViewSet()
 
@@ -490,9 +490,9 @@ Public Class TagClickerManagerForm
 
                 ' Saves the slots first and then reloads them from that file, so the loaded state
                 ' matches what was written.
-                WriteTagClickerXAF(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+                WriteTagClickerXAF(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
-                CoreModules.TagClickerLoad(Me.TagClickerPath & "\" & Me.CurrentFilePath)
+                CoreModules.TagClickerLoad(Me.TagClickerPath & "/" & Me.CurrentFilePath)
 
                 'フォーカス制御
                 Me.OwnerForm.Select()

@@ -9,7 +9,7 @@ Public Class TagGroupManagerForm
     Inherits csCore.Forms.csDialogBaseForm
 
 #Region "メンバー"
-    Private ItemSorter As XB.TagGroupItemSorter
+    Private ItemSorter As TagGroupItemSorter
 
     Private c_Update As Boolean
     Private c_DataFolderPath As String
@@ -52,7 +52,7 @@ Public Class TagGroupManagerForm
         If TagGroupList.Count <> 0 Then
 
             'ソート
-            Me.ItemSorter = New XB.TagGroupItemSorter
+            Me.ItemSorter = New TagGroupItemSorter
             Me.TagGroupList.Sort(Me.ItemSorter)
 
             For ii As Integer = 0 To TagGroupList.Count - 1
@@ -109,7 +109,7 @@ Public Class TagGroupManagerForm
             ' The caller's list is changed right away, so Cancel is disabled below because it
             ' could not undo this.
             TagGroupList.Add(NewItem)
-            Me.ItemSorter = New XB.TagGroupItemSorter()
+            Me.ItemSorter = New TagGroupItemSorter()
             Me.TagGroupList.Sort(Me.ItemSorter)
 
             '再読込
@@ -184,7 +184,7 @@ Public Class TagGroupManagerForm
             TagGroupList(Me.cobTAGGROUP.SelectedIndex) = WorkItem
 
             'ソート
-            Me.ItemSorter = New XB.TagGroupItemSorter()
+            Me.ItemSorter = New TagGroupItemSorter()
             ' The list is sorted again after the rename, so the item's index may change; it is
             ' selected again by name below.
             Me.TagGroupList.Sort(Me.ItemSorter)

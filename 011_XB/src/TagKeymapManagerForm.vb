@@ -198,7 +198,7 @@ Public Class TagKeymapManagerForm
             CurrentFilePath = TagKeymapList(cobTAGKEYMAP.SelectedIndex).FileName
             CatalogModules.WriteConfig(ProjectPath, "Current TagKeymap FileName", CurrentFilePath)
             ' 読み込み
-            CoreModules.TagKeyMapLoad(TagKeymapPath & "\" & CurrentFilePath)
+            CoreModules.TagKeyMapLoad(TagKeymapPath & "/" & CurrentFilePath)
 
             ListViewSet()
             ' Returns focus to the owner's view board; OwnerForm must be set before any handler
@@ -232,7 +232,7 @@ Public Class TagKeymapManagerForm
 
             ' A new map starts as a copy of tagkeymapdef.xaf, while Copy starts from the current
             ' map's file.
-            FileCopy(TagKeymapPath & "\tagkeymapdef.xaf", TagKeymapPath & "\" & keymapInfo.FileName)
+            FileCopy(TagKeymapPath & "/tagkeymapdef.xaf", TagKeymapPath & "/" & keymapInfo.FileName)
             CurrentFilePath = keymapInfo.FileName
 
             ListSet()
@@ -243,7 +243,7 @@ Public Class TagKeymapManagerForm
             '　カレントタグキー変更
             CatalogModules.WriteConfig(ProjectPath, "Current TagKeymap FileName", CurrentFilePath)
             ' 読み込み
-            CoreModules.TagKeyMapLoad(TagKeymapPath & "\" & CurrentFilePath)
+            CoreModules.TagKeyMapLoad(TagKeymapPath & "/" & CurrentFilePath)
 
             ListViewSet()
             OwnerForm.Select()
@@ -290,7 +290,7 @@ Public Class TagKeymapManagerForm
         '　カレントタグキー変更
         CatalogModules.WriteConfig(ProjectPath, "Current TagKeymap FileName", CurrentFilePath)
         ' 読み込み
-        CoreModules.TagKeyMapLoad(TagKeymapPath & "\" & CurrentFilePath)
+        CoreModules.TagKeyMapLoad(TagKeymapPath & "/" & CurrentFilePath)
         ListViewSet()
         OwnerForm.Select()
         OwnerForm.pnlVIEWBOARD.Select()
@@ -322,7 +322,7 @@ Public Class TagKeymapManagerForm
             ProjectEdit.WriteTagKeymapListInfo(TagKeymapPath, TagKeymapList)
 
             ' Copies the file of the current map, which is the map selected in the combo.
-            FileCopy(TagKeymapPath & "\" & CurrentFilePath, TagKeymapPath & "\" & keymapInfo.FileName)
+            FileCopy(TagKeymapPath & "/" & CurrentFilePath, TagKeymapPath & "/" & keymapInfo.FileName)
             CurrentFilePath = keymapInfo.FileName
 
             ListSet()
@@ -331,7 +331,7 @@ Public Class TagKeymapManagerForm
             '　カレントタグキー変更
             CatalogModules.WriteConfig(ProjectPath, "Current TagKeymap FileName", CurrentFilePath)
             ' 読み込み
-            CoreModules.TagKeyMapLoad(TagKeymapPath & "\" & CurrentFilePath)
+            CoreModules.TagKeyMapLoad(TagKeymapPath & "/" & CurrentFilePath)
 
             ListViewSet()
             OwnerForm.Select()
@@ -419,8 +419,8 @@ Public Class TagKeymapManagerForm
 
             ' The file is rewritten from the global list and then loaded again, so the global list
             ' matches what was saved.
-            WriteTagKeymapXAF(TagKeymapPath & "\" & CurrentFilePath)
-            CoreModules.TagKeyMapLoad(TagKeymapPath & "\" & CurrentFilePath)
+            WriteTagKeymapXAF(TagKeymapPath & "/" & CurrentFilePath)
+            CoreModules.TagKeyMapLoad(TagKeymapPath & "/" & CurrentFilePath)
             OwnerForm.Select()
             OwnerForm.pnlVIEWBOARD.Select()
 

@@ -16,11 +16,11 @@ Public Class UpgradeClass_0900
         End Get
         Set(ByVal value As String)
             c_ProjectPath = value
-            ' Keeps everything before the last backslash, so "C:\cat\p.xcat" gives "C:\cat" and
-            ' the data files are read from "C:\cat\data". A path with no backslash gives Mid a
+            ' Keeps everything before the last path separator, so "C:\cat\p.xcat" gives "C:\cat" and
+            ' the data files are read from "C:\cat\data". A path with no path separator gives Mid a
             ' length of -1, which it rejects.
-            ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-            DataFolderPath = ProjectFolder & "\data"
+            ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+            DataFolderPath = ProjectFolder & "/data"
         End Set
     End Property
     Private c_ProjectPath As String
@@ -103,7 +103,7 @@ Public Class UpgradeClass_0900
 
 
     Private Function AlbumUpd() As Boolean
-        Dim albumPath As String = DataFolderPath & "\album.xif"
+        Dim albumPath As String = DataFolderPath & "/album.xif"
 
         Dim doc As New System.Xml.XmlDocument
         ' No external DTDs or entities are fetched while loading.
@@ -134,7 +134,7 @@ Public Class UpgradeClass_0900
     End Function
 
     Private Function TagUpd() As Boolean
-        Dim tagPath As String = DataFolderPath & "\tag.xif"
+        Dim tagPath As String = DataFolderPath & "/tag.xif"
 
         Dim doc As New System.Xml.XmlDocument
         doc.XmlResolver = Nothing
@@ -158,7 +158,7 @@ Public Class UpgradeClass_0900
         doc.Save(tagPath)
     End Function
     Private Function KeywordUpd() As Boolean
-        Dim keywordPath As String = DataFolderPath & "\keyword.xif"
+        Dim keywordPath As String = DataFolderPath & "/keyword.xif"
 
         Dim doc As New System.Xml.XmlDocument
         doc.XmlResolver = Nothing

@@ -17,9 +17,9 @@ Public Class UpgradeClass_0910
         Set(ByVal value As String)
             c_ProjectPath = value
             ' "C:\cat\p.xcat" gives "C:\cat" and the data folder "C:\cat\data". A path without a
-            ' backslash makes Mid fail.
-            ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-            DataFolderPath = ProjectFolder & "\data"
+            ' path separator makes Mid fail.
+            ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+            DataFolderPath = ProjectFolder & "/data"
         End Set
     End Property
     Private c_ProjectPath As String
@@ -95,7 +95,7 @@ Public Class UpgradeClass_0910
 
 
     Private Function AlbumUpd() As Boolean
-        Dim albumPath As String = DataFolderPath & "\album.xif"
+        Dim albumPath As String = DataFolderPath & "/album.xif"
 
         Dim doc As New System.Xml.XmlDocument
         ' Nothing external is fetched while loading.
@@ -123,7 +123,7 @@ Public Class UpgradeClass_0910
     End Function
 
     Private Function TagUpd() As Boolean
-        Dim tagPath As String = DataFolderPath & "\tag.xif"
+        Dim tagPath As String = DataFolderPath & "/tag.xif"
 
         Dim doc As New System.Xml.XmlDocument
         doc.XmlResolver = Nothing
@@ -147,7 +147,7 @@ Public Class UpgradeClass_0910
         doc.Save(tagPath)
     End Function
     Private Function KeywordUpd() As Boolean
-        Dim keywordPath As String = DataFolderPath & "\keyword.xif"
+        Dim keywordPath As String = DataFolderPath & "/keyword.xif"
 
         Dim doc As New System.Xml.XmlDocument
         doc.XmlResolver = Nothing

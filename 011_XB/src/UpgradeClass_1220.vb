@@ -31,12 +31,12 @@ Public Class UpgradeClass_1220
 
       c_ProjectPath = value
 
-      ' The path must contain a backslash, and the folder is everything before the last one, so
-      ' C:\p\a.xif gives C:\p. With no backslash Mid gets length -1 and throws.
-      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-      DataFolderPath = ProjectFolder & "\data"
-      LibraryFolderPath = ProjectFolder & "\library"
-      MAFolderPath = ProjectFolder & "\ma"
+      ' The path must contain a path separator, and the folder is everything before the last one, so
+      ' C:\p\a.xif gives C:\p. With no path separator Mid gets length -1 and throws.
+      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+      DataFolderPath = ProjectFolder & "/data"
+      LibraryFolderPath = ProjectFolder & "/library"
+      MAFolderPath = ProjectFolder & "/ma"
 
     End Set
 
@@ -79,11 +79,11 @@ Public Class UpgradeClass_1220
       ' ma.xif must already exist, because there is no fallback copy. A missing file makes the
       ' rename throw before anything is written. The millisecond stamp keeps the target from
       ' colliding with an existing file.
-      FileName = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
+      FileName = Strings.Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
 
 
       'ミニアルバムファイルをファイル名にしてリネーム
-      Rename(MAFolderPath & "\ma.xif", MAFolderPath & "\" & FileName)
+      Rename(MAFolderPath & "/ma.xif", MAFolderPath & "/" & FileName)
 
       'ミニアルバムの設定
       csCore.CatalogModules.WriteConfig(Me.ProjectPath, "Current MA FileName", FileName)
@@ -95,7 +95,7 @@ Public Class UpgradeClass_1220
       Dim XEl As System.Xml.XmlElement
       Dim XAtr As System.Xml.XmlAttribute
 
-      MAListPath = MAFolderPath & "\list.xif"
+      MAListPath = MAFolderPath & "/list.xif"
 
       Call csCore.CoreModules.CreateNullCatalog(MAListPath)
 
@@ -172,7 +172,7 @@ Public Class UpgradeClass_1220
 
       frmSplash.Msg = "ライブラリをアップデート中( " & frmSplash.prgValue & " / " & frmSplash.prgMaximum & " )"
 
-      s_CatalogPath = s_PathL1 & "\catalog.xif"
+      s_CatalogPath = s_PathL1 & "/catalog.xif"
 
       If System.IO.File.Exists(s_CatalogPath) Then
 
@@ -188,7 +188,7 @@ Public Class UpgradeClass_1220
         For Each CatalogListNode As Xml.XmlNode In x_CL("root")
           If CatalogListNode.Name = "file" Then
 
-            s_SystemName = s_PathL1 & "\" & CatalogListNode.Attributes.GetNamedItem("Name").Value
+            s_SystemName = s_PathL1 & "/" & CatalogListNode.Attributes.GetNamedItem("Name").Value
 
             Dim exifs As IEnumerable(Of Xml.XmlNode) = (From exif As Xml.XmlNode In CatalogListNode.ChildNodes Where exif.Name = "Exif")
             Dim s As String

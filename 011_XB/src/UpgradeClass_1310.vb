@@ -31,12 +31,12 @@ Public Class UpgradeClass_1310
 
       c_ProjectPath = value
 
-      ' The path must contain a backslash, and the folder is everything before the last one, so
-      ' C:\p\a.xif gives C:\p. With no backslash Mid gets length -1 and throws.
-      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-      DataFolderPath = ProjectFolder & "\data"
-      LibraryFolderPath = ProjectFolder & "\library"
-      MAFolderPath = ProjectFolder & "\ma"
+      ' The path must contain a path separator, and the folder is everything before the last one, so
+      ' C:\p\a.xif gives C:\p. With no path separator Mid gets length -1 and throws.
+      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+      DataFolderPath = ProjectFolder & "/data"
+      LibraryFolderPath = ProjectFolder & "/library"
+      MAFolderPath = ProjectFolder & "/ma"
 
     End Set
 
@@ -122,7 +122,7 @@ Public Class UpgradeClass_1310
 
       Me.frmSplash.Msg = "ライブラリをアップデート中( " & frmSplash.prgValue & " / " & frmSplash.prgMaximum & " )"
 
-      s_CatalogPath = s_PathL1 & "\catalog.xif"
+      s_CatalogPath = s_PathL1 & "/catalog.xif"
 
       If File.Exists(s_CatalogPath) Then
 
@@ -138,7 +138,7 @@ Public Class UpgradeClass_1310
         For Each CatalogListNode As Xml.XmlNode In x_CL("root")
           If CatalogListNode.Name = "file" Then
 
-            s_SystemName = s_PathL1 & "\" & CatalogListNode.Attributes.GetNamedItem("Name").Value
+            s_SystemName = s_PathL1 & "/" & CatalogListNode.Attributes.GetNamedItem("Name").Value
 
             Dim exifs As IEnumerable(Of Xml.XmlNode) = (From exif As Xml.XmlNode In CatalogListNode.ChildNodes Where exif.Name = "Exif")
             Dim s As String

@@ -31,12 +31,12 @@ Public Class UpgradeClass_1600
 
       c_ProjectPath = value
 
-      ' The path must contain a backslash, and the folder is everything before the last one, so
-      ' C:\p\a.xif gives C:\p. With no backslash the length becomes -1 and Mid throws.
-      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-      DataFolderPath = ProjectFolder & "\data"
-      LibraryFolderPath = ProjectFolder & "\library"
-      TagKeymapFolderPath = ProjectFolder & "\tagkeymap"
+      ' The path must contain a path separator, and the folder is everything before the last one, so
+      ' C:\p\a.xif gives C:\p. With no path separator the length becomes -1 and Mid throws.
+      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+      DataFolderPath = ProjectFolder & "/data"
+      LibraryFolderPath = ProjectFolder & "/library"
+      TagKeymapFolderPath = ProjectFolder & "/tagkeymap"
 
     End Set
 
@@ -75,8 +75,8 @@ Public Class UpgradeClass_1600
       Call csCore.ModulesXAF.CreateDefaultTagKeymapXAF(TagKeymapFolderPath)
       ' An existing tagkeymap.xaf is kept. The default is copied in only when that file is
       ' absent.
-      If Not File.Exists(TagKeymapFolderPath & "\tagkeymap.xaf") Then
-        File.Copy(TagKeymapFolderPath & "\tagkeymapdef.xaf", TagKeymapFolderPath & "\tagkeymap.xaf")
+      If Not File.Exists(TagKeymapFolderPath & "/tagkeymap.xaf") Then
+        File.Copy(TagKeymapFolderPath & "/tagkeymapdef.xaf", TagKeymapFolderPath & "/tagkeymap.xaf")
       End If
 
       '受け取ったタグキーマップは無条件で現在のタグキーマップとして設定する
@@ -84,10 +84,10 @@ Public Class UpgradeClass_1600
       Dim FileName As String '新しいタグキーマップ設定ファイル名
       ' The millisecond timestamp keeps the rename target from matching tagkeymap.xaf or an
       ' earlier renamed file, and Rename throws on an existing target.
-      FileName = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
+      FileName = Strings.Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
 
       'タグキーマップファイルをファイル名にしてリネーム
-      Rename(TagKeymapFolderPath & "\tagkeymap.xaf", TagKeymapFolderPath & "\" & FileName)
+      Rename(TagKeymapFolderPath & "/tagkeymap.xaf", TagKeymapFolderPath & "/" & FileName)
 
       'タグキーマップの設定
       csCore.CatalogModules.WriteConfig(Me.ProjectPath, "Current TagKeymap FileName", FileName)
@@ -99,7 +99,7 @@ Public Class UpgradeClass_1600
       Dim XEl As System.Xml.XmlElement
       Dim XAtr As System.Xml.XmlAttribute
 
-      TagKeymapListPath = TagKeymapFolderPath & "\list.xif"
+      TagKeymapListPath = TagKeymapFolderPath & "/list.xif"
 
       Call csCore.CoreModules.CreateNullCatalog(TagKeymapListPath)
 

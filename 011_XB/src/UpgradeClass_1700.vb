@@ -32,12 +32,12 @@ Public Class UpgradeClass_1700
 
       c_ProjectPath = value
 
-      ' The path must contain a backslash, and the folder is everything before the last one, so
-      ' C:\p\a.xif gives C:\p. With no backslash the length becomes -1 and Mid throws.
-      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-      DataFolderPath = ProjectFolder & "\data"
-      LibraryFolderPath = ProjectFolder & "\library"
-      TagClickerFolderPath = ProjectFolder & "\tagclicker"
+      ' The path must contain a path separator, and the folder is everything before the last one, so
+      ' C:\p\a.xif gives C:\p. With no path separator the length becomes -1 and Mid throws.
+      ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+      DataFolderPath = ProjectFolder & "/data"
+      LibraryFolderPath = ProjectFolder & "/library"
+      TagClickerFolderPath = ProjectFolder & "/tagclicker"
 
     End Set
 
@@ -76,8 +76,8 @@ Public Class UpgradeClass_1700
       Call csCore.ModulesXAF.CreateDefaultTagClickerXAF(TagClickerFolderPath)
       ' The copy runs only when tagclicker.xaf is absent, so an existing file is kept and
       ' becomes the current one.
-      If Not File.Exists(TagClickerFolderPath & "\tagclicker.xaf") Then
-        File.Copy(TagClickerFolderPath & "\tagclickerdef.xaf", TagClickerFolderPath & "\tagclicker.xaf")
+      If Not File.Exists(TagClickerFolderPath & "/tagclicker.xaf") Then
+        File.Copy(TagClickerFolderPath & "/tagclickerdef.xaf", TagClickerFolderPath & "/tagclicker.xaf")
       End If
 
       '受け取ったタグクリッカーは無条件で現在のタグクリッカーとして設定する
@@ -85,10 +85,10 @@ Public Class UpgradeClass_1700
       Dim FileName As String '新しいタグクリッカー設定ファイル名
       ' A name stamped to the millisecond keeps the rename target apart from tagclicker.xaf and
       ' from earlier renamed files. Rename throws if the target already exists.
-      FileName = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
+      FileName = Strings.Format(Now, "yyyy.MM.dd.HH.mm.ss.fff") & ".xif"
 
       'タグクリッカーファイルをファイル名にしてリネーム
-      Rename(TagClickerFolderPath & "\tagclicker.xaf", TagClickerFolderPath & "\" & FileName)
+      Rename(TagClickerFolderPath & "/tagclicker.xaf", TagClickerFolderPath & "/" & FileName)
 
       'タグクリッカーの設定
       csCore.CatalogModules.WriteConfig(Me.ProjectPath, "Current TagClicker FileName", FileName)
@@ -100,7 +100,7 @@ Public Class UpgradeClass_1700
       Dim XEl As System.Xml.XmlElement
       Dim XAtr As System.Xml.XmlAttribute
 
-      TagClickerListPath = TagClickerFolderPath & "\list.xif"
+      TagClickerListPath = TagClickerFolderPath & "/list.xif"
 
       Call csCore.CoreModules.CreateNullCatalog(TagClickerListPath)
 

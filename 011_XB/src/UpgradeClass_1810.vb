@@ -33,9 +33,9 @@ Public Class UpgradeClass_1810
         End Get
         Set(ByVal Value As String)
             Me.c_ProjectPath = Value
-            ' Takes the part before the last "\": "C:\Lib\a.xml" gives "C:\Lib". A path without
-            ' "\" makes Mid throw.
-            Me.ProjectFolder = Mid(Me.c_ProjectPath, 1, InStrRev(Me.c_ProjectPath, "\") - 1)
+            ' Takes the part before the last path separator: "C:\Lib\a.xml" gives "C:\Lib". A path without a
+            ' separator makes Mid throw.
+            Me.ProjectFolder = Mid(Me.c_ProjectPath, 1, InStrRev(Me.c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
         End Set
     End Property
     ''' <summary>

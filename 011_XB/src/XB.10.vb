@@ -28,7 +28,7 @@ Partial Public Class XB
             '******************************************
             '* ライブラリ表示/タグ表示の場合
             '******************************************
-            Case xbDisplayMode.Library, xbDisplayMode.Tag
+            Case xbDisplayMode.Library, xbDisplayMode.Library
                 Select Case DisplayType
                     Case 1, 2
                         tslOBJECT.Text = "アルバム"
@@ -51,7 +51,7 @@ Partial Public Class XB
                 '******************************************
                 '* ビューボードの場合
                 '******************************************
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 tslOBJECT.Text = "-----"
 
         End Select
@@ -61,7 +61,7 @@ Partial Public Class XB
             '******************************************
             '* ライブラリ表示/タグ表示の場合
             '******************************************
-            Case xbDisplayMode.Library, xbDisplayMode.Tag
+            Case xbDisplayMode.Library, xbDisplayMode.Library
                 Select Case DisplayType
                     Case 1 'アルバムの場合
                         If dsCurrentBmp.Count = 0 Then
@@ -138,7 +138,7 @@ Partial Public Class XB
                 '******************************************
                 '* ビューボードの場合
                 '******************************************
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 objectName = "----------"
         End Select
         ' objectName starts as "", so any mode not handled above clears this label.
@@ -147,14 +147,14 @@ Partial Public Class XB
         '個数の場合
         currentFile = ""
         Select Case DisplayMode
-            Case xbDisplayMode.Library, xbDisplayMode.Tag
+            Case xbDisplayMode.Library, xbDisplayMode.Library
                 ' TargetIndex is zero-based. Index 4 of 1234 items shows "5 / 1,234", and 3
                 ' selected items add "(3)". With no items and TargetIndex -1, it shows "0 / 0".
                 currentFile = Format$(TargetIndex + 1, "#,##0") & " / " & Format$(dsCurrentBmp.Count, "#,##0")
                 If SelectedItemCount <> 0 Then
                     currentFile &= "(" & Format$(SelectedItemCount, "#,##0") & ")"
                 End If
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 currentFile = "----------"
         End Select
         tslOBJECT_COUNT.Text = currentFile
@@ -164,7 +164,7 @@ Partial Public Class XB
             '******************************************
             '* ライブラリ表示/タグ表示の場合
             '******************************************
-            Case xbDisplayMode.Library, xbDisplayMode.Tag
+            Case xbDisplayMode.Library, xbDisplayMode.Library
                 If dsCurrentBmp.Count = 0 Then
                     currentFileInfo = "(----------)"
                 Else
@@ -228,7 +228,7 @@ Partial Public Class XB
                 '******************************************
                 '* ビューボードの場合
                 '******************************************
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 currentFileInfo = "----------"
         End Select
         tslFILEINFO.Text = currentFileInfo
@@ -245,6 +245,14 @@ Partial Public Class XB
         End If
     End Function
 #End Region
+
+    ''' <summary>
+    ''' Start of a session: no project is open, and the form is a plain window.
+    ''' </summary>
+    Private Sub XB_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        InitForm()
+        SetWindowMode(xbWindowMode.Window)
+    End Sub
 
     Private Sub InitForm()
         ' Processing is true from here until it is cleared again after the status labels and

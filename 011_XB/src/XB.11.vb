@@ -25,7 +25,7 @@ Partial Public Class XB
         DisplayMode = value
 
         Select Case value
-            Case xbDisplayMode.Initialize
+            Case xbDisplayMode.None
 
                 '各ImageViewerへ移動
                 mnuMODE_LIBRARY.Checked = False
@@ -35,12 +35,12 @@ Partial Public Class XB
                 ' left in whatever state they already had.
                 Me.TableLayoutPanel3.RowStyles(1).Height = 0
                 Me.TableLayoutPanel3.RowStyles(2).Height = 0
-                Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Visible_none
-                Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.Visible_none
+                Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Hidden
+                Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.Hidden
                 Me.LibraryViewDispSet(Me.LibraryViewVisibleType)
                 Me.FileInfoViewDispSet(Me.FileInfoViewVisibleType)
 
-            Case xbDisplayMode.Library_Index
+            Case xbDisplayMode.Library
 
                 mnuMODE_LIBRARY.Checked = True
                 mnuMODE_VIEWER.Checked = False
@@ -99,7 +99,7 @@ Partial Public Class XB
                 Me.ActiveControl = Me.pnlVIEWBOARD
                 Me.Cursor = Cursors.Default
 
-            Case xbDisplayMode.Viewer_Index
+            Case xbDisplayMode.Viewer
 
                 mnuMODE_LIBRARY.Checked = False
                 mnuMODE_VIEWER.Checked = True
@@ -144,9 +144,9 @@ Partial Public Class XB
 
                 '各パネル類を非表示にする
                 Me.LastLibraryViewVisibleType = Me.LibraryViewVisibleType
-                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Visible_none)
+                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Hidden)
                 Me.LastFileInfoViewVisibleType = Me.FileInfoViewVisibleType
-                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Visible_none)
+                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Hidden)
 
                 Me.PreviewView1.ResumeLayout()
                 Me.TableLayoutPanel3.ResumeLayout()
@@ -208,9 +208,9 @@ Partial Public Class XB
 
                 '各パネル類を非表示にする
                 Me.LastLibraryViewVisibleType = Me.LibraryViewVisibleType
-                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Visible_none)
+                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Hidden)
                 Me.LastFileInfoViewVisibleType = Me.FileInfoViewVisibleType
-                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Visible_none)
+                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Hidden)
 
                 ' In explorer and Danbooru modes the cell is assigned while the table is still
                 ' suspended. The view itself is configured after the table is visible again.
@@ -276,9 +276,9 @@ Partial Public Class XB
 
                 '各パネル類を非表示にする
                 Me.LastLibraryViewVisibleType = Me.LibraryViewVisibleType
-                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Visible_none)
+                Me.LibraryViewDispSet(xbLibraryViewVisibleType.Hidden)
                 Me.LastFileInfoViewVisibleType = Me.FileInfoViewVisibleType
-                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Visible_none)
+                Me.FileInfoViewDispSet(xbFileInfoViewVisibleType.Hidden)
 
                 Me.TableLayoutPanel3.SetColumn(Me.NetDanbooruView1, 1)
                 Me.TableLayoutPanel3.SetRow(Me.NetDanbooruView1, 3)
@@ -339,7 +339,7 @@ Partial Public Class XB
         ' Picture tools follow DisplayType, not the mode just set. They are updated on every mode
         ' change that gets past the early return.
         Select Case Me.DisplayType
-            Case xbFindType.Initialize, xbFindType.Explorer, xbFindType.Danbooru, xbFindType.Maintenance, xbFindType.Library_Setting
+            Case xbFindType.None, xbFindType.Explorer, xbFindType.Danbooru, xbFindType.Maintenance, xbFindType.Library_Setting
                 Me.PictureToolEnabledControl(False)
             Case Else
                 Me.PictureToolEnabledControl(True)
@@ -393,20 +393,20 @@ Partial Public Class XB
         ' There is no Case Else. A value outside these three writes nothing, and the stored key
         ' keeps its previous value.
         Select Case Me.LibraryViewVisibleType
-            Case xbLibraryViewVisibleType.Visible_none
+            Case xbLibraryViewVisibleType.Hidden
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "Library Tree Visible", "hidden")
-            Case xbLibraryViewVisibleType.Visible_Type1
+            Case xbLibraryViewVisibleType.Show_1
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "Library Tree Visible", "show_1")
-            Case xbLibraryViewVisibleType.Visible_Type2
+            Case xbLibraryViewVisibleType.Show_2
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "Library Tree Visible", "show_2")
         End Select
 
         Select Case Me.FileInfoViewVisibleType
-            Case xbFileInfoViewVisibleType.Visible_none
+            Case xbFileInfoViewVisibleType.Hidden
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "File Info Visible", "hidden")
-            Case xbFileInfoViewVisibleType.Visible_Type1
+            Case xbFileInfoViewVisibleType.Show_1
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "File Info Visible", "show_1")
-            Case xbFileInfoViewVisibleType.Visible_Type2
+            Case xbFileInfoViewVisibleType.Show_2
                 Call CatalogModules.WriteConfig(CurrentProjectPath, "File Info Visible", "show_2")
         End Select
 
@@ -452,7 +452,7 @@ Partial Public Class XB
             System.IO.Directory.CreateDirectory(CurrentProjectMaFolder)
         End If
 
-        Dim xmlFilePath As String = CurrentProjectMaFolder & "\" & CurrentMiniAlbumFileName
+        Dim xmlFilePath As String = CurrentProjectMaFolder & "/" & CurrentMiniAlbumFileName
         Dim mast As New CatalogEdit(xmlFilePath)
         Call mast.Create()
         Dim ma As New XmlDocument

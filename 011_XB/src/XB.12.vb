@@ -267,7 +267,7 @@ Partial Public Class XB
 
         ' Takes the text after the last backslash, so "C:\Pics\Trip" gives "Trip". With no
         ' backslash the whole path is used, and with a trailing backslash the name is empty.
-        Dim AlbumName As String = Mid(FolderPath, InStrRev(FolderPath, "\") + 1)
+        Dim AlbumName As String = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
         frmSplash = New csCore.SplashForm
         frmSplash.prgValue = 0
         frmSplash.prgMaximum = 1
@@ -301,14 +301,14 @@ Partial Public Class XB
             Return False
         End If
 
-        If LicenseMode = xbLicenseMode.Light Then
+        If LicenseMode = xbLicenseMode.Evaluation Then
             Dim TotalImgCnt As Integer = csCore.CoreModules.GetLibraryAllImageFileCountSetDoEvents(Me.CurrentProjectLibraryFolder)
         End If
 
         ' The album folder is named by the current time in seven dot-separated fields, from year
         ' down to milliseconds.
         Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
-        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "\" & LibFileName
+        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "/" & LibFileName
         '新規にアルバムを作成する
         CreateAlbum(AlbumName, LibFileName, FolderPath)
 
@@ -324,7 +324,7 @@ Partial Public Class XB
 
         ' CreateAlbum has already run with LibFileName, and the catalog lives inside that album
         ' folder.
-        Dim CatalogFilePath As String = LibFolder & "\catalog.xif"
+        Dim CatalogFilePath As String = LibFolder & "/catalog.xif"
         Dim cEdit As New csCore.CatalogEdit(CatalogFilePath)
         cEdit.Create()
 
@@ -413,7 +413,7 @@ Partial Public Class XB
         End If
 
         Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss")
-        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "\" & LibFileName
+        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "/" & LibFileName
         'アルバムを作成
         If Len(AlbumName) = 0 Then
             CreateAlbum(Format(Now, "yyyy-MM-dd-HH-mm-ss"), LibFileName, "")
@@ -421,7 +421,7 @@ Partial Public Class XB
             CreateAlbum(AlbumName, LibFileName, "")
         End If
 
-        If LicenseMode = xbLicenseMode.Light Then
+        If LicenseMode = xbLicenseMode.Evaluation Then
             Dim lngTotalImageCount As Integer = csCore.CoreModules.GetLibraryAllImageFileCountSetDoEvents(Me.CurrentProjectLibraryFolder)
         End If
 
@@ -518,7 +518,7 @@ Partial Public Class XB
         End If
 
         Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss")
-        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "\" & LibFileName
+        Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "/" & LibFileName
         'アルバムを作成
         If Len(AlbumName) = 0 Then
             CreateAlbum(Format(Now, "yyyy-MM-dd-HH-mm-ss"), LibFileName, "")
@@ -526,7 +526,7 @@ Partial Public Class XB
             CreateAlbum(AlbumName, LibFileName, "")
         End If
 
-        If LicenseMode = xbLicenseMode.Light Then
+        If LicenseMode = xbLicenseMode.Evaluation Then
             Dim lngTotalImageCount As Integer = csCore.CoreModules.GetLibraryAllImageFileCountSetDoEvents(Me.CurrentProjectLibraryFolder)
         End If
 

@@ -99,11 +99,11 @@ Partial Public Class XB
                             'アルバムディレクトリ名生成
                             DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                             'アルバムディレクトリパス生成
-                            NewDirPath = CurrentProjectLibraryFolder & "\" & DirName
+                            NewDirPath = CurrentProjectLibraryFolder & "/" & DirName
                             'アルバム作成
                             Me.CreateAlbum(Replace(PDF.PDFInfo.FileName, ".pdf", "", 1, -1, CompareMethod.Text), DirName, "")
                             'カタログ生成
-                            XMLPath = NewDirPath & "\" & "catalog.xif"
+                            XMLPath = NewDirPath & "/" & "catalog.xif"
                             CatalogEdit = New CatalogEdit(XMLPath)
                             CatalogEdit.Create()
                             'カタログを開く
@@ -164,7 +164,7 @@ Partial Public Class XB
 
                     Select Case Info.LoadType
                         ' XB_ARC entries use the built-in reader, which handles ZIP only.
-                        Case LoadArchiverLoadTypeInfo.XB_ARC
+                        Case LoadArchiverLoadTypeInfo.System
                             '内部処理
                             Select Case Info.Name
                                 Case "ZIP"
@@ -175,7 +175,7 @@ Partial Public Class XB
                             End Select
 
                         ' ExDll entries go through the archiver DLL wrappers, one per format.
-                        Case LoadArchiverLoadTypeInfo.ExDll
+                        Case LoadArchiverLoadTypeInfo.DLL
                             '統合アーカイバーDLL処理
                             Select Case Info.Name
                                 Case "ZIP"
@@ -279,7 +279,7 @@ Partial Public Class XB
                                 'アルバムディレクトリ名生成
                                 DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                                 'アルバムディレクトリパス生成
-                                NewDirPath = CurrentProjectLibraryFolder & "\" & DirName
+                                NewDirPath = CurrentProjectLibraryFolder & "/" & DirName
                                 'アルバム作成
                                 If ZIP.UseFolderName Then
                                     '１階層目のフォルダパスをアルバム名とする
@@ -289,7 +289,7 @@ Partial Public Class XB
                                     Me.CreateAlbum(Replace(ZIP.ZIPInfo.FileName, ".zip", ""), DirName, "")
                                 End If
                                 'カタログ生成
-                                XMLPath = NewDirPath & "\" & "catalog.xif"
+                                XMLPath = NewDirPath & "/" & "catalog.xif"
                                 CatalogEdit = New CatalogEdit(XMLPath)
                                 CatalogEdit.Create()
                                 'カタログを開く
@@ -427,11 +427,11 @@ Partial Public Class XB
                                     'アルバムディレクトリ名生成
                                     DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                                     'アルバムディレクトリパス生成
-                                    NewDirPath = CurrentProjectLibraryFolder & "\" & DirName
+                                    NewDirPath = CurrentProjectLibraryFolder & "/" & DirName
                                     'アルバム作成
                                     CreateAlbum(arc.FileName, DirName, "")
                                     'カタログ生成
-                                    XMLPath = NewDirPath & "\" & "catalog.xif"
+                                    XMLPath = NewDirPath & "/" & "catalog.xif"
                                     CatalogEdit = New CatalogEdit(XMLPath)
                                     CatalogEdit.Create()
                                     'カタログを開く

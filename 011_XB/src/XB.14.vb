@@ -34,7 +34,7 @@ Partial Public Class XB
         Enabled = False
         Try
             Dim ImportFileCount As Integer = 0
-            Dim TempFolder As String = CurrentProjectNetFolder & "\temp"
+            Dim TempFolder As String = CurrentProjectNetFolder & "/temp"
 
             If Directory.Exists(TempFolder) = False Then
                 Directory.CreateDirectory(TempFolder)
@@ -116,7 +116,7 @@ Partial Public Class XB
             '以降からモードにより処理ごとスルーすることとする
 
             'ノーティファイアイコンのタイトル
-            If WindowMode = xbWindowMode.NotifyIcon Then
+            If WindowMode = xbWindowMode.Notify Then
                 If Len(NETLib.HTMLInfo(NETLib.Index).Title) = 0 Then
                     NotifyIcon1.Text = "HTTPインポート中"
                 Else
@@ -162,7 +162,7 @@ Partial Public Class XB
                     End If
 
                     'ノーティファイアイコンのタイトル
-                    If WindowMode = xbWindowMode.NotifyIcon Then
+                    If WindowMode = xbWindowMode.Notify Then
                         If Len(NETLib.HTMLInfo(NETLib.Index).Title) = 0 Then
                             NotifyIcon1.Text = "HTTPインポート中" _
                                 & "( " & i + 1 & " / " & NETLib.ImageCount & " )"
@@ -182,7 +182,7 @@ Partial Public Class XB
                             ' The folder name is the import time to the second, in the form
                             ' year.month.day.hour.minute.second.
                             AlbumFolder = Format(Now, "yyyy.MM.dd.HH.mm.ss")
-                            CatalogFolder = CurrentProjectLibraryFolder & "\" & AlbumFolder
+                            CatalogFolder = CurrentProjectLibraryFolder & "/" & AlbumFolder
 
                             ' A nonzero length counts as True. An untitled page gets an album
                             ' named after its timestamp folder.
@@ -192,7 +192,7 @@ Partial Public Class XB
                                 CreateAlbum(AlbumFolder, AlbumFolder, "")
                             End If
 
-                            CatalogFile = CatalogFolder & "\" & "catalog.xif"
+                            CatalogFile = CatalogFolder & "/" & "catalog.xif"
                             Dim CatalogEdit As New CatalogEdit(CatalogFile)
                             CatalogEdit.Create()
                             ' One catalog document collects every imported image and is written
@@ -248,10 +248,10 @@ Partial Public Class XB
 
                         'ツールチップモード
                         Select Case WindowMode
-                            Case xbWindowMode.Main, _
-                                xbWindowMode.Catalog
+                            Case xbWindowMode.Window, _
+                                xbWindowMode.Window
                                 MsgBox((NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。")
-                            Case xbWindowMode.NotifyIcon
+                            Case xbWindowMode.Notify
                                 NotifyIcon1.BalloonTipTitle = "エラー"
                                 NotifyIcon1.BalloonTipText = (NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。"
                                 ' The balloon timeout is in milliseconds.
@@ -267,10 +267,10 @@ Partial Public Class XB
 
                 'ツールチップモード
                 Select Case WindowMode
-                    Case xbWindowMode.Main, _
-                        xbWindowMode.Catalog
+                    Case xbWindowMode.Window, _
+                        xbWindowMode.Window
                         MsgBox("画像情報がありません")
-                    Case xbWindowMode.NotifyIcon
+                    Case xbWindowMode.Notify
                         NotifyIcon1.BalloonTipTitle = "エラー"
                         NotifyIcon1.BalloonTipText = "画像情報がありません"
                         NotifyIcon1.ShowBalloonTip(500)
@@ -288,9 +288,9 @@ Partial Public Class XB
         Catch ex As Exception
             ' In Main and Catalog mode the exception is not shown. Only tray mode reports it.
             Select Case WindowMode
-                Case xbWindowMode.Main, _
-                    xbWindowMode.Catalog
-                Case xbWindowMode.NotifyIcon
+                Case xbWindowMode.Window, _
+                    xbWindowMode.Window
+                Case xbWindowMode.Notify
                     NotifyIcon1.BalloonTipTitle = "エラー"
                     NotifyIcon1.BalloonTipText = ex.Message
                     NotifyIcon1.ShowBalloonTip(500)
@@ -311,8 +311,8 @@ Partial Public Class XB
 
         ' Reached only after an Exit Try, because both Return statements skip it. The function
         ' then returns the default False after reactivating the window.
-        If WindowMode = xbWindowMode.Main OrElse _
-            WindowMode = xbWindowMode.Catalog Then
+        If WindowMode = xbWindowMode.Window OrElse _
+            WindowMode = xbWindowMode.Window Then
             Activate()
         End If
     End Function

@@ -23,9 +23,9 @@ Partial Public Class XB
             ' Connectivity is checked before the file. Only tray mode reports this failure;
             ' the window modes exit without a message, as with the other early exits below.
             Select Case WindowMode
-                Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+                Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                     'Window or Backgroud
-                Case csCore.xbWindowMode.IconTrayFront
+                Case csCore.xbWindowMode.Notify
                     'IconTray
                     NotifyIcon1.BalloonTipTitle = "エラー通知"
                     NotifyIcon1.BalloonTipText = "インターネットに接続されていません"
@@ -45,9 +45,9 @@ Partial Public Class XB
         If System.IO.File.Exists(Path) = False Then
             'ファイルがない
             Select Case WindowMode
-                Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+                Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                     'Window or Backgroud
-                Case csCore.xbWindowMode.IconTrayFront
+                Case csCore.xbWindowMode.Notify
                     'IconTray
                     NotifyIcon1.BalloonTipTitle = "エラー通知"
                     NotifyIcon1.BalloonTipText = "HTTPレスポンスファイルが存在しません"
@@ -67,9 +67,9 @@ Partial Public Class XB
         ' and later ends quietly with nothing queued.
         If Len(strs) = 0 Then
             Select Case WindowMode
-                Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+                Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                     'Window or Backgroud
-                Case csCore.xbWindowMode.IconTrayFront
+                Case csCore.xbWindowMode.Notify
                     'IconTray
                     NotifyIcon1.BalloonTipTitle = "エラー通知"
                     NotifyIcon1.BalloonTipText = "HTTPレスポンスファイルが不正です"
@@ -81,9 +81,9 @@ Partial Public Class XB
 
         End If
         Select Case WindowMode
-            Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+            Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                 'Window or Backgroud
-            Case csCore.xbWindowMode.IconTrayFront
+            Case csCore.xbWindowMode.Notify
                 'IconTray
                 NotifyIcon1.BalloonTipTitle = "開始通知"
                 NotifyIcon1.BalloonTipText = "HTTPレスポンスファイルによるインポートを開始しました"
@@ -100,14 +100,14 @@ Partial Public Class XB
 
         'DefaultPar
         Dim BaseCatalog As String = ""
-        Dim BaseCheck As csCore.HTTPImportCheckType = csCore.HTTPImportCheckType.FullProperty
+        Dim BaseCheck As csCore.HTTPImportCheckType = csCore.HTTPImportCheckType.Full
         Dim BaseMessage As csCore.HTTPImportMessageShowType
         ' In silent mode each link defaults to the counter-and-link balloon. Otherwise no
         ' per-link balloon is shown.
         If Me.__silent = True Then
-            BaseMessage = csCore.HTTPImportMessageShowType.NotComplete
+            BaseMessage = csCore.HTTPImportMessageShowType.Silent
         Else
-            BaseMessage = csCore.HTTPImportMessageShowType.All
+            BaseMessage = csCore.HTTPImportMessageShowType.Show
         End If
         Dim BaseResult As Boolean = False
         Dim BaseTargetLink As Boolean = False
@@ -378,28 +378,28 @@ Partial Public Class XB
                             Case "none"
                                 DefCheck = csCore.HTTPImportCheckType.None
                             Case "header"
-                                DefCheck = csCore.HTTPImportCheckType.KeyProperty
+                                DefCheck = csCore.HTTPImportCheckType.Header
                             Case "item"
-                                DefCheck = csCore.HTTPImportCheckType.ItemProeprty
+                                DefCheck = csCore.HTTPImportCheckType.Item
                             Case "full"
-                                DefCheck = csCore.HTTPImportCheckType.FullProperty
+                                DefCheck = csCore.HTTPImportCheckType.Full
                             Case Else
-                                DefCheck = csCore.HTTPImportCheckType.FullProperty
+                                DefCheck = csCore.HTTPImportCheckType.Full
                         End Select
                     End If
                     If InStr(lv, "--check ") > 0 Then
-                        DefCheck = csCore.HTTPImportCheckType.FullProperty
+                        DefCheck = csCore.HTTPImportCheckType.Full
                     End If
 
                     If InStr(lv, "-sf ") > 0 Then
-                        DefMessage = csCore.HTTPImportMessageShowType.Err
+                        DefMessage = csCore.HTTPImportMessageShowType.SilentFull
                     End If
                     ' When -sf and -s share a line, -s wins because it is checked later.
                     If InStr(lv, "-s ") > 0 Then
-                        DefMessage = csCore.HTTPImportMessageShowType.NotComplete
+                        DefMessage = csCore.HTTPImportMessageShowType.Silent
                     End If
                     If InStr(lv, "--s ") > 0 Then
-                        DefMessage = csCore.HTTPImportMessageShowType.All
+                        DefMessage = csCore.HTTPImportMessageShowType.Show
                     End If
 
                     If InStr(lv, "-lo ") > 0 Then    'Target Is Link Only
@@ -448,7 +448,7 @@ Partial Public Class XB
                         'タイプの設定 方法/区切り
                         Dim FA As New csCore.HTTPImportFilterInfo
                         FA.FilterValue = th
-                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.ContainToURL
+                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.Add
                         DefFilter.Add(FA)
                     End If
 
@@ -458,7 +458,7 @@ Partial Public Class XB
                         'タイプの設定 方法/区切り
                         Dim FA As New csCore.HTTPImportFilterInfo
                         FA.FilterValue = th
-                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.DownloadFilterByIf
+                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.Delete
                         DefFilter.Add(FA)
                     End If
 
@@ -472,7 +472,7 @@ Partial Public Class XB
                         'タイプの設定 方法/区切り
                         Dim FA As New csCore.HTTPImportFilterInfo
                         FA.FilterValue = th
-                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.ContainToURL
+                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.Add
                         DefFilterName.Add(FA)
                     End If
 
@@ -486,7 +486,7 @@ Partial Public Class XB
                         ' throws and aborts the whole import.
                         FA.FilterValue = Mid(th, 1, InStr(th, " ") - 1)
                         FA.FilterOptionValue = Mid(th, InStr(th, " ") + 1)
-                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.ReplaceToURL
+                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.Replace
                         DefFilterName.Add(FA)
                     End If
                     If InStr(lv, "-nfd ") > 0 Then
@@ -495,7 +495,7 @@ Partial Public Class XB
                         'タイプの設定 方法/区切り
                         Dim FA As New csCore.HTTPImportFilterInfo
                         FA.FilterValue = th
-                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.DownloadFilterByIf
+                        FA.FilterType = csCore.HTTPImportFilterTypeInfo.Delete
                         DefFilterName.Add(FA)
                     End If
 
@@ -549,9 +549,9 @@ Partial Public Class XB
             ' Any exception while parsing discards every entry queued so far, and nothing is
             ' imported.
             Select Case WindowMode
-                Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+                Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                     'Window or Backgroud
-                Case csCore.xbWindowMode.IconTrayFront
+                Case csCore.xbWindowMode.Notify
                     'IconTray
                     NotifyIcon1.BalloonTipTitle = "エラー通知"
                     NotifyIcon1.BalloonTipText = "HTTPレスポンスファイルのインポート時にエラーが発生しました"
@@ -580,16 +580,16 @@ Partial Public Class XB
             ' the link, Err shows only the counter, and All shows nothing. n counts from 1, so
             ' the first balloon reads 1 / total.
             Select Case WindowMode
-                Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+                Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                     'Window or Backgroud
-                Case csCore.xbWindowMode.IconTrayFront
+                Case csCore.xbWindowMode.Notify
                     'IconTray
                     Select Case Info.MessageShow
-                        Case csCore.HTTPImportMessageShowType.NotComplete
+                        Case csCore.HTTPImportMessageShowType.Silent
                             NotifyIcon1.BalloonTipTitle = "開始通知"
                             NotifyIcon1.BalloonTipText = "インポートを開始します( " & n & " / " & InfoList.Count & " )" + vbCrLf + Info.URL
                             NotifyIcon1.ShowBalloonTip(500)
-                        Case csCore.HTTPImportMessageShowType.Err
+                        Case csCore.HTTPImportMessageShowType.SilentFull
                             NotifyIcon1.BalloonTipTitle = "開始通知"
                             NotifyIcon1.BalloonTipText = "インポートを開始します( " & n & " / " & InfoList.Count & " )"
                             NotifyIcon1.ShowBalloonTip(500)
@@ -602,11 +602,11 @@ Partial Public Class XB
         Me.Enabled = True
         ' The window modes learn of completion only here, through a message box.
         Select Case WindowMode
-            Case csCore.xbWindowMode.WindowFront, csCore.xbWindowMode.WindowBack
+            Case csCore.xbWindowMode.Window, csCore.xbWindowMode.Window
                 'Window or Backgroud
                 MsgBox("完了しました")
                 Me.Activate()
-            Case csCore.xbWindowMode.IconTrayFront
+            Case csCore.xbWindowMode.Notify
                 'IconTray
                 NotifyIcon1.BalloonTipTitle = "完了通知"
                 NotifyIcon1.BalloonTipText = "HTTPレスポンスファイルによるインポートが完了しました"

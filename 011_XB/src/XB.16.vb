@@ -19,11 +19,11 @@ Partial Public Class XB
             Dim strTempFolderPath As String
 
             intCount = 0
-            strTempFolderPath = Me.CurrentProjectNetFolder & "\temp"
+            strTempFolderPath = Me.CurrentProjectNetFolder & "/temp"
             If System.IO.Directory.Exists(strTempFolderPath) = False Then
                 System.IO.Directory.CreateDirectory(strTempFolderPath)
             End If
-            If param.MessageShow = HTTPImportMessageShowType.Splash Then
+            If param.MessageShow = HTTPImportMessageShowType.Show Then
                 '起動
                 Me.frmSplash = New SplashForm()
                 Me.frmSplash.prgValue = 0
@@ -48,7 +48,7 @@ Partial Public Class XB
                 Next
                 Call System.IO.Directory.Delete(strDirectoryPath)
             Next
-            If param.MessageShow = HTTPImportMessageShowType.Splash Then
+            If param.MessageShow = HTTPImportMessageShowType.Show Then
                 Me.frmSplash.PerformStep()
                 Me.frmSplash.Msg = "HTMLファイル保存中・・・"
             End If
@@ -66,7 +66,7 @@ Partial Public Class XB
                 Call MsgBox(objXif.Ex.Message)
                 Return False
             Else
-                If param.MessageShow = HTTPImportMessageShowType.Splash Then
+                If param.MessageShow = HTTPImportMessageShowType.Show Then
                     Me.frmSplash.PerformStep()
                     Me.frmSplash.Msg = "HTMLファイル解析中・・・"
                 End If
@@ -103,8 +103,8 @@ Partial Public Class XB
                         If param.HistoryAdd = True Then
                             objXif.SaveHistory()
                         End If
-                        If Me.WindowMode = xbWindowMode.xbIntegration Then
-                            If param.MessageShow = HTTPImportMessageShowType.Balloon Then
+                        If Me.WindowMode = xbWindowMode.Notify Then
+                            If param.MessageShow = HTTPImportMessageShowType.Silent Then
                                 If Strings.Len(objXif.HTMLInfo(objXif.Index).Title) = 0 Then
                                     Me.NotifyIcon1.Text = "HTTPインポート中"
                                 Else
@@ -130,7 +130,7 @@ Partial Public Class XB
                             Dim newXIFFileName As String
                             newFolderName = ""
                             newFolderPath = ""
-                            If param.MessageShow = HTTPImportMessageShowType.Splash Then
+                            If param.MessageShow = HTTPImportMessageShowType.Show Then
                                 Me.frmSplash.prgValue = 0
                                 ' One step per image plus one for post-processing.
                                 Me.frmSplash.prgMaximum = objXif.ImageCount + 1
@@ -147,12 +147,12 @@ Partial Public Class XB
                             For n As Integer = 0 To objXif.ImageCount - 1
 
                                 Application.DoEvents()
-                                If param.MessageShow = HTTPImportMessageShowType.Splash Then
+                                If param.MessageShow = HTTPImportMessageShowType.Show Then
                                     Me.frmSplash.PerformStep()
                                     ' For example, n = 2 of 10 images shows "( 3 / 10 )".
                                     Me.frmSplash.Msg = "画像ファイルを保存しています( " & n + 1 & " / " & objXif.ImageCount & " )"
                                 End If
-                                If Me.WindowMode = xbWindowMode.xbIntegration Then
+                                If Me.WindowMode = xbWindowMode.Notify Then
                                     If Strings.Len(objXif.HTMLInfo(objXif.Index).Title) = 0 Then
                                         Me.NotifyIcon1.Text = "HTTPインポート中( " & n + 1 & " / " & objXif.ImageCount & " )"
                                     Else
@@ -165,7 +165,7 @@ Partial Public Class XB
                                     ' creates no album.
                                     If intCount = 0 Then
                                         newFolderName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
-                                        newFolderPath = Me.CurrentProjectLibraryFolder & "\" & newFolderName
+                                        newFolderPath = Me.CurrentProjectLibraryFolder & "/" & newFolderName
                                         '------------------------------------------------------------
                                         '■アルバムを作成
                                         If Len(objXif.HTMLInfo(objXif.Index).Title) <> 0 Then
@@ -177,7 +177,7 @@ Partial Public Class XB
                                         End If
                                         '------------------------------------------------------------
                                         '■xifファイル作成
-                                        newXIFFileName = newFolderPath & "\catalog.xif"
+                                        newXIFFileName = newFolderPath & "/catalog.xif"
                                         ' The new catalog is created and loaded once into
                                         ' xdoCatalog; ImportFile adds to that document, and it is
                                         ' written to disk only at the end.
@@ -207,7 +207,7 @@ Partial Public Class XB
                                 Call Me.SaveMainCatalog()
                                 Call xdoCatalog.Save(newXIFFileName)
 
-                                If param.MessageShow = HTTPImportMessageShowType.Splash Then
+                                If param.MessageShow = HTTPImportMessageShowType.Show Then
                                     Me.frmSplash.PerformStep()
                                     Me.frmSplash.Msg = "後処理中・・・"
                                 End If
@@ -225,10 +225,10 @@ Partial Public Class XB
                                 ' be saved.
                                 If intCount <> objXif.ImageCount Then
                                     Select Case Me.WindowMode
-                                        Case xbWindowMode.xbAlone, xbWindowMode.xbProject
+                                        Case xbWindowMode.Window, xbWindowMode.Window
                                             Call MsgBox(objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。")
-                                        Case xbWindowMode.xbIntegration
-                                            If param.MessageShow = HTTPImportMessageShowType.Balloon Then
+                                        Case xbWindowMode.Notify
+                                            If param.MessageShow = HTTPImportMessageShowType.Silent Then
                                                 Me.NotifyIcon1.BalloonTipTitle = "エラー"
                                                 Me.NotifyIcon1.BalloonTipText = objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。"
                                                 Call Me.NotifyIcon1.ShowBalloonTip(500)
@@ -238,10 +238,10 @@ Partial Public Class XB
                             End If
                         Else
                             Select Case Me.WindowMode
-                                Case xbWindowMode.xbAlone, xbWindowMode.xbProject
+                                Case xbWindowMode.Window, xbWindowMode.Window
                                     MsgBox("画像情報がありません")
-                                Case xbWindowMode.xbIntegration
-                                    If param.MessageShow = HTTPImportMessageShowType.Balloon Then
+                                Case xbWindowMode.Notify
+                                    If param.MessageShow = HTTPImportMessageShowType.Silent Then
                                         Me.NotifyIcon1.BalloonTipTitle = "エラー"
                                         Me.NotifyIcon1.BalloonTipText = "画像情報がありません"
                                         Call Me.NotifyIcon1.ShowBalloonTip(500)
@@ -258,8 +258,8 @@ Partial Public Class XB
             ' Alone and Project modes show nothing on an exception; only Integration mode shows a
             ' balloon, whatever MessageShow is.
             Select Case Me.WindowMode
-                Case xbWindowMode.xbAlone, xbWindowMode.xbProject
-                Case xbWindowMode.xbIntegration
+                Case xbWindowMode.Window, xbWindowMode.Window
+                Case xbWindowMode.Notify
                     Me.NotifyIcon1.BalloonTipTitle = "エラー"
                     Me.NotifyIcon1.BalloonTipText = ex.Message
                     Call Me.NotifyIcon1.ShowBalloonTip(500)
@@ -269,7 +269,7 @@ Partial Public Class XB
             objXif = Nothing
             ' Finally also runs on the early Return False after a failed GetResponse, so the
             ' splash is closed on every path.
-            If param.MessageShow = HTTPImportMessageShowType.Splash Then
+            If param.MessageShow = HTTPImportMessageShowType.Show Then
                 Me.frmSplash.Close()
                 Me.frmSplash.Dispose()
                 Me.frmSplash = Nothing
@@ -315,17 +315,17 @@ Partial Public Class XB
             Dim NewFilePath As String
 
             ' Only the name after the last backslash is kept for the destination.
-            If Strings.InStr(FilePath, "\") > 0 Then
-                NewFilePath = NewFolderPath & "\" & Strings.Mid(FilePath, Strings.InStrRev(FilePath, "\") + 1)
+            If Strings.InStr(FilePath, IO.Path.DirectorySeparatorChar) > 0 Then
+                NewFilePath = NewFolderPath & "/" & Strings.Mid(FilePath, Strings.InStrRev(FilePath, IO.Path.DirectorySeparatorChar) + 1)
             Else
-                NewFilePath = NewFolderPath & "\" & FilePath
+                NewFilePath = NewFolderPath & "/" & FilePath
             End If
 
             Dim x1 As String
             ' The thumbnail path is the library path with every "library" replaced by "thumb", so
             ' the thumbnail folder depends on that exact substring appearing in the path.
             x1 = Strings.Replace(NewFilePath, "library", "thumb")
-            x1 = Strings.Mid(x1, 1, Strings.InStrRev(x1, "\") - 1)
+            x1 = Strings.Mid(x1, 1, Strings.InStrRev(x1, IO.Path.DirectorySeparatorChar) - 1)
             If System.IO.Directory.Exists(x1) = False Then
                 System.IO.Directory.CreateDirectory(x1)
             End If
@@ -391,7 +391,7 @@ Partial Public Class XB
             Dim strFolderName As String
             ' The last path segment is the album key, the same folder name that was passed to
             ' CreateAlbum.
-            strFolderName = Strings.Mid(NewFolderPath, Strings.InStrRev(NewFolderPath, "\") + 1)
+            strFolderName = Strings.Mid(NewFolderPath, Strings.InStrRev(NewFolderPath, IO.Path.DirectorySeparatorChar) + 1)
 
             '■カウント値一括
             '---------------------------------------------------------------------------------------------
@@ -450,9 +450,9 @@ Partial Public Class XB
         Try
             Dim x1 As String
             Dim NewFilePath As String
-            NewFilePath = FolderPath & "\" & FileName
+            NewFilePath = FolderPath & "/" & FileName
             x1 = Strings.Replace(NewFilePath, "library", "thumb")
-            x1 = Strings.Mid(x1, 1, Strings.InStrRev(x1, "\") - 1)
+            x1 = Strings.Mid(x1, 1, Strings.InStrRev(x1, IO.Path.DirectorySeparatorChar) - 1)
 
 
             '##################################################################################################
@@ -463,7 +463,7 @@ Partial Public Class XB
             '-------------------------------------------------------
             Dim strCatalogPath As String
             Dim xifCatalog As CatalogEdit
-            strCatalogPath = FolderPath & "\catalog.xif"
+            strCatalogPath = FolderPath & "/catalog.xif"
             xifCatalog = New CatalogEdit(strCatalogPath)
             xifCatalog.Create()
 
@@ -578,8 +578,8 @@ Partial Public Class XB
     Private Sub TagAdd(ByVal TagName As String)
 
         ' The folder is created first because both the new ID and its catalog file use it.
-        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "\tag") = False Then
-            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "\tag")
+        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "/tag") = False Then
+            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "/tag")
         End If
 
         Dim stcTagInfo As New TagInfo
@@ -589,10 +589,10 @@ Partial Public Class XB
         stcTagInfo.LibraryVisible = True
         stcTagInfo.ListVisible = True
         stcTagInfo.LinkTag = New List(Of TagInfo)
-        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(Me.CurrentProjectIndexFolder & "\tag")
+        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(Me.CurrentProjectIndexFolder & "/tag")
 
         Me.TagList.Add(stcTagInfo)
-        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "\tag", stcTagInfo.TagID, ".xif")
+        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "/tag", stcTagInfo.TagID, ".xif")
         xifCatalog.Create()
 
     End Sub
@@ -603,8 +603,8 @@ Partial Public Class XB
     ''' </summary>
     Private Sub TagAdd(ByVal TagName As String, ByRef TagLists As List(Of TagInfo))
 
-        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "\tag") = False Then
-            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "\tag")
+        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "/tag") = False Then
+            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "/tag")
         End If
 
         Dim stcTagInfo As New TagInfo
@@ -614,10 +614,10 @@ Partial Public Class XB
         stcTagInfo.LibraryVisible = True
         stcTagInfo.ListVisible = True
         stcTagInfo.LinkTag = New List(Of TagInfo)
-        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(Me.CurrentProjectIndexFolder & "\tag")
+        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(Me.CurrentProjectIndexFolder & "/tag")
 
         TagLists.Add(stcTagInfo)
-        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "\tag", stcTagInfo.TagID, ".xif")
+        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "/tag", stcTagInfo.TagID, ".xif")
         xifCatalog.Create()
 
     End Sub
@@ -626,8 +626,8 @@ Partial Public Class XB
     ''' Adds a queue with count 0 and an empty catalog, and returns the new queue ID.
     ''' </summary>
     Private Function QueueAdd(ByVal QueueName As String) As String
-        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "\queue") = False Then
-            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "\queue")
+        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "/queue") = False Then
+            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "/queue")
         End If
 
         Dim stcQueueInfo As New QueueInfo
@@ -636,10 +636,10 @@ Partial Public Class XB
         stcQueueInfo.GroupID = "none"
         stcQueueInfo.LibraryVisible = True
         stcQueueInfo.ListVisible = True
-        stcQueueInfo.QueueID = csCore.ProjectEdit.GetNewQueueID(Me.CurrentProjectIndexFolder & "\queue")
+        stcQueueInfo.QueueID = csCore.ProjectEdit.GetNewQueueID(Me.CurrentProjectIndexFolder & "/queue")
 
         Me.QueueList.Add(stcQueueInfo)
-        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "\queue", stcQueueInfo.QueueID, ".xif")
+        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "/queue", stcQueueInfo.QueueID, ".xif")
         xifCatalog.Create()
         Return stcQueueInfo.QueueID
 
@@ -660,10 +660,10 @@ Partial Public Class XB
         stcKeywordInfo.ID = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
 
         Me.KeywordList.Add(stcKeywordInfo)
-        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "\keyword") = False Then
-            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "\keyword")
+        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "/keyword") = False Then
+            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "/keyword")
         End If
-        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "\keyword", stcKeywordInfo.ID, ".xif")
+        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "/keyword", stcKeywordInfo.ID, ".xif")
         xifCatalog.Create()
 
     End Sub

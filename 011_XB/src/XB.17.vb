@@ -16,7 +16,7 @@ Partial Public Class XB
     ''' through the ByRef parameter and saved here.
     ''' </summary>
     Private Sub WriteFileInfo(ByVal FolderPath As String, ByVal FilePath As String, ByVal ImageWidth As Integer, ByVal ImageHeight As Integer, Optional ByVal el As ExifLib = Nothing, Optional ByRef XmlDocument As Xml.XmlDocument = Nothing)
-        Dim ProjectPath As String = FolderPath & "\" & "catalog.xif"
+        Dim ProjectPath As String = FolderPath & "/" & "catalog.xif"
 
         Dim CloseFlag As Boolean = True
         If IsNothing(XmlDocument) Then
@@ -131,8 +131,8 @@ Partial Public Class XB
     Private Sub WriteFileInfoForForm(ByVal FolderPath As String, ByVal FileName As String)
         ' Folder path relative to the library: library "C:\Lib" and FolderPath "C:\Lib\A\B" give
         ' "A\B".
-        Dim DispFolder As String = Replace(FolderPath, CurrentProjectLibraryFolder & "\", "")
-        Dim ProjectPath As String = FolderPath & "\" & "catalog.xif"
+        Dim DispFolder As String = Replace(FolderPath, CurrentProjectLibraryFolder & "/", "")
+        Dim ProjectPath As String = FolderPath & "/" & "catalog.xif"
 
         Dim newPC As New CatalogEdit(ProjectPath)
         newPC.Create()
@@ -385,7 +385,7 @@ Partial Public Class XB
 
             Dim newfilepath As Xml.XmlAttribute
             newfilepath = catalogDoc.CreateAttribute("Path")
-            newfilepath.Value = fi.FolderPath & "\" & fi.FileName
+            newfilepath.Value = fi.FolderPath & "/" & fi.FileName
 
             newfileN.Attributes.Append(newfilepath)
 
@@ -454,7 +454,7 @@ Partial Public Class XB
                         Case "file"
                             ' The path must match exactly the string built as FolderPath & "\" &
                             ' FileName, compared under Option Compare.
-                            If t.Attributes.GetNamedItem("Path").Value = fi.FolderPath & "\" & fi.FileName Then
+                            If t.Attributes.GetNamedItem("Path").Value = fi.FolderPath & "/" & fi.FileName Then
                                 fileAddFlag = True
                                 Exit For
                             End If
@@ -527,7 +527,7 @@ Partial Public Class XB
 
             Dim newfilepath As Xml.XmlAttribute
             newfilepath = catalogDoc.CreateAttribute("Path")
-            newfilepath.Value = fi.FolderPath & "\" & fi.FileName
+            newfilepath.Value = fi.FolderPath & "/" & fi.FileName
 
             newfileN.Attributes.Append(newfilepath)
 
@@ -566,7 +566,7 @@ Partial Public Class XB
             newfileN = catalogDoc.CreateElement("file")
             Dim newfilepath As Xml.XmlAttribute
             newfilepath = catalogDoc.CreateAttribute("Path")
-            newfilepath.Value = fi.FolderPath & "\" & fi.FileName
+            newfilepath.Value = fi.FolderPath & "/" & fi.FileName
             newfileN.Attributes.Append(newfilepath)
             ' fin is set here because linkFlag is True.
             fin.AppendChild(newfileN)
@@ -595,10 +595,10 @@ Partial Public Class XB
 
                 Dim fi As csFileInfo = dsCurrentBmp(keyInt).FileInfo
                 ' Items that are not File_Link are skipped without notice.
-                If fi.InfoType = csFileInfoType.File_Link Then
+                If fi.InfoType = csFileInfoType.WinFile Then
                     AddLinkFileInfoForForm(CurrentProjectLinkFolder, fi.Hash, fi)
 
-                    fi.State = csFileInfoStateType.Filedel_catalog_add_link
+                    fi.State = csFileInfoStateType.Link
                     ' The changed state is stored back into the list so the redraw below shows it.
                     dsCurrentBmp(keyInt).FileInfo = fi
                 End If
@@ -613,7 +613,7 @@ Partial Public Class XB
 
 
     Private Sub WriteFileInfoTag(ByVal FolderPath As String, ByVal FileName As String)
-        Dim ProjectPath As String = FolderPath & "\" & "catalog.xif"
+        Dim ProjectPath As String = FolderPath & "/" & "catalog.xif"
 
         Dim newPC As New CatalogEdit(ProjectPath)
         newPC.Create()
@@ -673,7 +673,7 @@ Partial Public Class XB
     ''' across calls.
     ''' </summary>
     Private Sub WriteFileInfoTagAdd(ByVal FolderPath As String, ByVal FileName As String, ByVal NewTag As String, Optional ByRef TagCatalogDocHash As Hashtable = Nothing)
-        Dim ProjectPath As String = FolderPath & "\" & "catalog.xif"
+        Dim ProjectPath As String = FolderPath & "/" & "catalog.xif"
         Dim newPC As New CatalogEdit(ProjectPath)
         newPC.Create()
 

@@ -45,10 +45,10 @@ Partial Public Class XB
 		Dim DstFileName As String
 
 		'移動元はライブラリフォルダまでのパスをトリム
-		SrcAlbumName = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "\", "")
+		SrcAlbumName = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "/", "")
 		' Album names are paths relative to the library folder. For example, library "D:\Lib" and
 		' folder "D:\Lib\Trip\Day1" give "Trip\Day1".
-		DstAlbumName = Replace(DstFolderPath, CurrentProjectLibraryFolder & "\", "")
+		DstAlbumName = Replace(DstFolderPath, CurrentProjectLibraryFolder & "/", "")
 
 		Dim FileCount As Integer = 0
 		Dim counter As Integer = 0
@@ -72,8 +72,8 @@ Partial Public Class XB
 			frmSplash.Show(Me)
 		End If
 
-		Dim SrcXmlPath As String = SrcFolderPath & "\catalog.xif"
-		Dim DstXmlPath As String = DstFolderPath & "\catalog.xif"
+		Dim SrcXmlPath As String = SrcFolderPath & "/catalog.xif"
+		Dim DstXmlPath As String = DstFolderPath & "/catalog.xif"
 
 		Dim SrcXmlDoc As New System.Xml.XmlDocument
 		SrcXmlDoc.Load(SrcXmlPath)
@@ -99,7 +99,7 @@ Partial Public Class XB
 				' Nothing for a missing one, and reading .Value then throws.
 				SrcFileName = xmlNode.Attributes.GetNamedItem("Name").Value
 				DstFileName = xmlNode.Attributes.GetNamedItem("Name").Value
-				While File.Exists(DstFolderPath & "\" & DstFileName)
+				While File.Exists(DstFolderPath & "/" & DstFileName)
 					' The suffix is always built from the source name, so suffixes never stack.
 					' For example, "cat.jpg" tries "cat(2).jpg", then "cat(3).jpg", until a free
 					' name is found.
@@ -111,8 +111,8 @@ Partial Public Class XB
 					' Thumbnails live at the album path with "library" replaced by "thumb". The
 					' thumbnail moves before the image. If either Move throws, the entry stays in
 					' the source catalog and is counted as not moved.
-					File.Move(Replace(SrcFolderPath, "library", "thumb") & "\" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "\" & DstFileName)
-					File.Move(SrcFolderPath & "\" & SrcFileName, DstFolderPath & "\" & DstFileName)
+					File.Move(Replace(SrcFolderPath, "library", "thumb") & "/" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "/" & DstFileName)
+					File.Move(SrcFolderPath & "/" & SrcFileName, DstFolderPath & "/" & DstFileName)
 					move_ok = True
 				Catch ex As Exception
 					move_ok = False
@@ -238,7 +238,7 @@ Partial Public Class XB
 		' left behind.
 		If counter <> 0 AndAlso MoveCount <> 0 Then
 			If counter = MoveCount Then
-				If System.IO.File.Exists(SrcFolderPath & "\catalog.xif") Then System.IO.File.Delete(SrcFolderPath & "\catalog.xif")
+				If System.IO.File.Exists(SrcFolderPath & "/catalog.xif") Then System.IO.File.Delete(SrcFolderPath & "/catalog.xif")
 				If System.IO.Directory.Exists(SrcFolderPath) Then
 					' Leftover files go to the unregistered folder first, because Directory.Delete
 					' without the recursive flag throws on a folder that still holds files.
@@ -263,12 +263,12 @@ Partial Public Class XB
 		Dim current As DateTime = Now
 		Dim current_str As String = Format(current, "yyyy.MM.dd.HH.mm.ss.fff")
 
-		Dim UnknownAlbum As String = CurrentProjectUnknownFolder & "\" & current_str
+		Dim UnknownAlbum As String = CurrentProjectUnknownFolder & "/" & current_str
 		If Not Directory.Exists(UnknownAlbum) Then Directory.CreateDirectory(UnknownAlbum)
 
 		For Each FileName As String In Directory.GetFiles(FolderPath)
 			' The file keeps its own name, the text after the last backslash.
-			File.Move(FileName, UnknownAlbum & "\" & Mid(FileName, InStrRev(FileName, "\") + 1))
+			File.Move(FileName, UnknownAlbum & "/" & Mid(FileName, InStrRev(FileName, IO.Path.DirectorySeparatorChar) + 1))
 		Next
 
 	End Sub
@@ -288,8 +288,8 @@ Partial Public Class XB
 		Dim SrcAlbumIndex As Integer
 		Dim DstAlbumIndex As Integer
 
-		Dim SrcXmlPath As String = SrcFolderPath & "\catalog.xif"
-		Dim DstXmlPath As String = DstFolderPath & "\catalog.xif"
+		Dim SrcXmlPath As String = SrcFolderPath & "/catalog.xif"
+		Dim DstXmlPath As String = DstFolderPath & "/catalog.xif"
 
 		Dim SrcXmlDoc As New System.Xml.XmlDocument
 		SrcXmlDoc.Load(SrcXmlPath)
@@ -306,7 +306,7 @@ Partial Public Class XB
 					' The destination name is derived from the source name with the same
 					' numbered-suffix rule, whatever DstFileName was passed in.
 					DstFileName = xmlNode.Attributes.GetNamedItem("Name").Value
-					While System.IO.File.Exists(DstFolderPath & "\" & DstFileName)
+					While System.IO.File.Exists(DstFolderPath & "/" & DstFileName)
 						DstFileName = Mid(SrcFileName, 1, InStrRev(SrcFileName, ".") - 1) & "(" & count & ")" & Mid(SrcFileName, InStrRev(SrcFileName, "."))
 						count = count + 1
 					End While
@@ -343,8 +343,8 @@ Partial Public Class XB
 					index.Value = xmlNode.Attributes.GetNamedItem("Index").Value
 					' Album names are paths relative to the library folder, as in
 					' MoveFileInfoOnAlbumToAlbum.
-					Dim album As String = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "\", "")
-					DstFilePath = Replace(DstFolderPath, CurrentProjectLibraryFolder & "\", "")
+					Dim album As String = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "/", "")
+					DstFilePath = Replace(DstFolderPath, CurrentProjectLibraryFolder & "/", "")
 					SrcAlbumIndex = csCore.ProjectEdit.GetAlbumIndex(Me.AlbumList, album)
 					DstAlbumIndex = csCore.ProjectEdit.GetAlbumIndex(Me.AlbumList, DstFilePath)
 					Dim node As XmlElement
@@ -388,8 +388,8 @@ Partial Public Class XB
 
 					' Here the image moves before its thumbnail with no Try. A failed move
 					' propagates out before either catalog is saved.
-					System.IO.File.Move(SrcFolderPath & "\" & SrcFileName, DstFolderPath & "\" & DstFileName)
-					System.IO.File.Move(Replace(SrcFolderPath, "library", "thumb") & "\" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "\" & DstFileName)
+					System.IO.File.Move(SrcFolderPath & "/" & SrcFileName, DstFolderPath & "/" & DstFileName)
+					System.IO.File.Move(Replace(SrcFolderPath, "library", "thumb") & "/" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "/" & DstFileName)
 
 					' The source count goes down by one and the destination count up by one,
 					' keeping their sum.

@@ -34,7 +34,7 @@ Partial Public Class XB
                 DstFileName = I.Attributes.GetNamedItem("Name").Value
                 ' The suffix is always built from the original name. If "cat.jpg" and "cat(2).jpg"
                 ' exist, the result is "cat(3).jpg", never "cat(2)(3).jpg".
-                While File.Exists(DstFolderPath & "\" & DstFileName)
+                While File.Exists(DstFolderPath & "/" & DstFileName)
                     DstFileName = Mid(SrcFileName, 1, InStrRev(SrcFileName, ".") - 1)
                     DstFileName = DstFileName & "(" & CStr(ItemPassed) & ")" & Mid(SrcFileName, InStrRev(SrcFileName, "."))
                     ItemPassed = ItemPassed + 1
@@ -77,8 +77,8 @@ Partial Public Class XB
                 ' Album paths are relative to the library folder, which is the key GetAlbumIndex
                 ' and the tag and keyword indexes use. For example, "<library>\Trip" becomes
                 ' "Trip".
-                SrcAlbumPath = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "\", "")
-                DstAlbumPath = Replace(DstFolderPath, CurrentProjectLibraryFolder & "\", "")
+                SrcAlbumPath = Replace(SrcFolderPath, CurrentProjectLibraryFolder & "/", "")
+                DstAlbumPath = Replace(DstFolderPath, CurrentProjectLibraryFolder & "/", "")
                 SrcAlbumIndex = GetAlbumIndex(AlbumList, SrcAlbumPath)
                 DstAlbumIndex = GetAlbumIndex(AlbumList, DstAlbumPath)
                 For Each Tag As XmlElement In I.ChildNodes
@@ -89,7 +89,7 @@ Partial Public Class XB
                         Dim NewTagInfo As XmlElement = DstXmlDocument.CreateElement("tag")
                         NewTagInfo.InnerText = Tag.InnerText
                         NewFileElement.AppendChild(NewTagInfo)
-                        TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, NewTagInfo.InnerText, DstAlbumPath, DstFileName, Nothing, csFileInfoType.Image, "")
+                        TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, NewTagInfo.InnerText, DstAlbumPath, DstFileName, Nothing, csFileInfoType.XBFile, "")
                     End If
                 Next
                 ' Len returns a number, and any nonzero length counts as True. An empty keyword
@@ -125,11 +125,11 @@ Partial Public Class XB
                 NewFileElement.Attributes.Append(AttributeKey)
                 NewFileElement.Attributes.Append(AttributeIndex)
                 DstXmlDocument("root").AppendChild(NewFileElement)
-                File.Move(SrcFolderPath & "\" & SrcFileName, DstFolderPath & "\" & DstFileName)
+                File.Move(SrcFolderPath & "/" & SrcFileName, DstFolderPath & "/" & DstFileName)
                 ' The thumbnail folder mirrors the library folder, with every "library" in the
                 ' path replaced by "thumb" (case-sensitive). For example, "...\library\Trip"
                 ' becomes "...\thumb\Trip".
-                File.Move(Replace(SrcFolderPath, "library", "thumb") & "\" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "\" & DstFileName)
+                File.Move(Replace(SrcFolderPath, "library", "thumb") & "/" & SrcFileName, Replace(DstFolderPath, "library", "thumb") & "/" & DstFileName)
                 ' Each entry is read, changed and stored back, so the list keeps the new count
                 ' even if AlbumInfo is a structure.
                 Dim NA As AlbumInfo = AlbumList(SrcAlbumIndex)

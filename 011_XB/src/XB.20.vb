@@ -29,7 +29,7 @@ Partial Public Class XB
 
         ' Shortcuts only apply in Normal_MODE. Any other mode ignores all keys here, including the
         ' context-menu key.
-        If Me.DisplayMode <> xbDisplayMode.Normal_MODE Then
+        If Me.DisplayMode <> xbDisplayMode.Library Then
             Exit Sub
         End If
 
@@ -106,11 +106,11 @@ Partial Public Class XB
 
 
                         Select Case Me.DisplayType
-                            Case xbFindType.OnePicture,
-                                    xbFindType.TagOnePicture,
-                                    xbFindType.KeywordOnePicture,
+                            Case xbFindType.AlbumFile,
+                                    xbFindType.TagFile,
+                                    xbFindType.KeywordFile,
                                     xbFindType.Trush,
-                                    xbFindType.FindResult
+                                    xbFindType.FindFile
 
                                 ' "1" or an absent setting uses the built-in view. "2" uses the
                                 ' external program stored under "Open App 2 Path". Any other value
@@ -120,7 +120,7 @@ Partial Public Class XB
                                 'V1.6.3.2
                                 If OpenFLG = "1" OrElse OpenFLG = "" Then
                                     '最初に配置されているアプリケーションで開く
-                                    If Me.dsCurrentBmp(TargetIndex).FileInfo.InfoType = csFileInfoType.Explorer Then
+                                    If Me.dsCurrentBmp(TargetIndex).FileInfo.InfoType = csFileInfoType.WinFolder Then
 
                                         ' Opening a folder entry means selecting and expanding the
                                         ' child of the current explorer node named like the
@@ -132,7 +132,7 @@ Partial Public Class XB
                                             ' This keeps the last path segment, so
                                             ' "C:\Photos\Trip" becomes "Trip". With no backslash,
                                             ' InStrRev returns 0 and the whole string is kept.
-                                            selName = Mid(selName, InStrRev(selName, "\") + 1)
+                                            selName = Mid(selName, InStrRev(selName, IO.Path.DirectorySeparatorChar) + 1)
 
                                             If cnode.Text = selName Then
 
@@ -155,12 +155,12 @@ Partial Public Class XB
                                     OpenPictureProgramView(ReadConfig(CurrentProjectPath, "Open App 2 Path"), TargetIndex, False)
 
                                 Else
-                                    If Me.dsCurrentBmp(TargetIndex).FileInfo.InfoType = csFileInfoType.Explorer Then
+                                    If Me.dsCurrentBmp(TargetIndex).FileInfo.InfoType = csFileInfoType.WinFolder Then
 
                                         For Each cnode As cstreenode In trvEXPLORER.SelectedNode.Nodes
                                             Dim selName As String = Me.dsCurrentBmp(TargetIndex).FolderPath
 
-                                            selName = Mid(selName, InStrRev(selName, "\") + 1)
+                                            selName = Mid(selName, InStrRev(selName, IO.Path.DirectorySeparatorChar) + 1)
 
                                             If cnode.Text = selName Then
 
@@ -427,10 +427,10 @@ Partial Public Class XB
                 ' This toggles between the two display modes. ChangeSelectOption runs after the
                 ' switch.
                 Case "CHANGE_MODE"
-                    If DisplayMode = xbDisplayMode.Normal_MODE Then
-                        ChangeDisplayMode(xbDisplayMode.MiniAlbum_MODE)
+                    If DisplayMode = xbDisplayMode.Library Then
+                        ChangeDisplayMode(xbDisplayMode.Viewer)
                     Else
-                        ChangeDisplayMode(xbDisplayMode.Normal_MODE)
+                        ChangeDisplayMode(xbDisplayMode.Library)
                     End If
                     ChangeSelectOption()
                 Case "DISP_ALBUM"
@@ -481,17 +481,17 @@ Partial Public Class XB
                     ' Only album, tag and keyword views, and their single-picture views, open a
                     ' manager. Other display types do nothing.
                     If DisplayType = xbFindType.Album OrElse
-                                    DisplayType = xbFindType.OnePicture Then
+                                    DisplayType = xbFindType.AlbumFile Then
                         OpenAlbumManager()
 
                     End If
                     If DisplayType = xbFindType.Tag OrElse
-                                    DisplayType = xbFindType.TagOnePicture Then
+                                    DisplayType = xbFindType.TagFile Then
                         OpenTagManager()
 
                     End If
                     If DisplayType = xbFindType.Keyword OrElse
-                                    DisplayType = xbFindType.KeywordOnePicture Then
+                                    DisplayType = xbFindType.KeywordFile Then
                         OpenKeywordManager()
 
                     End If
@@ -586,7 +586,7 @@ Partial Public Class XB
     Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
 
         ' Without a license mode, closing proceeds with no confirmation and no saving.
-        If LicenseMode = xbLicenseMode.LM_Nothing Then
+        If LicenseMode = xbLicenseMode.None Then
             Exit Sub
         End If
 
@@ -634,20 +634,20 @@ Partial Public Class XB
         End If
 
         Select Case Me.DisplayType
-            Case xbFindType.OnePicture, xbFindType.TagOnePicture, xbFindType.KeywordOnePicture
-                If Me.DisplayType = xbFindType.OnePicture Then
-                    DeleteState(xbFindType.OnePicture)
-                    Me.DisplayType = xbFindType.Nomal
+            Case xbFindType.AlbumFile, xbFindType.TagFile, xbFindType.KeywordFile
+                If Me.DisplayType = xbFindType.AlbumFile Then
+                    DeleteState(xbFindType.AlbumFile)
+                    Me.DisplayType = xbFindType.None
                     trvLIBRARY_NodeMouseClick(trvLIBRARY, New TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(0), MouseButtons.Left, 1, 0, 0))
                 End If
-                If Me.DisplayType = xbFindType.TagOnePicture Then
-                    DeleteState(xbFindType.TagOnePicture)
-                    Me.DisplayType = xbFindType.Nomal
+                If Me.DisplayType = xbFindType.TagFile Then
+                    DeleteState(xbFindType.TagFile)
+                    Me.DisplayType = xbFindType.None
                     trvLIBRARY_NodeMouseClick(trvLIBRARY, New TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(1), MouseButtons.Left, 1, 0, 0))
                 End If
-                If Me.DisplayType = xbFindType.KeywordOnePicture Then
-                    DeleteState(xbFindType.KeywordOnePicture)
-                    Me.DisplayType = xbFindType.Nomal
+                If Me.DisplayType = xbFindType.KeywordFile Then
+                    DeleteState(xbFindType.KeywordFile)
+                    Me.DisplayType = xbFindType.None
                     trvLIBRARY_NodeMouseClick(trvLIBRARY, New TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(2), MouseButtons.Left, 1, 0, 0))
                 End If
         End Select
@@ -661,7 +661,7 @@ Partial Public Class XB
     Private Sub PictureToolEnabledControl(ByVal flg As Boolean)
 
         Select Case Me.DisplayMode
-            Case xbDisplayMode.Normal_MODE
+            Case xbDisplayMode.Library
                 tsbSELECTOPTION.Enabled = flg
                 tsbSELECTOPTION_1.Enabled = flg
                 tsbSELECTOPTION_2.Enabled = flg
@@ -670,7 +670,7 @@ Partial Public Class XB
                 tsbSLIDE_START.Enabled = flg
                 tsbEDIT_PICTURE.Enabled = flg
                 tsmLIBRARY_EXPORT.Enabled = flg
-            Case xbDisplayMode.MiniAlbum_MODE
+            Case xbDisplayMode.Viewer
                 tsbSELECTOPTION.Enabled = False
                 tsbSELECTOPTION_1.Enabled = False
                 tsbSELECTOPTION_2.Enabled = False

@@ -44,7 +44,7 @@ Partial Public Class XB
             dsFindFile.MACriteria(0) = Criteria
             dsFindFile.SortInfo = GetDefaultSortInfo(True)
 
-            If Not FindFile(xbFindType.KeywordFind, dsFindFile, False) Then
+            If Not FindFile(xbFindType.FindFile, dsFindFile, False) Then
                 MsgBox("対象画像が見つかりませんでした")
             End If
 
@@ -223,8 +223,8 @@ Partial Public Class XB
 
             ' A project under the program folder is stored as a relative path. With StartupPath
             ' "C:\App", "C:\App\p\a.xpf" becomes "p\a.xpf".
-            If InStr(Dlg.FileName, Application.StartupPath & "\") > 0 Then
-                CurrentProjectPath = Replace(Dlg.FileName, Application.StartupPath & "\", "")
+            If InStr(Dlg.FileName, Application.StartupPath & IO.Path.DirectorySeparatorChar) > 0 Then
+                CurrentProjectPath = Replace(Dlg.FileName, Application.StartupPath & IO.Path.DirectorySeparatorChar, "")
             Else
                 CurrentProjectPath = Dlg.FileName
             End If
@@ -312,11 +312,11 @@ Partial Public Class XB
 
                 ' no is the album directory name returned by CreateAlbum. For a library folder
                 ' "Lib" and no = "A01", the catalog path becomes "Lib\A01\catalog.xif".
-                FilePath = CurrentProjectLibraryFolder & "\" & no
+                FilePath = CurrentProjectLibraryFolder & "/" & no
 
                 ' The destination catalog must exist before the album-mode branch loads it into
                 ' DestCatalogFile.
-                i = New CatalogEdit(FilePath & "\catalog.xif")
+                i = New CatalogEdit(FilePath & "/catalog.xif")
 
                 i.Create()
 
@@ -335,10 +335,10 @@ Partial Public Class XB
                     SourcePath = dsCurrentBmp(0).FileInfo.FolderPath
 
                     SourceCatalogFile = New Xml.XmlDocument
-                    SourceCatalogFile.Load(SourcePath & "\catalog.xif")
+                    SourceCatalogFile.Load(SourcePath & "/catalog.xif")
 
                     DestCatalogFile = New Xml.XmlDocument
-                    DestCatalogFile.Load(FilePath & "\catalog.xif")
+                    DestCatalogFile.Load(FilePath & "/catalog.xif")
 
                 End If
 
@@ -389,11 +389,11 @@ Partial Public Class XB
                     Try
                         If DisplayType = xbFindType.Album Then
 
-                            Call MoveFileInfoOnAlbumFileToAlbumFile(SourceCatalogFile, dt.FolderPath, dt.FileName, DestCatalogFile, CurrentProjectLibraryFolder & "\" & no, dt.FileName)
+                            Call MoveFileInfoOnAlbumFileToAlbumFile(SourceCatalogFile, dt.FolderPath, dt.FileName, DestCatalogFile, CurrentProjectLibraryFolder & "/" & no, dt.FileName)
 
                         Else
 
-                            MoveFileInfoOnAlbumFileToAlbumFile(dt.FolderPath, dt.FileName, CurrentProjectLibraryFolder & "\" & no, dt.FileName)
+                            MoveFileInfoOnAlbumFileToAlbumFile(dt.FolderPath, dt.FileName, CurrentProjectLibraryFolder & "/" & no, dt.FileName)
 
                         End If
                     Catch ex As Exception
@@ -405,8 +405,8 @@ Partial Public Class XB
 
                 If DisplayType = xbFindType.Album Then
 
-                    SourceCatalogFile.Save(SourcePath & "\catalog.xif")
-                    DestCatalogFile.Save(FilePath & "\catalog.xif")
+                    SourceCatalogFile.Save(SourcePath & "/catalog.xif")
+                    DestCatalogFile.Save(FilePath & "/catalog.xif")
 
                 End If
 
@@ -465,18 +465,18 @@ Partial Public Class XB
                                         ' Directory.Delete without the recursive flag only removes
                                         ' an empty folder and throws otherwise. Any such exception
                                         ' ends up in the outer Catch as a message box.
-                                        If IO.File.Exists(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo & "\catalog.xif") Then
-                                            IO.File.Delete(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo & "\catalog.xif")
+                                        If IO.File.Exists(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo & "/catalog.xif") Then
+                                            IO.File.Delete(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo & "/catalog.xif")
                                         End If
 
-                                        If IO.Directory.Exists(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo) Then
-                                            IO.Directory.Delete(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo)
+                                        If IO.Directory.Exists(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo) Then
+                                            IO.Directory.Delete(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo)
                                         End If
 
                                         ' The thumbnail folder is also removed non-recursively, so
                                         ' it must already be empty.
-                                        If IO.Directory.Exists(CurrentProjectThumbFolder & "\" & HasDispAlbumNo) Then
-                                            IO.Directory.Delete(CurrentProjectThumbFolder & "\" & HasDispAlbumNo)
+                                        If IO.Directory.Exists(CurrentProjectThumbFolder & "/" & HasDispAlbumNo) Then
+                                            IO.Directory.Delete(CurrentProjectThumbFolder & "/" & HasDispAlbumNo)
                                         End If
 
                                         ' Leave the loop right after removing the entry, so it
@@ -501,9 +501,9 @@ Partial Public Class XB
 
                             'すべての画像保存状態を削除する
                             DeleteState(xbFindType.Album)
-                            DeleteState(xbFindType.Find)
+                            DeleteState(xbFindType.AlbumFile)
                             'Openに移動
-                            DisplayType = xbFindType.Open
+                            DisplayType = xbFindType.None
 
                             'フォルダビューの0番目を選択
                             trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(0), Windows.Forms.MouseButtons.Left, 1, 0, 0))
@@ -642,9 +642,9 @@ Partial Public Class XB
         Try
 
             '移動先アルバムがまだ作成されていない場合新規アルバムとして作成する---
-            Dim AlbumPath As String = CurrentProjectLibraryFolder & "\" & AlbumDirectoryName
+            Dim AlbumPath As String = CurrentProjectLibraryFolder & "/" & AlbumDirectoryName
             ' Load at 656 requires this catalog file to exist.
-            Dim i As CatalogEdit = New CatalogEdit(AlbumPath & "\catalog.xif")
+            Dim i As CatalogEdit = New CatalogEdit(AlbumPath & "/catalog.xif")
             i.Create()
             '-------------------------------------------------------------------------------
 
@@ -665,10 +665,10 @@ Partial Public Class XB
                 SourcePath = dsCurrentBmp(0).FileInfo.FolderPath
 
                 SourceCatalogFile = New Xml.XmlDocument
-                SourceCatalogFile.Load(SourcePath & "\catalog.xif")
+                SourceCatalogFile.Load(SourcePath & "/catalog.xif")
 
                 DestCatalogFile = New Xml.XmlDocument
-                DestCatalogFile.Load(AlbumPath & "\catalog.xif")
+                DestCatalogFile.Load(AlbumPath & "/catalog.xif")
 
             End If
 
@@ -714,11 +714,11 @@ Partial Public Class XB
                 Try
                     If DisplayType = xbFindType.Album Then
 
-                        Call MoveFileInfoOnAlbumFileToAlbumFile(SourceCatalogFile, dt.FolderPath, dt.FileName, DestCatalogFile, CurrentProjectLibraryFolder & "\" & AlbumDirectoryName, dt.FileName)
+                        Call MoveFileInfoOnAlbumFileToAlbumFile(SourceCatalogFile, dt.FolderPath, dt.FileName, DestCatalogFile, CurrentProjectLibraryFolder & "/" & AlbumDirectoryName, dt.FileName)
 
                     Else
 
-                        MoveFileInfoOnAlbumFileToAlbumFile(dt.FolderPath, dt.FileName, CurrentProjectLibraryFolder & "\" & AlbumDirectoryName, dt.FileName)
+                        MoveFileInfoOnAlbumFileToAlbumFile(dt.FolderPath, dt.FileName, CurrentProjectLibraryFolder & "/" & AlbumDirectoryName, dt.FileName)
 
                     End If
                 Catch ex As Exception
@@ -728,8 +728,8 @@ Partial Public Class XB
 
             If DisplayType = xbFindType.Album Then
 
-                SourceCatalogFile.Save(SourcePath & "\catalog.xif")
-                DestCatalogFile.Save(AlbumPath & "\catalog.xif")
+                SourceCatalogFile.Save(SourcePath & "/catalog.xif")
+                DestCatalogFile.Save(AlbumPath & "/catalog.xif")
 
             End If
 
@@ -780,18 +780,18 @@ Partial Public Class XB
                                     Dim ProcessAlbum As AlbumInfo
                                     ProcessAlbum = AlbumList(cnt)
 
-                                    If IO.File.Exists(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo & "\catalog.xif") Then
-                                        IO.File.Delete(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo & "\catalog.xif")
+                                    If IO.File.Exists(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo & "/catalog.xif") Then
+                                        IO.File.Delete(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo & "/catalog.xif")
                                     End If
 
                                     ' Non-recursive delete, so this succeeds only once the catalog
                                     ' file above is gone and the folder is empty.
-                                    If IO.Directory.Exists(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo) Then
-                                        IO.Directory.Delete(CurrentProjectLibraryFolder & "\" & HasDispAlbumNo)
+                                    If IO.Directory.Exists(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo) Then
+                                        IO.Directory.Delete(CurrentProjectLibraryFolder & "/" & HasDispAlbumNo)
                                     End If
 
-                                    If IO.Directory.Exists(CurrentProjectThumbFolder & "\" & HasDispAlbumNo) Then
-                                        IO.Directory.Delete(CurrentProjectThumbFolder & "\" & HasDispAlbumNo)
+                                    If IO.Directory.Exists(CurrentProjectThumbFolder & "/" & HasDispAlbumNo) Then
+                                        IO.Directory.Delete(CurrentProjectThumbFolder & "/" & HasDispAlbumNo)
                                     End If
 
                                     AlbumList.Remove(ProcessAlbum)
@@ -812,9 +812,9 @@ Partial Public Class XB
 
                         'すべての画像保存状態を削除する
                         DeleteState(xbFindType.Album)
-                        DeleteState(xbFindType.Find)
+                        DeleteState(xbFindType.AlbumFile)
                         'Openに移動
-                        DisplayType = xbFindType.Open
+                        DisplayType = xbFindType.None
 
                         'フォルダビューの0番目を選択
                         trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(0), Windows.Forms.MouseButtons.Left, 1, 0, 0))
@@ -893,7 +893,7 @@ Partial Public Class XB
 
         If AutoRefresh Then
             'スクロールバーを初期値にする
-            SetScrollBar(0, xbFindType.Open)
+            SetScrollBar(0, xbFindType.None)
             'バーの再描画
             pnlVIEWBOARD.Refresh()
             lsvMAIN.Refresh()

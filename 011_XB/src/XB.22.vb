@@ -66,12 +66,12 @@ Partial Public Class XB
     ''' this mode, and the detail settings button only in Details mode.
     ''' </summary>
     Private Sub tsbVIEWCHANGE_THUMBNAIL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbVIEWCHANGE_THUMBNAIL.Click
-        CurrentViewStyle = xbViewStyle.Thumbnail
+        CurrentViewStyle = xbViewStyle.xb_thumbnail
         ChangeViewImageKey()
 
         lsvMAIN.Visible = False
 
-        SetScrollBar(0, xbFindType.Select_All)
+        SetScrollBar(0, xbFindType.None)
 
         tsbVIEWDETAILSETTING.Enabled = False
         TrackBar1.Enabled = True
@@ -80,7 +80,7 @@ Partial Public Class XB
     End Sub
 
     Private Sub tsbVIEWCHANGE_DETAIL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbVIEWCHANGE_DETAIL.Click
-        CurrentViewStyle = xbViewStyle.Details
+        CurrentViewStyle = xbViewStyle.win_detail
         ChangeViewImageKey()
 
         ' Dock Fill makes the list cover the whole parent, so the Location set just before has no
@@ -106,7 +106,7 @@ Partial Public Class XB
     Private Sub tsbVIEWCHANGE_TILE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbVIEWCHANGE_TILE.Click
         Dim bFlg As Boolean
 
-        CurrentViewStyle = xbViewStyle.Series
+        CurrentViewStyle = xbViewStyle.win_tile
 
         ChangeViewImageKey()
 
@@ -138,11 +138,11 @@ Partial Public Class XB
     ''' </summary>
     Private Sub ChangeViewImageKey()
         Select Case CurrentViewStyle
-            Case xbViewStyle.Thumbnail
+            Case xbViewStyle.xb_thumbnail
                 tsbVIEWCHANGE.ImageKey = "view-xb-thumbnail"
-            Case xbViewStyle.Details
+            Case xbViewStyle.win_detail
                 tsbVIEWCHANGE.ImageKey = "view-win-detail"
-            Case xbViewStyle.Series
+            Case xbViewStyle.win_tile
                 tsbVIEWCHANGE.ImageKey = "view-win-tile"
         End Select
     End Sub

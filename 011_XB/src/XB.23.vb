@@ -113,22 +113,22 @@ Partial Public Class XB
         ' "C:\Photos\MyProj\project.ini" gives "C:\Photos\MyProj". ProjectPath must contain a
         ' backslash: with none, InStrRev returns 0 and Mid is given a length of -1, which it
         ' rejects.
-        CurrentProjectFolder = Mid(ProjectPath, 1, InStrRev(ProjectPath, "\") - 1)
-        CurrentProjectDataFolder = CurrentProjectFolder & "\data"
-        CurrentProjectFilterFolder = CurrentProjectFolder & "\filter"
-        CurrentProjectHashFolder = CurrentProjectFolder & "\hash"
-        CurrentProjectTagKeymapFolder = CurrentProjectFolder & "\tagkeymap"
-        CurrentProjectTagClickerFolder = CurrentProjectFolder & "\tagclicker"
-        CurrentProjectLibraryFolder = CurrentProjectFolder & "\library"
-        CurrentProjectLinkFolder = CurrentProjectFolder & "\link"
-        CurrentProjectTemporaryFolder = CurrentProjectFolder & "\temporary"
-        CurrentProjectThumbFolder = CurrentProjectFolder & "\thumb"
-        CurrentProjectMaFolder = CurrentProjectFolder & "\ma"
-        CurrentProjectIndexFolder = CurrentProjectFolder & "\index"
-        CurrentProjectNetFolder = CurrentProjectFolder & "\net"
-        CurrentProjectSettingFolder = CurrentProjectFolder & "\setting"
-        CurrentProjectTrushFolder = CurrentProjectFolder & "\trush"
-        CurrentProjectUnknownFolder = CurrentProjectFolder & "\unknown"
+        CurrentProjectFolder = Mid(ProjectPath, 1, InStrRev(ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+        CurrentProjectDataFolder = CurrentProjectFolder & "/data"
+        CurrentProjectFilterFolder = CurrentProjectFolder & "/filter"
+        CurrentProjectHashFolder = CurrentProjectFolder & "/hash"
+        CurrentProjectTagKeymapFolder = CurrentProjectFolder & "/tagkeymap"
+        CurrentProjectTagClickerFolder = CurrentProjectFolder & "/tagclicker"
+        CurrentProjectLibraryFolder = CurrentProjectFolder & "/library"
+        CurrentProjectLinkFolder = CurrentProjectFolder & "/link"
+        CurrentProjectTemporaryFolder = CurrentProjectFolder & "/temporary"
+        CurrentProjectThumbFolder = CurrentProjectFolder & "/thumb"
+        CurrentProjectMaFolder = CurrentProjectFolder & "/ma"
+        CurrentProjectIndexFolder = CurrentProjectFolder & "/index"
+        CurrentProjectNetFolder = CurrentProjectFolder & "/net"
+        CurrentProjectSettingFolder = CurrentProjectFolder & "/setting"
+        CurrentProjectTrushFolder = CurrentProjectFolder & "/trush"
+        CurrentProjectUnknownFolder = CurrentProjectFolder & "/unknown"
         If Directory.Exists(CurrentProjectDataFolder) = False Then
             Directory.CreateDirectory(CurrentProjectDataFolder)
         End If
@@ -162,14 +162,14 @@ Partial Public Class XB
         If Directory.Exists(CurrentProjectIndexFolder) = False Then
             Directory.CreateDirectory(CurrentProjectIndexFolder)
         End If
-        If Directory.Exists(CurrentProjectIndexFolder & "\keyword") = False Then
-            Directory.CreateDirectory(CurrentProjectIndexFolder & "\keyword")
+        If Directory.Exists(CurrentProjectIndexFolder & "/keyword") = False Then
+            Directory.CreateDirectory(CurrentProjectIndexFolder & "/keyword")
         End If
-        If Directory.Exists(CurrentProjectIndexFolder & "\tag") = False Then
-            Directory.CreateDirectory(CurrentProjectIndexFolder & "\tag")
+        If Directory.Exists(CurrentProjectIndexFolder & "/tag") = False Then
+            Directory.CreateDirectory(CurrentProjectIndexFolder & "/tag")
         End If
-        If Directory.Exists(CurrentProjectIndexFolder & "\queue") = False Then
-            Directory.CreateDirectory(CurrentProjectIndexFolder & "\queue")
+        If Directory.Exists(CurrentProjectIndexFolder & "/queue") = False Then
+            Directory.CreateDirectory(CurrentProjectIndexFolder & "/queue")
         End If
         If Directory.Exists(CurrentProjectNetFolder) = False Then
             Directory.CreateDirectory(CurrentProjectNetFolder)
@@ -185,11 +185,11 @@ Partial Public Class XB
         End If
 
         'データファイル不足の時のためデータファイルはからっぽのものを生成しておく
-        If System.IO.File.Exists(CurrentProjectDataFolder & "\albummanager.xif") = False Then
+        If System.IO.File.Exists(CurrentProjectDataFolder & "/albummanager.xif") = False Then
             ' The empty data files hold only a placeholder "none" entry, so the loaders below read
             ' a well-formed file rather than a missing one. File.CreateText writes UTF-8, which
             ' matches the declared encoding.
-            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "\albummanager.xif")
+            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "/albummanager.xif")
                 st1.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>")
                 st1.WriteLine("<configuration>")
                 st1.WriteLine("  <appSettings>")
@@ -198,8 +198,8 @@ Partial Public Class XB
                 st1.WriteLine("</configuration>")
             End Using
         End If
-        If System.IO.File.Exists(CurrentProjectDataFolder & "\tagmanager.xif") = False Then
-            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "\tagmanager.xif")
+        If System.IO.File.Exists(CurrentProjectDataFolder & "/tagmanager.xif") = False Then
+            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "/tagmanager.xif")
                 st1.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>")
                 st1.WriteLine("<configuration>")
                 st1.WriteLine("  <appSettings>")
@@ -208,8 +208,8 @@ Partial Public Class XB
                 st1.WriteLine("</configuration>")
             End Using
         End If
-        If System.IO.File.Exists(CurrentProjectDataFolder & "\queuemanager.xif") = False Then
-            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "\queuemanager.xif")
+        If System.IO.File.Exists(CurrentProjectDataFolder & "/queuemanager.xif") = False Then
+            Using st1 As StreamWriter = System.IO.File.CreateText(CurrentProjectDataFolder & "/queuemanager.xif")
                 st1.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>")
                 st1.WriteLine("<configuration>")
                 st1.WriteLine("  <appSettings>")
@@ -220,16 +220,16 @@ Partial Public Class XB
         End If
 
         '毎回新規で作成する
-        If System.IO.File.Exists(CurrentProjectSettingFolder & "\sortdef.xaf") = True Then
-            System.IO.File.Delete(CurrentProjectSettingFolder & "\sortdef.xaf")
+        If System.IO.File.Exists(CurrentProjectSettingFolder & "/sortdef.xaf") = True Then
+            System.IO.File.Delete(CurrentProjectSettingFolder & "/sortdef.xaf")
         End If
         CreateDefaultSortXAF(CurrentProjectSettingFolder)
-        If System.IO.File.Exists(CurrentProjectSettingFolder & "\detailcolsdefinition.xaf") = True Then
-            System.IO.File.Delete(CurrentProjectSettingFolder & "\detailcolsdefinition.xaf")
+        If System.IO.File.Exists(CurrentProjectSettingFolder & "/detailcolsdefinition.xaf") = True Then
+            System.IO.File.Delete(CurrentProjectSettingFolder & "/detailcolsdefinition.xaf")
         End If
         CreateDetailColumnsDefinitionXAF(CurrentProjectSettingFolder)
-        If System.IO.File.Exists(CurrentProjectSettingFolder & "\detailcolsdef.xaf") = True Then
-            System.IO.File.Delete(CurrentProjectSettingFolder & "\detailcolsdef.xaf")
+        If System.IO.File.Exists(CurrentProjectSettingFolder & "/detailcolsdef.xaf") = True Then
+            System.IO.File.Delete(CurrentProjectSettingFolder & "/detailcolsdef.xaf")
         End If
         CreateDefaultDetailColumnsXAF(CurrentProjectSettingFolder)
         CreateDefaultTagKeymapXAF(CurrentProjectTagKeymapFolder)
@@ -253,8 +253,8 @@ Partial Public Class XB
 
         ' If no file name is saved, the path passed here is the bare folder followed by a
         ' backslash.
-        TagKeyMapLoad(CurrentProjectTagKeymapFolder & "\" & CurrentTagKeymapFileName)
-        TagClickerLoad(CurrentProjectTagClickerFolder & "\" & CurrentTagClickerFileName)
+        TagKeyMapLoad(CurrentProjectTagKeymapFolder & "/" & CurrentTagKeymapFileName)
+        TagClickerLoad(CurrentProjectTagClickerFolder & "/" & CurrentTagClickerFileName)
 
         frmSplash.PerformStep()
 
@@ -267,7 +267,7 @@ Partial Public Class XB
         mnuCLOSEPROJECT.Enabled = True
 
         '機能制限
-        If LicenseMode = xbLicenseMode.PersonalUse OrElse LicenseMode = xbLicenseMode.Trial Then
+        If LicenseMode = xbLicenseMode.Full OrElse LicenseMode = xbLicenseMode.Evaluation Then
             mnuFILE_PRINT.Enabled = True
         End If
         mnuITEMSELSET.Enabled = True
@@ -362,7 +362,7 @@ Partial Public Class XB
             Case "show_1"
                 LastFileInfoViewVisibleType = csCore.xbFileInfoViewVisibleType.Show_1
             Case "show_2"
-                LastFileInfoViewVisibleType = csCore.xbFileInfoViewVisibleType.Show_1
+                LastFileInfoViewVisibleType = csCore.xbFileInfoViewVisibleType.Show_2
         End Select
 
         ' A missing or unknown value turns the mode on.
@@ -424,8 +424,8 @@ Partial Public Class XB
         ' The click handler is called directly, with Nothing for both arguments, to select the
         ' thumbnail view.
         Call tsbVIEWCHANGE_THUMBNAIL_Click(Nothing, Nothing)
-        DisplayMode = xbDisplayMode.PageOne
-        Call ChangeDisplayMode(xbDisplayMode.LibraryView)
+        DisplayMode = xbDisplayMode.None
+        Call ChangeDisplayMode(xbDisplayMode.Library)
 
         LoadViewBoard()
 
@@ -491,7 +491,7 @@ Partial Public Class XB
         ' This needs the library tree to have at least one node. Otherwise Nodes.Item(0) throws.
         trvLIBRARY.SelectedNode = Me.trvLIBRARY.Nodes.Item(0)
         DispAlbum(False)
-        SaveState(csCore.xbFindType.AlbumList, Nothing)
+        SaveState(csCore.xbFindType.Album, Nothing)
 
         mnuDISP_ALBUM.Checked = True
         mnuDISP_TAG.Checked = False
@@ -584,7 +584,7 @@ Partial Public Class XB
         DispTargetInfo()
 
         ' In any other window mode the form stays hidden, as it was at the start of the load.
-        If WindowMode = xbWindowMode.Window OrElse WindowMode = xbWindowMode.MultiWindow Then
+        If WindowMode = xbWindowMode.Window OrElse WindowMode = xbWindowMode.Window Then
             Me.Visible = True
             Me.Activate()
         End If

@@ -20,7 +20,7 @@ Partial Public Class XB
         Dim IconsBig As ImageList
         Dim i As Integer
         'Themesパス指定
-        NowPath = SystemThemePath & "\"
+        NowPath = SystemThemePath & "/"
         'システムのテーマ読込
         Theme = ReadConfig(CurrentProjectPath, "theme")
         ' Only these four config values are folded onto a folder name. Any other non-empty value
@@ -37,7 +37,7 @@ Partial Public Class XB
         End If
         ' For example, with the theme "red" icons are read from SystemThemePath & "\red\", and
         ' every file name below is relative to that folder.
-        NowPath = NowPath & Theme & "\"
+        NowPath = NowPath & Theme & "/"
         'テーマ指定
         IconsBig = Nothing
         ' Both lists get the identical set of keys, so a control bound to either list can use any

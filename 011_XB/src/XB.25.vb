@@ -202,11 +202,11 @@ Partial Public Class XB
         '[PCL View Board PaintCource Option]
         Code = ReadConfig(CurrentProjectPath, "PCL View Board PaintCource Option")
         If Len(ProjectViewBoardPaintCourseOption) = 0 Then
-            ProjectViewBoardPaintCourseOption = pvViewCource.Table
+            ProjectViewBoardPaintCourseOption = pvViewCource.LeftToRight
         ElseIf IsNumeric(Code) Then
             ProjectViewBoardPaintCourseOption = CInt(Code)
         Else
-            ProjectViewBoardPaintCourseOption = pvViewCource.Table
+            ProjectViewBoardPaintCourseOption = pvViewCource.LeftToRight
         End If
         '<View Board Image Source>
         '[PCL View Board ImageSource Option]

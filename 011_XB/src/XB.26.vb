@@ -33,7 +33,7 @@ Partial Public Class XB
             frmSplash.Msg = "ミニアルバム情報を読込中・・・"
         End If
 
-        Dim strProjFile As String = CurrentProjectMaFolder & "\" & CurrentMiniAlbumFileName
+        Dim strProjFile As String = CurrentProjectMaFolder & "/" & CurrentMiniAlbumFileName
         ' Clearing first makes a reload replace the tree rather than append to it.
         trvMINIALBUM.Nodes.Clear()
 
@@ -284,7 +284,7 @@ Partial Public Class XB
                     ' becomes Left.
                     uoi.PCLViewBoardPaintCourseOption = CType(CInt(stdChildNode.Attributes().GetNamedItem("PCLViewBoardPaintCourseOption").Value), pvViewCource)
                 Catch ex As Exception
-                    uoi.PCLViewBoardPaintCourseOption = pvViewCource.Left
+                    uoi.PCLViewBoardPaintCourseOption = pvViewCource.LeftToRight
                 End Try
 
                 Try
@@ -407,7 +407,7 @@ Partial Public Class XB
     ''' file not listed counts as not hidden.
     ''' </summary>
     Private Function GetFileHidden(ByVal FolderPath As String, ByVal FileName As String) As Boolean
-        Dim strCatalog As String = FolderPath & "\catalog.xif"
+        Dim strCatalog As String = FolderPath & "/catalog.xif"
         Dim doc As New XmlDocument
         doc.XmlResolver = Nothing
         doc.Load(strCatalog)
@@ -432,7 +432,7 @@ Partial Public Class XB
     ''' </summary>
     Private Function GetFileTag(ByVal FolderPath As String, ByVal FileName As String, Optional ByRef TagCatalogDocHash As Hashtable = Nothing) As List(Of TagInfo)
         Dim lstTag As New List(Of TagInfo)
-        Dim strCatalog As String = FolderPath & "\catalog.xif"
+        Dim strCatalog As String = FolderPath & "/catalog.xif"
         Dim doc As XmlDocument
         If IsNothing(TagCatalogDocHash) Then
             doc = New XmlDocument

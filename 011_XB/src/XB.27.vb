@@ -22,7 +22,7 @@ Partial Public Class XB
     ''' are deleted, so if Kill fails the counts and catalog are already updated.
     ''' </summary>
     Private Sub DelFileInfo(FolderPath As String, FileName As String)
-        Dim FilePath As String = FolderPath & "\" & "catalog.xif"
+        Dim FilePath As String = FolderPath & "/" & "catalog.xif"
         Dim ip As New CatalogEdit(FilePath) : ip.Create()
         Dim xd As New System.Xml.XmlDocument() : xd.Load(FilePath)
 
@@ -60,10 +60,10 @@ Partial Public Class XB
         ' Runs even when no entry matched, rewriting the catalog unchanged.
         xd.Save(FilePath)
 
-        Kill(FolderPath & "\" & FileName)
+        Kill(FolderPath & "/" & FileName)
         ' Replace changes every "library" in the path, case-sensitive, e.g. "D:\p\library\a"
         ' becomes "D:\p\thumb\a".
-        Kill(Replace(FolderPath, "library", "thumb") & "\" & FileName)
+        Kill(Replace(FolderPath, "library", "thumb") & "/" & FileName)
     End Sub
 
     Private Sub FindAlbumByTree(tn As csCore.Forms.csTreeNode)
@@ -76,10 +76,10 @@ Partial Public Class XB
         '各ﾒﾆｭｰｱｲﾃﾑのEnabled帖l定を行う
         PictureToolEnabledControl(False)
         ' Set before the search, so it changes even when nothing is found.
-        DisplayType = xbFindType.Album  '検索結果のタイプを保存
+        DisplayType = xbFindType.MiniAlbumFile  '検索結果のタイプを保存
 
         'ファイルが見つからない場合はメッセージを表示
-        If Not FindFile(xbFindType.Album, fi, tn.UserOption, Me.LoadAsync) Then
+        If Not FindFile(xbFindType.MiniAlbumFile, fi, tn.UserOption, Me.LoadAsync) Then
             MsgBox("対象画像が見つかりませんでした")
             cmdEXEC.Text = "表示" : cmdEXEC.ImageKey = "oparate-start"
         Else
@@ -89,7 +89,7 @@ Partial Public Class XB
         End If
 
         ' The state and status are reset whether or not anything was found.
-        SaveState(xbFindType.Album, Nothing)
+        SaveState(xbFindType.MiniAlbumFile, Nothing)
         SetStatus("")
         tslSTATUS.Text = "実行中の処理はありません"
     End Sub

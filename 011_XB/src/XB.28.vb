@@ -369,8 +369,8 @@ Partial Public Class XB
                 Me.mnuDISP_MINIALBUM.Checked = True
 
 
-                If DisplayType <> xbFindType.MiniAlbumEdit Then ClearDisp()
-                DisplayType = xbFindType.MiniAlbumEdit
+                If DisplayType <> xbFindType.MiniAlbum Then ClearDisp()
+                DisplayType = xbFindType.MiniAlbum
                 CurrentAlbumName = ""
                 CurrentAlbumDirectoryName = ""
                 If Me.trvMINIALBUM.Nodes.Count <> 0 Then
@@ -379,10 +379,10 @@ Partial Public Class XB
 
                 ' Saved state for a selected mini-album node wins over the general mini-album
                 ' state.
-                If LoadState(xbFindType.MiniAlbumEditNode) Then
-                    DisplayType = xbFindType.MiniAlbumEditNode
-                ElseIf LoadState(xbFindType.MiniAlbumEdit) Then
-                    DisplayType = xbFindType.MiniAlbumEdit
+                If LoadState(xbFindType.MiniAlbumFile) Then
+                    DisplayType = xbFindType.MiniAlbumFile
+                ElseIf LoadState(xbFindType.MiniAlbum) Then
+                    DisplayType = xbFindType.MiniAlbum
                 Else
                     Me.pnlVIEWBOARD.Refresh()
                     Me.cmdEXEC.Text = ""
@@ -406,7 +406,7 @@ Partial Public Class XB
     Private Sub InitExplorer()
         ''アイコン類の設定
         Me.imlEXPLORER.Images.Clear()
-        Me.imlEXPLORER.Images.Add(PlatformWinModules.GetFolderIcon(Directory.GetDirectories("C:\")(0)))
+        Me.imlEXPLORER.Images.Add(PlatformWinModules.GetFolderIcon(Directory.GetDirectories(Path.GetPathRoot(Application.StartupPath))(0)))
         Me.trvEXPLORER.ImageList = imlEXPLORER
 
         '内容の作成

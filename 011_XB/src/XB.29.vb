@@ -71,23 +71,23 @@ Partial Public Class XB
 
                 'アルバムファイル選択を保存していた場合、そのファイルを再表示する
                 'アルバムファイル保存がアルバム一覧を呼び出していれば、アルバムファイル一覧呼び出し
-                r = LoadState(xbFindType.FT_AlbumDir)
+                r = LoadState(xbFindType.AlbumFile)
                 ' The file-level state is tried before the list-level state. A view saved inside
                 ' one album wins over the album list, and the list is rebuilt only when neither
                 ' was saved.
                 If r = True Then
-                    DisplayType = xbFindType.FT_AlbumDir
+                    DisplayType = xbFindType.AlbumFile
                     PictureToolEnabledControl(True)
                     Me.tsbLOCATIONMOVE_PARENT.Enabled = True
                 Else
                     'アルバム一覧呼び出しを記録していた場合、再表示する
-                    r = LoadState(xbFindType.FT_Album)
+                    r = LoadState(xbFindType.Album)
                     If r = True Then
                         ' The album list belongs to no single album, so the current album names
                         ' are cleared before the list is restored.
                         CurrentAlbumName = ""
                         CurrentAlbumDirectoryName = ""
-                        DisplayType = xbFindType.FT_Album
+                        DisplayType = xbFindType.Album
                         PictureToolEnabledControl(False)
 
                     Else
@@ -111,17 +111,17 @@ Partial Public Class XB
 
                 ' Same order as for albums: the saved tag file view first, then the saved tag
                 ' list, and otherwise a fresh tag search.
-                r = LoadState(xbFindType.FT_TagFile)
+                r = LoadState(xbFindType.TagFile)
                 If r = True Then
-                    DisplayType = xbFindType.FT_TagFile
+                    DisplayType = xbFindType.TagFile
                     PictureToolEnabledControl(True)
                     Me.tsbLOCATIONMOVE_PARENT.Enabled = True
                 Else
-                    r = LoadState(xbFindType.FT_Tag)
+                    r = LoadState(xbFindType.Tag)
                     If r = True Then
                         CurrentAlbumName = ""
                         CurrentAlbumDirectoryName = ""
-                        DisplayType = xbFindType.FT_Tag
+                        DisplayType = xbFindType.Tag
                         PictureToolEnabledControl(False)
                     Else
                         DispTag(False)
@@ -140,17 +140,17 @@ Partial Public Class XB
                 Me.mnuDISP_MINIALBUM.Checked = False
 
                 'キュー表示を記録していなければ、キュー一覧を表示する
-                r = LoadState(xbFindType.FT_QueueFile)
+                r = LoadState(xbFindType.QueueFile)
                 If r = True Then
-                    DisplayType = xbFindType.FT_QueueFile
+                    DisplayType = xbFindType.QueueFile
                     PictureToolEnabledControl(True)
                     Me.tsbLOCATIONMOVE_PARENT.Enabled = True
                 Else
-                    r = LoadState(xbFindType.FT_Queue)
+                    r = LoadState(xbFindType.Queue)
                     If r = True Then
                         CurrentAlbumName = ""
                         CurrentAlbumDirectoryName = ""
-                        DisplayType = xbFindType.FT_Queue
+                        DisplayType = xbFindType.Queue
                         PictureToolEnabledControl(False)
                     Else
                         DispQueue(False)
@@ -169,17 +169,17 @@ Partial Public Class XB
                 Me.mnuDISP_MINIALBUM.Checked = False
 
                 'キーワード一覧を記録していなければ表示
-                r = LoadState(xbFindType.FT_KeywordFile)
+                r = LoadState(xbFindType.KeywordFile)
                 If r = True Then
-                    DisplayType = xbFindType.FT_KeywordFile
+                    DisplayType = xbFindType.KeywordFile
                     PictureToolEnabledControl(True)
                     Me.tsbLOCATIONMOVE_PARENT.Enabled = True
                 Else
-                    r = LoadState(xbFindType.FT_Keyword)
+                    r = LoadState(xbFindType.Keyword)
                     If r = True Then
                         CurrentAlbumName = ""
                         CurrentAlbumDirectoryName = ""
-                        DisplayType = xbFindType.FT_Keyword
+                        DisplayType = xbFindType.Keyword
                         PictureToolEnabledControl(False)
                     Else
                         DispKeyword(False)
@@ -211,9 +211,9 @@ Partial Public Class XB
 
                 ' The trash is never restored from saved state. All three of its saved states are
                 ' dropped and the folder is searched again on every click.
-                DeleteState(xbFindType.FT_Trush)
-                DeleteState(xbFindType.FT_Trush_DetailInfo)
-                DeleteState(xbFindType.FT_Trush_ImageInfo)
+                DeleteState(xbFindType.Trush)
+                DeleteState(xbFindType.TrushSub)
+                DeleteState(xbFindType.TrushFile)
 
                 '処理中を示すためメニュー無効
                 Me.TabControl1.Enabled = False
@@ -224,7 +224,7 @@ Partial Public Class XB
                 Me.cmdEXEC.ImageKey = "oparate-stop"
 
                 'ファイル表示無効
-                Me.DisplayType = xbFindType.FT_Unknown
+                Me.DisplayType = xbFindType.None
                 ClearDispFileInfo()
                 ClearDisp()
 
@@ -238,7 +238,7 @@ Partial Public Class XB
                 End With
                 ' DisplayType stays FT_Unknown while the board is cleared and is set to the trash
                 ' type only just before the search.
-                DisplayType = xbFindType.FT_Trush
+                DisplayType = xbFindType.Trush
                 r = sb.SearchTrush()
 
                 If r = True Then
@@ -250,7 +250,7 @@ Partial Public Class XB
                     'これらファイル数取得
                     AllItemCount = dsFile.Count
                     '線形検索無しで表示する
-                    DisplayItemCount = DispFindFile(xbFindType.FT_Trush, dsFile, uo, False)
+                    DisplayItemCount = DispFindFile(xbFindType.Trush, dsFile, uo, False)
 
                 Else
                     ' On a failed search both counts are zeroed and the board is repainted, so no
@@ -271,7 +271,7 @@ Partial Public Class XB
 
                 '見出し、設定を保存
                 Me.SetFormText("【ゴミ箱】")
-                SaveState(xbFindType.FT_Trush, Nothing)
+                SaveState(xbFindType.Trush, Nothing)
 
                 SetStatus("")
 
@@ -364,10 +364,10 @@ Partial Public Class XB
                 '記録していればそれを表示
 
 
-                r = LoadState(xbFindType.FT_TagTree)
+                r = LoadState(xbFindType.TagTree)
                 ' With no saved state only the caption is set, and the board stays cleared.
                 If r = True Then
-                    DisplayType = xbFindType.FT_TagTree
+                    DisplayType = xbFindType.TagTree
                 Else
                     SetFormText("【タグツリー】")
                 End If
@@ -395,9 +395,9 @@ Partial Public Class XB
                 Me.mnuDISP_MINIALBUM.Checked = False
 
                 '記録していれば再表示
-                r = LoadState(xbFindType.FT_TagList)
+                r = LoadState(xbFindType.TagList)
                 If r = True Then
-                    DisplayType = xbFindType.FT_TagList
+                    DisplayType = xbFindType.TagList
                 Else
                     SetFormText("【タグリスト】")
                 End If
@@ -447,14 +447,14 @@ Partial Public Class XB
         ClearFilter()
 
         'ファイル表示無効
-        Me.DisplayType = xbFindType.FT_Unknown
+        Me.DisplayType = xbFindType.None
         ClearDispFileInfo()
         ClearDisp()
 
         ' The FT_AlbumDir state is dropped too, so the next tree click shows this list and not an
         ' album that was open earlier.
-        DeleteState(xbFindType.FT_Album)
-        DeleteState(xbFindType.FT_AlbumDir)
+        DeleteState(xbFindType.Album)
+        DeleteState(xbFindType.AlbumFile)
 
         With sb
             .ProjectConfigPath = CurrentProjectPath
@@ -464,7 +464,7 @@ Partial Public Class XB
 
             .AlbumList = AlbumList
         End With
-        DisplayType = xbFindType.FT_Album
+        DisplayType = xbFindType.Album
         r = sb.SearchAlbum(True)
 
         If r = True Then
@@ -476,7 +476,7 @@ Partial Public Class XB
             AllItemCount = dsFile.Count
 
             '線形検索無しで表示する
-            DisplayItemCount = DispFindFile(xbFindType.FT_Album, dsFile, uo, Async)
+            DisplayItemCount = DispFindFile(xbFindType.Album, dsFile, uo, Async)
 
         Else
             AllItemCount = 0
@@ -497,7 +497,7 @@ Partial Public Class XB
         PictureToolEnabledControl(False)
         ' The buttons are set back to "更新" only after the search, so the "中断" caption stays for
         ' the whole search.
-        SaveState(xbFindType.FT_Album, Nothing)
+        SaveState(xbFindType.Album, Nothing)
 
         SetStatus("")
 
@@ -518,8 +518,8 @@ Partial Public Class XB
         trvLIBRARY.SelectedNode = trvLIBRARY.Nodes(0)
 
         '現在のビューが「アルバム」(ファイル一覧)ならアルバムファイルとして画面を保存する
-        If DisplayType = xbFindType.FT_Album Then
-            SaveState(xbFindType.FT_Album, Nothing)
+        If DisplayType = xbFindType.Album Then
+            SaveState(xbFindType.Album, Nothing)
         End If
 
         ' One criterion only: files whose albumid equals AlbumID.
@@ -545,12 +545,12 @@ Partial Public Class XB
                 Exit For
             End If
         Next
-        DisplayType = xbFindType.FT_AlbumDir
+        DisplayType = xbFindType.AlbumFile
 
         Me.Cursor = Cursors.WaitCursor
         Try
 
-            DeleteState(xbFindType.FT_AlbumDir)
+            DeleteState(xbFindType.AlbumFile)
 
             ClearDisp()
 
@@ -569,7 +569,7 @@ Partial Public Class XB
             Call PictureToolEnabledControl(False)
 
             'ファイル一覧を取得し表示
-            FindFile(xbFindType.FT_AlbumDir, sfi, Async)
+            FindFile(xbFindType.AlbumFile, sfi, Async)
 
             'フィルタ
             ClearFilter()
@@ -606,7 +606,7 @@ Partial Public Class XB
         Me.Cursor = Cursors.Default
 
         '見出し、設定を保存
-        SaveState(xbFindType.FT_AlbumDir, Criteria)
+        SaveState(xbFindType.AlbumFile, Criteria)
 
         SetStatus("")
 
@@ -640,12 +640,12 @@ Partial Public Class XB
         ClearFilter()
 
         'ファイル表示無効
-        Me.DisplayType = xbFindType.FT_Unknown
+        Me.DisplayType = xbFindType.None
         ClearDispFileInfo()
         ClearDisp()
 
-        DeleteState(xbFindType.FT_Tag)
-        DeleteState(xbFindType.FT_TagFile)
+        DeleteState(xbFindType.Tag)
+        DeleteState(xbFindType.TagFile)
 
         With sb
             .ProjectConfigPath = CurrentProjectPath
@@ -656,7 +656,7 @@ Partial Public Class XB
 
             .TagList = TagList
         End With
-        DisplayType = xbFindType.FT_Tag
+        DisplayType = xbFindType.Tag
         r = sb.SearchTag()
 
         If r = True Then
@@ -667,7 +667,7 @@ Partial Public Class XB
             AllItemCount = dsFile.Count
 
             '線形検索無し
-            DisplayItemCount = DispFindFile(xbFindType.FT_Tag, dsFile, uo, False)
+            DisplayItemCount = DispFindFile(xbFindType.Tag, dsFile, uo, False)
 
         Else
             AllItemCount = 0
@@ -686,7 +686,7 @@ Partial Public Class XB
         Me.SetFormText("【タグ】")
 
         PictureToolEnabledControl(False)
-        SaveState(xbFindType.FT_Tag, Nothing)
+        SaveState(xbFindType.Tag, Nothing)
 
         SetStatus("")
 
@@ -707,8 +707,8 @@ Partial Public Class XB
         trvLIBRARY.SelectedNode = trvLIBRARY.Nodes(1)
 
         '現在のビューが「タグ」(ファイル一覧)なら、そのタグでのファイル一覧として画面を保存する
-        If DisplayType = xbFindType.FT_Tag Then
-            SaveState(xbFindType.FT_Tag, Nothing)
+        If DisplayType = xbFindType.Tag Then
+            SaveState(xbFindType.Tag, Nothing)
 
         End If
 
@@ -727,11 +727,11 @@ Partial Public Class XB
         CurrentAlbumName = ""
         CurrentAlbumDirectoryName = ""
 
-        DisplayType = xbFindType.FT_TagFile
+        DisplayType = xbFindType.TagFile
 
         Me.Cursor = Cursors.WaitCursor
         Try
-            DeleteState(xbFindType.FT_TagFile)
+            DeleteState(xbFindType.TagFile)
 
             ClearDisp()
 
@@ -743,7 +743,7 @@ Partial Public Class XB
             ClearFilter()
 
             'ファイル一覧を取得し表示
-            FindFile(xbFindType.FT_TagFile, sfi, Async)
+            FindFile(xbFindType.TagFile, sfi, Async)
 
             '見出し変更
             Me.SetFormText("【タグ】  -  【" & Criteria(0).Value & "】")
@@ -760,7 +760,7 @@ Partial Public Class XB
 
             ' Unlike DispAlbumFile, the state is saved inside the Try here, so a thrown search
             ' leaves no FT_TagFile state behind.
-            SaveState(xbFindType.FT_TagFile, Criteria)
+            SaveState(xbFindType.TagFile, Criteria)
 
             SetStatus("")
 
@@ -806,13 +806,13 @@ Partial Public Class XB
         ClearFilter()
 
         'ファイル表示無効
-        Me.DisplayType = xbFindType.FT_Unknown
+        Me.DisplayType = xbFindType.None
         ClearDispFileInfo()
         ClearDisp()
 
         ' Both queue states are dropped so the next tree click shows this fresh list.
-        DeleteState(xbFindType.FT_Queue)
-        DeleteState(xbFindType.FT_QueueFile)
+        DeleteState(xbFindType.Queue)
+        DeleteState(xbFindType.QueueFile)
 
         With sb
             .ProjectConfigPath = CurrentProjectPath
@@ -823,7 +823,7 @@ Partial Public Class XB
 
             .QueueList = QueueList
         End With
-        DisplayType = xbFindType.FT_Queue
+        DisplayType = xbFindType.Queue
         r = sb.SearchQueue()
 
         If r = True Then
@@ -834,7 +834,7 @@ Partial Public Class XB
             AllItemCount = dsFile.Count
 
             '線形検索無しで表示する
-            DisplayItemCount = DispFindFile(xbFindType.FT_Queue, dsFile, uo, False)
+            DisplayItemCount = DispFindFile(xbFindType.Queue, dsFile, uo, False)
 
         Else
             AllItemCount = 0
@@ -854,7 +854,7 @@ Partial Public Class XB
 
         PictureToolEnabledControl(False)
 
-        SaveState(xbFindType.FT_Queue, Nothing)
+        SaveState(xbFindType.Queue, Nothing)
 
         SetStatus("")
 
@@ -875,8 +875,8 @@ Partial Public Class XB
         trvLIBRARY.SelectedNode = trvLIBRARY.Nodes(2)
 
         '現在のビューが「キュー」(ファイル一覧)ならファイル一覧として画面を保存する
-        If DisplayType = xbFindType.FT_Queue Then
-            SaveState(xbFindType.FT_Queue, Nothing)
+        If DisplayType = xbFindType.Queue Then
+            SaveState(xbFindType.Queue, Nothing)
         End If
 
 
@@ -889,13 +889,13 @@ Partial Public Class XB
         CurrentAlbumName = ""
         CurrentAlbumDirectoryName = ""
 
-        DisplayType = xbFindType.FT_QueueFile
+        DisplayType = xbFindType.QueueFile
 
         Me.Cursor = Cursors.WaitCursor
         Try
             Processing = True
 
-            DeleteState(xbFindType.FT_QueueFile)
+            DeleteState(xbFindType.QueueFile)
 
             ClearDisp()
 
@@ -904,7 +904,7 @@ Partial Public Class XB
             Me.pnlOBJECT.Refresh()
 
             'ファイル一覧を取得し表示
-            FindFile(xbFindType.FT_TagFile, Criteria, Async)
+            FindFile(xbFindType.TagFile, Criteria, Async)
 
             'キャプションを変える
             Me.SetFormText("【キュー】  -  【" & CoreModules.GetQueueName(Criteria(0).Value, QueueList) & "】")
@@ -914,7 +914,7 @@ Partial Public Class XB
             PictureToolEnabledControl(True)
             tsbLOCATIONMOVE_PARENT.Enabled = True
 
-            SaveState(xbFindType.FT_QueueFile, Criteria)
+            SaveState(xbFindType.QueueFile, Criteria)
 
             SetStatus("")
 
@@ -957,12 +957,12 @@ Partial Public Class XB
         ClearFilter()
 
         'ファイル表示無効
-        DisplayType = xbFindType.FT_Unknown
+        DisplayType = xbFindType.None
         ClearDispFileInfo()
         ClearDisp()
 
-        DeleteState(xbFindType.FT_Keyword)
-        DeleteState(xbFindType.FT_KeywordFile)
+        DeleteState(xbFindType.Keyword)
+        DeleteState(xbFindType.KeywordFile)
 
         With sb
             .ProjectConfigPath = CurrentProjectPath
@@ -973,7 +973,7 @@ Partial Public Class XB
 
             .KeywordList = KeywordList '2006.05.25追加
         End With
-        DisplayType = xbFindType.FT_Keyword
+        DisplayType = xbFindType.Keyword
         r = sb.SearchKeyword()
 
         If r = True Then
@@ -984,7 +984,7 @@ Partial Public Class XB
             AllItemCount = dsFile.Count
 
             '線形検索無しで表示する
-            DisplayItemCount = DispFindFile(xbFindType.FT_Keyword, dsFile, uo, False)
+            DisplayItemCount = DispFindFile(xbFindType.Keyword, dsFile, uo, False)
 
         Else
             AllItemCount = 0
@@ -1004,7 +1004,7 @@ Partial Public Class XB
 
         PictureToolEnabledControl(False)
 
-        SaveState(xbFindType.FT_Keyword, Nothing)
+        SaveState(xbFindType.Keyword, Nothing)
 
         SetStatus("")
 
@@ -1025,14 +1025,14 @@ Partial Public Class XB
         trvLIBRARY.SelectedNode = trvLIBRARY.Nodes(3)
 
         '現在のビューが「キーワード」(ファイル一覧)ならファイル一覧として画面を保存する
-        If DisplayType = xbFindType.FT_Keyword Then
-            SaveState(xbFindType.FT_Keyword, Nothing)
+        If DisplayType = xbFindType.Keyword Then
+            SaveState(xbFindType.Keyword, Nothing)
         End If
 
 
         CurrentAlbumName = ""
         CurrentAlbumDirectoryName = ""
-        DisplayType = xbFindType.FT_KeywordFile
+        DisplayType = xbFindType.KeywordFile
 
         ' One criterion: keyword equals Keyword.
         Dim Criteria(0) As dsMACriteria
@@ -1041,7 +1041,7 @@ Partial Public Class XB
         Criteria(0).Mark = "="
 
         '検索成功
-        If FindFile(xbFindType.FT_KeywordFile, Criteria, Async) = True Then
+        If FindFile(xbFindType.KeywordFile, Criteria, Async) = True Then
             ' Only the caption depends on FindFile succeeding. The buttons, the parent-move button
             ' and the saved state below are set even when it returns False. This method has no Try
             ' and no wait cursor.
@@ -1055,7 +1055,7 @@ Partial Public Class XB
         tsbLOCATIONMOVE_PARENT.Enabled = True
 
         SaveState( _
-            xbFindType.FT_KeywordFile, Criteria)
+            xbFindType.KeywordFile, Criteria)
 
         SetStatus("")
 
@@ -1108,7 +1108,7 @@ Partial Public Class XB
             MiniSlideViewDispose()
 
             'アルバムもしくはタグならば、一定時間まずラフな表示を行う
-            If Me.DisplayType = xbFindType.FT_Album OrElse Me.DisplayType = xbFindType.FT_Tag Then
+            If Me.DisplayType = xbFindType.Album OrElse Me.DisplayType = xbFindType.Tag Then
 
                 'ミニスライド表示
                 mt = Environment.TickCount

@@ -28,7 +28,7 @@ Partial Public Class XB
                     MiniSlideViewDispose()
                     Exit Sub
                 End If
-                If DisplayType = xbFindType.ALBUMROOT OrElse DisplayType = xbFindType.TAGROOT Then
+                If DisplayType = xbFindType.Album OrElse DisplayType = xbFindType.Tag Then
                     Dim nowPoint As Point = pnlVIEWBOARD.PointToClient(Cursor.Position)
                     ' A synthetic left click at the cursor reuses the click hit test; -1 means no
                     ' thumbnail lies under the cursor.
@@ -48,11 +48,11 @@ Partial Public Class XB
                         sa.AnimateType = CType(99, csCore.Lib.Anime.ScreenAnimate.AnimateTypeInfo)
                         sa.HoldTime = MiniSlideViewTime
                         Select Case DisplayType
-                            Case xbFindType.ALBUMROOT
+                            Case xbFindType.Album
                                 ' For an album, the slideshow plays every file in that album's
                                 ' folder under the library folder.
-                                sa.SetFolderFiles(CurrentProjectLibraryFolder & "\" & dsCurrentBmp(index).FileInfo.AlbumId)
-                            Case xbFindType.TAGROOT
+                                sa.SetFolderFiles(CurrentProjectLibraryFolder & "/" & dsCurrentBmp(index).FileInfo.AlbumId)
+                            Case xbFindType.Tag
                                 ' For a tag, the tile's AlbumName is used as a single tag = value
                                 ' criterion.
                                 Dim criterias() As csCore.dsMACriteria = Nothing
@@ -62,10 +62,10 @@ Partial Public Class XB
                                 criterias(0).Value = dsCurrentBmp(index).FileInfo.AlbumName
                                 Dim findFileLists() As csCore.csFileInfo = Nothing
                                 Dim findOption As csCore.UserOptionInfo = Nothing
-                                Dim ret As Boolean = FindFileForThumbnail(xbFindType.TAGROOT, criterias, findOption, False, findFileLists, False)
+                                Dim ret As Boolean = FindFileForThumbnail(xbFindType.Tag, criterias, findOption, False, findFileLists, False)
                                 If ret Then
                                     For Each fInfo As csFileInfo In findFileLists
-                                        sa.Add(fInfo.FolderPath & "\" & fInfo.FileName)
+                                        sa.Add(fInfo.FolderPath & "/" & fInfo.FileName)
                                     Next
                                 Else : Exit Sub
                                 End If
@@ -105,7 +105,7 @@ Partial Public Class XB
     ''' Each hover restarts the full 1000 ms wait, and only on the album and tag root views.
     ''' </summary>
     Private Sub pnlVIEWBOARD_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlVIEWBOARD.MouseHover
-        If DisplayType = xbFindType.ALBUMROOT OrElse DisplayType = xbFindType.TAGROOT Then
+        If DisplayType = xbFindType.Album OrElse DisplayType = xbFindType.Tag Then
             timVBHold.Enabled = False
             timVBHold.Interval = 1000
             timVBHold.Enabled = True
@@ -223,7 +223,7 @@ Partial Public Class XB
             CurrentVC.TargetBorderColor = CurrentTargetBorderColor
             CurrentVC.ASync = LoadAsync
             ' The last-viewed-file mark applies only inside an album; every other view clears it.
-            If DisplayType = xbFindType.ALBUM Then
+            If DisplayType = xbFindType.AlbumFile Then
                 CurrentVC.DispLastFileMark = DispLastFileMark
                 CurrentVC.LastDispFilePath = LastDispFilePath
             Else
@@ -248,7 +248,7 @@ Partial Public Class XB
             ' thumbnail under the cursor.
             hasBmpRect = CurrentVC.hasBmpRect
         End If
-        If isThumbnailBitmapMemory = ThumbnailBitmapMemory.Large Then
+        If isThumbnailBitmapMemory = xbThumbnailBitmapMemory.no_all Then
             If CurrentVC.isLoadImageProc Then
                 ' While large thumbnails are still loading, each paint lengthens the retry by 500
                 ' ms (1000, 1500, 2000...). The interval goes back to 500 once loading has
@@ -270,7 +270,7 @@ Partial Public Class XB
     ''' </summary>
     Private Sub timRefresh2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timRefresh2.Tick
         timRefresh2.Enabled = False
-        If DisplayMode = xbDisplayMode.ViewBoard Then
+        If DisplayMode = xbDisplayMode.Library Then
             pnlVIEWBOARD.Refresh()
             timRefresh2.Enabled = True
         End If
@@ -280,12 +280,12 @@ Partial Public Class XB
     ''' A count of 0 means the current thumbnail count is used. If there are no thumbnails either,
     ''' the scroll bar is left as it was.
     ''' </summary>
-    Private Sub SetScrollBar(Optional ByVal count As Integer = 0, Optional ByVal FindType As xbFindType = xbFindType.LIBRARY)
+    Private Sub SetScrollBar(Optional ByVal count As Integer = 0, Optional ByVal FindType As xbFindType = xbFindType.None)
         If IsNothing(CurrentVC) Then
             CurrentVC = New csCore.clsViewBoardControl
         End If
         Select Case DisplayMode
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 CurrentVC.CurrentBmp = dsCurrentBmp
                 CurrentVC.pnlViewBoard = pnlVIEWBOARD
                 CurrentVC.vsbFLP = vsbFLP
@@ -349,11 +349,11 @@ Partial Public Class XB
                 End If
             ' In preview mode the count is passed through unchanged, including 0. Other find types
             ' leave the preview bars untouched.
-            Case xbDisplayMode.Preview
+            Case xbDisplayMode.Viewer
                 Select Case FindType
-                    Case xbFindType.ALBUMROOT, xbFindType.TAGROOT, xbFindType.MINIALBUMROOT
+                    Case xbFindType.Album, xbFindType.Tag, xbFindType.MiniAlbum
                         PreviewView1.SetRootScrollBar(count, -1)
-                    Case xbFindType.ALBUM, xbFindType.TAG, xbFindType.MINIALBUM
+                    Case xbFindType.AlbumFile, xbFindType.TagFile, xbFindType.MiniAlbumFile
                         PreviewView1.SetThumbnailScrollBar(count, -1)
                 End Select
         End Select
@@ -475,43 +475,43 @@ Partial Public Class XB
     ''' last info panel state; the anime style hides the panel.
     ''' </summary>
     Private Sub PictureView_ViewStleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewStyleChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
         Select Case PictureView.ViewStyle
-            Case pvViewStyle.FileInfo
+            Case pvViewStyle.Single
                 FileInfoViewDispSet(LastFileInfoViewVisibleType)
-            Case pvViewStyle.Anime
-                FileInfoViewDispSet(xbFileInfoViewVisibleType.OFF)
+            Case pvViewStyle.Double
+                FileInfoViewDispSet(xbFileInfoViewVisibleType.Hidden)
         End Select
     End Sub
 
     Private Sub PictureView_ViewScrollModeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewScrollModeChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
     End Sub
 
     Private Sub PictureView_ViewCourceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewCourceChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
     End Sub
 
     Private Sub PictureView_ViewThumbnailDispChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewThumbnailDispChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
     End Sub
 
     Private Sub PictureView_ViewThumbnailPositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewThumbnailPositionChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
     End Sub
 
     Private Sub PictureView_ViewBookmarkDispChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureView.ViewBookmarkDispChanged
-        If DisplayType = xbFindType.ALBUM Then
+        If DisplayType = xbFindType.AlbumFile Then
             SaveAlbumViewStyle(CurrentAlbumDirectoryName)
         End If
     End Sub
@@ -525,7 +525,7 @@ Partial Public Class XB
         Me.Cursor = Cursors.WaitCursor
         SelectedItemReset(False, False)
         Select Case DisplayMode
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 TargetIndex = PictureView.Index
                 dsCurrentBmp(PictureView.Index).Checked = True
                 SelectedItemCount = 1
@@ -533,7 +533,7 @@ Partial Public Class XB
                 LoadDispFileInfo(dsCurrentBmp(PictureView.Index).FileInfo)
                 DispTargetInfo()
             Case xbDisplayMode.Catalog
-            Case xbDisplayMode.Preview
+            Case xbDisplayMode.Viewer
             Case xbDisplayMode.Object
             Case xbDisplayMode.ObjectFile
             Case xbDisplayMode.ImageFile
@@ -547,7 +547,7 @@ Partial Public Class XB
         Me.Cursor = Cursors.WaitCursor
         SelectedItemReset(False, False)
         Select Case DisplayMode
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
                 TargetIndex = PictureView.Index
                 dsCurrentBmp(PictureView.Index).Checked = True
                 SelectedItemCount = 1
@@ -555,7 +555,7 @@ Partial Public Class XB
                 LoadDispFileInfo(dsCurrentBmp(PictureView.Index).FileInfo)
                 DispTargetInfo()
             Case xbDisplayMode.Catalog
-            Case xbDisplayMode.Preview
+            Case xbDisplayMode.Viewer
             Case xbDisplayMode.Object
             Case xbDisplayMode.ObjectFile
             Case xbDisplayMode.ImageFile
@@ -592,21 +592,21 @@ Partial Public Class XB
     Private Sub tsbLOCATIONMOVE_PARENT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbLOCATIONMOVE_PARENT.Click
         If tsbLOCATIONMOVE_PARENT.Enabled = False Then Exit Sub
         Select Case DisplayType
-            Case xbFindType.ALBUM
-                DeleteState(xbFindType.ALBUM)
-                DisplayType = xbFindType.LIBRARY
+            Case xbFindType.AlbumFile
+                DeleteState(xbFindType.AlbumFile)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(0), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
-            Case xbFindType.TAG
-                DeleteState(xbFindType.TAG)
-                DisplayType = xbFindType.LIBRARY
+            Case xbFindType.TagFile
+                DeleteState(xbFindType.TagFile)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(1), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
             Case xbFindType.TRUSH
                 DeleteState(xbFindType.TRUSH)
-                DisplayType = xbFindType.LIBRARY
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(2), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
-            Case xbFindType.MINIALBUM
-                DeleteState(xbFindType.MINIALBUM)
-                DisplayType = xbFindType.LIBRARY
+            Case xbFindType.MiniAlbumFile
+                DeleteState(xbFindType.MiniAlbumFile)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(3), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
             ' The image-optimize step goes back to the saved before-organize state rather than to
             ' the library.
@@ -618,7 +618,7 @@ Partial Public Class XB
             Case xbFindType.IMPORT_BEFOREORGANIZEFILE
                 '読み込んだBmpArray情報を全削除
                 DeleteState(xbFindType.IMPORT_BEFOREORGANIZEFILE)
-                DisplayType = xbFindType.LIBRARY
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(4), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
         End Select
 

@@ -5,7 +5,8 @@ Imports csCore.Forms
 Partial Public Class XB
     Inherits csXBForm
 
-    Private Declare Function StrFormatByteSize64A Lib "SHLWAPI.DLL" (ByVal qdw As Long, ByVal pszBuf As String, ByVal uiBufSize As Integer) As Integer
+    ' StrFormatByteSize64A is built from its fuller copy in XB.vb.
+    'Private Declare Function StrFormatByteSize64A Lib "SHLWAPI.DLL" (ByVal qdw As Long, ByVal pszBuf As String, ByVal uiBufSize As Integer) As Integer
 
 #Region "Form Designer"
 
@@ -363,8 +364,8 @@ Partial Public Class XB
 
         ' Disk dates are read only for Normal or Unknwon entries. FileInfo does not throw for a
         ' missing file; it returns a default time instead.
-        If (fi.InfoType = csFileInfoType.Normal) OrElse (fi.InfoType = csFileInfoType.Unknwon) Then
-            Dim fici As New FileInfo(fi.FolderPath & "\" & fi.FileName)
+        If (fi.InfoType = csFileInfoType.XBFile) OrElse (fi.InfoType = csFileInfoType.Unknown) Then
+            Dim fici As New FileInfo(fi.FolderPath & "/" & fi.FileName)
             lblDISPFILECRTYMD.Text = fici.CreationTime
             lblDISPFILEUPDYMD.Text = fici.LastWriteTime
 

@@ -88,10 +88,10 @@ Partial Public Class XB
             ' throw.
             ChangeInfo.Add(p, fi)
             Select Case fi.InfoType
-                Case csFileInfoType.OriginalFile
+                Case csFileInfoType.XBFile
 
-                    Call WriteFileInfoTag(CurrentProjectLibraryFolder & "\" & fi.AlbumId, fi.FileName)
-                Case csFileInfoType.LinkFile
+                    Call WriteFileInfoTag(CurrentProjectLibraryFolder & "/" & fi.AlbumId, fi.FileName)
+                Case csFileInfoType.WinFile
                     Call WriteLinkHashFileTag(CurrentProjectLinkFolder, fi.Hash, lstDISPFILETAG)
             End Select
         Next
@@ -188,7 +188,7 @@ Partial Public Class XB
             End If
             dsCurrentBmp(KeyText).FileInfo = fi
             ChangeInfo.Add(KeyText, fi)
-            Call WriteFileInfoTag(CurrentProjectLibraryFolder & "\" & fi.AlbumId, fi.FileName)
+            Call WriteFileInfoTag(CurrentProjectLibraryFolder & "/" & fi.AlbumId, fi.FileName)
         Next
         SelectedItem = ChangeInfo
         Call WriteTagInfo(CurrentProjectDataFolder, TagList)
@@ -248,16 +248,16 @@ Partial Public Class XB
 
             DispFileInfo = SelectedItem(SelectedItem.Keys(0))
             Select Case DispFileInfo.InfoType
-                Case csFileInfoType.OriginalFile
+                Case csFileInfoType.XBFile
                     Call WriteFileInfoForForm(DispFolderPath, DispFileName)
-                Case csFileInfoType.LinkFile
+                Case csFileInfoType.WinFile
                     Call WriteLinkFileInfoForForm(CurrentProjectLinkFolder, DispFileInfo.Hash, DispFileInfo)
             End Select
 
             Select Case DispFileInfo.InfoType
-                Case csFileInfoType.OriginalFile
+                Case csFileInfoType.XBFile
                     CheckedTag = GetFileTag(DispFolderPath, DispFileName, Nothing)
-                Case csFileInfoType.LinkFile
+                Case csFileInfoType.WinFile
                     CheckedTag = GetLinkHashFileTag(CurrentProjectLinkFolder, DispFileInfo.Hash, DispFileInfo.State, Nothing)
             End Select
 
@@ -314,9 +314,9 @@ Partial Public Class XB
 
 
             Select Case DispFileInfo.InfoType
-                Case csFileInfoType.OriginalFile
+                Case csFileInfoType.XBFile
                     Call WriteFileInfoTag(DispFolderPath, DispFileName)
-                Case csFileInfoType.LinkFile
+                Case csFileInfoType.WinFile
                     Call WriteLinkHashFileTag(CurrentProjectLinkFolder, DispFileInfo.Hash, lstDISPFILETAG)
             End Select
 
@@ -331,9 +331,9 @@ Partial Public Class XB
 
                 DispFileInfo2 = SelectedItem(i)
                 Select Case DispFileInfo2.InfoType
-                    Case csFileInfoType.OriginalFile
+                    Case csFileInfoType.XBFile
                         DispFileInfo2.Tag = GetFileTag(DispFolderPath, DispFileName, Nothing)
-                    Case csFileInfoType.LinkFile
+                    Case csFileInfoType.WinFile
                         DispFileInfo2.Tag = GetLinkHashFileTag(CurrentProjectLinkFolder, DispFileInfo2.Hash, DispFileInfo2.State, Nothing)
                 End Select
 
@@ -501,24 +501,24 @@ Partial Public Class XB
                 End If
 
                 Select Case DispFileInfo.InfoType
-                    Case csFileInfoType.OriginalFile
+                    Case csFileInfoType.XBFile
                         ' Original files collect their catalog and XML changes in tables keyed by
                         ' file path, saved once after the loop. A file shared by several images is
                         ' therefore written a single time.
                         Call TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, NewTag, DispFileInfo, UpdateXMLItems)
                         Call WriteFileInfoTagAdd(dsCurrentBmp.Item(i).FolderPath, dsCurrentBmp.Item(i).FileName, NewTag, UpdateXMLItems2)
-                    Case csFileInfoType.LinkFile
+                    Case csFileInfoType.WinFile
                         Call WriteLinkFileInfoForForm(CurrentProjectLinkFolder, DispFileInfo.Hash, DispFileInfo)
                         Call TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, NewTag, DispFileInfo, UpdateXMLItems)
                         Call WriteLinkHashFileTag(CurrentProjectLinkFolder, DispFileInfo.Hash, lstDISPFILETAG)
                 End Select
 
                 Select Case DispFileInfo.InfoType
-                    Case csFileInfoType.OriginalFile
+                    Case csFileInfoType.XBFile
                         ' Nothing has been saved to disk yet, so the pending documents table goes
                         ' along with the path.
                         DispFileInfo.Tag = GetFileTag(DispFileInfo.FolderPath, DispFileInfo.FileName, UpdateXMLItems2)
-                    Case csFileInfoType.LinkFile
+                    Case csFileInfoType.WinFile
                         DispFileInfo.Tag = GetLinkHashFileTag(CurrentProjectLinkFolder, DispFileInfo.Hash, DispFileInfo.State, Nothing)
                 End Select
 

@@ -92,11 +92,11 @@ Partial Public Class XB
 
                     Dim wkFileInfo As List(Of TagInfo)
                     Select Case Me.dsCurrentBmp(idx).FileInfo.InfoType
-                        Case csFileInfoType.DISK
+                        Case csFileInfoType.XBFile
                             wkFileInfo = Me.GetFileTag(Me.dsCurrentBmp(idx).FolderPath,
                                                        Me.dsCurrentBmp(idx).FileName,
                                                        hasXmlFconf)
-                        Case csFileInfoType.LINK
+                        Case csFileInfoType.WinFile
                             wkFileInfo = ProjectEdit.GetLinkHashFileTag(Me.CurrentProjectLinkFolder,
                                                                         Me.dsCurrentBmp(idx).FileInfo.Hash,
                                                                         Me.dsCurrentBmp(idx).FileInfo.State,
@@ -256,7 +256,7 @@ CANCEL_SET_TAG:
     End Sub
     Private Sub LibraryViewDispSet(ByVal value As xbLibraryViewVisibleType)
         If Me.LibraryViewVisibleType <> value Then
-            If value = xbLibraryViewVisibleType.NON_SHOW Then
+            If value = xbLibraryViewVisibleType.Hidden Then
                 Me.LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles.Item(Me.LeftContainerIndex).Width)
             End If
         End If
@@ -269,7 +269,7 @@ CANCEL_SET_TAG:
         Dim wrkSpan As Integer
         Select Case Me.LibraryViewVisibleType
 
-            Case xbLibraryViewVisibleType.FLOAT_SHOW
+            Case xbLibraryViewVisibleType.Show_1
                 ' 1行目：ヘッダ  ｜                         
                 ' 2行目：フィルタ｜ツールエリア未使用
                 ' 3行目：ツリー  ｜ ビューボード
@@ -283,7 +283,7 @@ CANCEL_SET_TAG:
                 wrkPosition.Column = 1
                 Me.TableLayoutPanel3.SetCellPosition(Me.pnlTOOL, wrkPosition)
                 wrkSpan = Me.TableLayoutPanel3.GetColumnSpan(Me.pnlTOOL)
-                If Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.FLOAT_SHOW Then
+                If Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.Show_1 Then
                     wrkSpan = 1
                 Else
                     wrkSpan = 2
@@ -302,7 +302,7 @@ CANCEL_SET_TAG:
                 Me.pnlMAIN.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
                 Me.TableLayoutPanel3.ColumnStyles.Item(0).Width = Me.LeftContainerWidth
 
-            Case xbLibraryViewVisibleType.FIXED_SHOW
+            Case xbLibraryViewVisibleType.Show_2
                 ' 1行目：ヘッダ  ｜                         
                 ' 2行目：ヘッダ  ｜                         
                 ' 3行目：フィルタ｜ツールエリア未使用
@@ -317,7 +317,7 @@ CANCEL_SET_TAG:
                 wrkPosition.Column = 0
                 Me.TableLayoutPanel3.SetCellPosition(Me.pnlTOOL, wrkPosition)
                 wrkSpan = Me.TableLayoutPanel3.GetColumnSpan(Me.pnlTOOL)
-                If Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.FLOAT_SHOW Then
+                If Me.FileInfoViewVisibleType = xbFileInfoViewVisibleType.Show_1 Then
                     wrkSpan = 2
                 Else
                     wrkSpan = 3
@@ -336,7 +336,7 @@ CANCEL_SET_TAG:
                 Me.pnlMAIN.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
                 Me.TableLayoutPanel3.ColumnStyles.Item(0).Width = Me.LeftContainerWidth
 
-            Case xbLibraryViewVisibleType.NON_SHOW
+            Case xbLibraryViewVisibleType.Hidden
                 ' 1行目：ヘッダ  ｜                       
                 ' 2行目：フィルタ｜ツールエリア未使用
                 ' 3行目：状態    ｜ 状態
@@ -356,7 +356,7 @@ CANCEL_SET_TAG:
 
     Private Sub FileInfoViewDispSet(ByVal value As xbFileInfoViewVisibleType)
         If Me.FileInfoViewVisibleType <> value Then
-            If value = xbFileInfoViewVisibleType.NON_SHOW Then
+            If value = xbFileInfoViewVisibleType.Hidden Then
                 Me.RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(Me.RightContainerIndex).Width)
             End If
         End If
@@ -369,10 +369,10 @@ CANCEL_SET_TAG:
         Dim wrkSpan As Integer
         Select Case Me.FileInfoViewVisibleType
 
-            Case xbFileInfoViewVisibleType.FLOAT_SHOW
+            Case xbFileInfoViewVisibleType.Show_1
 
                 wrkPosition = Me.TableLayoutPanel3.GetCellPosition(Me.pnlTOOL)
-                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.FLOAT_SHOW Then
+                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Show_1 Then
                     wrkPosition.Column = 1
                 Else
                     ' 1行目：ヘッダ  ｜                         
@@ -382,7 +382,7 @@ CANCEL_SET_TAG:
                 End If
                 Me.TableLayoutPanel3.SetCellPosition(Me.pnlTOOL, wrkPosition)
                 wrkSpan = Me.TableLayoutPanel3.GetColumnSpan(Me.pnlTOOL)
-                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.FLOAT_SHOW Then
+                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Show_1 Then
                     wrkSpan = 1
                 Else
                     wrkSpan = 2
@@ -406,17 +406,17 @@ CANCEL_SET_TAG:
                 Me.tsbINFO_FLOAT.Enabled = True
                 Me.pnlFILEINFO.Visible = True
 
-            Case xbFileInfoViewVisibleType.FIXED_SHOW
+            Case xbFileInfoViewVisibleType.Show_2
 
                 wrkPosition = Me.TableLayoutPanel3.GetCellPosition(Me.pnlTOOL)
-                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.FLOAT_SHOW Then
+                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Show_1 Then
                     wrkPosition.Column = 1
                 Else
                     wrkPosition.Column = 0
                 End If
                 Me.TableLayoutPanel3.SetCellPosition(Me.pnlTOOL, wrkPosition)
                 wrkSpan = Me.TableLayoutPanel3.GetColumnSpan(Me.pnlTOOL)
-                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.FLOAT_SHOW Then
+                If Me.LibraryViewVisibleType = xbLibraryViewVisibleType.Show_1 Then
                     wrkSpan = 2
                 Else
                     wrkSpan = 3
@@ -440,7 +440,7 @@ CANCEL_SET_TAG:
                 Me.tsbINFO_FLOAT.Enabled = True
                 Me.pnlFILEINFO.Visible = True
 
-            Case xbFileInfoViewVisibleType.NON_SHOW
+            Case xbFileInfoViewVisibleType.Hidden
                 Me.tsbINFO_FLOAT.Enabled = False
                 Me.pnlFILEINFO.Visible = False
                 Me.pnlFILEINFO.Width = 0
@@ -465,11 +465,11 @@ CANCEL_SET_TAG:
 
         Call ProjectEdit.AddAlbumInfo(Me.CurrentProjectDataFolder,
                                       AlbumName, AlbumID,
-                                      AlbumTypeInfo.UserDefine)
-        If Not (Directory.Exists(CurrentProjectLibraryFolder & "\" & AlbumID)) Then _
-            Directory.CreateDirectory(CurrentProjectLibraryFolder & "\" & AlbumID)
-        If Not (Directory.Exists(CurrentProjectThumbFolder & "\" & AlbumID)) Then _
-            Directory.CreateDirectory(CurrentProjectThumbFolder & "\" & AlbumID)
+                                      AlbumTypeInfo.Album)
+        If Not (Directory.Exists(CurrentProjectLibraryFolder & "/" & AlbumID)) Then _
+            Directory.CreateDirectory(CurrentProjectLibraryFolder & "/" & AlbumID)
+        If Not (Directory.Exists(CurrentProjectThumbFolder & "/" & AlbumID)) Then _
+            Directory.CreateDirectory(CurrentProjectThumbFolder & "/" & AlbumID)
 
         Dim wrkAlbum As New AlbumInfo
         With wrkAlbum
@@ -479,9 +479,9 @@ CANCEL_SET_TAG:
             .KeyPicture = ""
             .LibraryVisible = True
             .ListVisible = True
-            .ImageViewOption.ViewStyle = pvViewStyle.RGB
-            .ImageViewOption.ViewScrollMode = pvViewScrollMode.ScrollOff
-            .ImageViewOption.ViewCource = pvViewCource.Vertical
+            .ImageViewOption.ViewStyle = pvViewStyle.Single
+            .ImageViewOption.ViewScrollMode = pvViewScrollMode.Page
+            .ImageViewOption.ViewCource = pvViewCource.TopToBottom
             .ImageViewOption.ViewThumbnailDisp = False
             .ImageViewOption.ViewThumbnailPosition = pvThumbnailPosition.Top
 
@@ -504,11 +504,11 @@ CANCEL_SET_TAG:
         Call Me.MiniSlideViewDispose()
 
         Select Case Me.DisplayMode
-            Case xbDisplayMode.DISP_Album
+            Case xbDisplayMode.Library
                 Dim idx As Integer
 
                 Select Case Me.CurrentViewStyle
-                    Case xbViewStyle.Viewer_Pict
+                    Case xbViewStyle.xb_thumbnail
                         idx = GetClickablePictureIndex(Me.hasBmpRect, e)
                         If (idx = -1) Then Exit Sub
                         ' fileinfo取得
@@ -517,11 +517,11 @@ CANCEL_SET_TAG:
                         Call Me.DispTargetInfo()
                         If Me.UseViewMode_Win_Detail OrElse Me.UseViewMode_Win_Tile Then
                             ' ListView操作
-                            Me.lsvMAIN.Items.Item(Me.dsCurrentBmp(idx).FolderPath & "\" & Me.dsCurrentBmp(idx).FileName).Selected =
+                            Me.lsvMAIN.Items.Item(Me.dsCurrentBmp(idx).FolderPath & "/" & Me.dsCurrentBmp(idx).FileName).Selected =
                                 Me.dsCurrentBmp(idx).Checked
                         End If
 
-                    Case xbViewStyle.List_Detail
+                    Case xbViewStyle.win_detail
                         idx = Me.lsvMAIN.Items.IndexOfKey(sender.name)
                         If idx < 0 Then Exit Sub
                         If idx > Me.dsCurrentBmp.Count - 1 Then Exit Sub
@@ -529,19 +529,19 @@ CANCEL_SET_TAG:
                         FileSelect(idx, CType(sender, ListViewItem).Selected)
                         Me.lsvMAIN.Select()
 
-                    Case xbViewStyle.List_Tile
+                    Case xbViewStyle.win_tile
                         idx = Me.lsvMAIN.Items.IndexOfKey(sender.name)
                         If idx < 0 Then Exit Sub
                         If idx > Me.dsCurrentBmp.Count - 1 Then Exit Sub
                         FileSelect(idx, CType(sender, ListViewItem).Selected)
                         Me.lsvMAIN.Select()
                 End Select
-                If Me.CurrentViewStyle = xbViewStyle.Viewer_Pict Then Me.pnlVIEWBOARD.Refresh()
+                If Me.CurrentViewStyle = xbViewStyle.xb_thumbnail Then Me.pnlVIEWBOARD.Refresh()
                 Me.pnlOBJECT.Refresh()
             Case xbDisplayMode.DISP_Queue
             Case xbDisplayMode.DISP_KeyImage
             Case xbDisplayMode.DISP_Link
-            Case xbDisplayMode.DISP_Library
+            Case xbDisplayMode.Library
             Case xbDisplayMode.DISP_ComicBook
             Case xbDisplayMode.DISP_Detail
         End Select
@@ -619,10 +619,10 @@ CANCEL_SET_TAG:
                 ' マルチセレクトドラッグを想定、画像のクリックの場合は、座標で判断する
 
                 Select Case Me.DisplayMode
-                    Case xbDisplayMode.DISP_Album
+                    Case xbDisplayMode.Library
                         Select Case Me.CurrentViewStyle
-                            Case xbViewStyle.Viewer_Pict
-                                If Me.DisplayType = xbFindType.FILE_INFOMATION Then
+                            Case xbViewStyle.xb_thumbnail
+                                If Me.DisplayType = xbFindType.Album Then
 
                                     ' パラメータに変換。e.X、e.Yを、ReQ_GetClickablePictureIndex()に持っていく
                                     ' クリックした場所のピクチャーボックスを探す
@@ -636,14 +636,14 @@ CANCEL_SET_TAG:
                                     End If
 
                                 End If
-                                If Me.DisplayType = xbFindType.DIRECTORY_INFOMATION Then
+                                If Me.DisplayType = xbFindType.AlbumFile Then
                                     Me.ViewBoardClickedPoint = e.Location
                                 End If
                         End Select
                     Case xbDisplayMode.DISP_Queue
                     Case xbDisplayMode.DISP_KeyImage
                     Case xbDisplayMode.DISP_Link
-                    Case xbDisplayMode.DISP_Library
+                    Case xbDisplayMode.Library
                     Case xbDisplayMode.DISP_ComicBook
                     Case xbDisplayMode.DISP_Detail
                 End Select

@@ -63,7 +63,7 @@ Partial Public Class XB
         ' or from the sender's name in the list views. An rcc of -1 means empty space was clicked.
         If index = -1 Then
             Select Case CurrentViewStyle
-                Case xbViewStyle.Picture
+                Case xbViewStyle.xb_thumbnail
                     If IsNothing(e) Then Exit Select
                     rcc = GetClickablePictureIndex(hasBmpRect, e)
                 Case xbViewStyle.Win_Detail,
@@ -155,14 +155,14 @@ Partial Public Class XB
                 Return New System.Windows.Forms.ContextMenuStrip
             Case xbFindType.Search_Catalog_Tag, xbFindType.Search_Catalog_Keyword
                 Return New System.Windows.Forms.ContextMenuStrip
-            Case xbFindType.Search_Catalog_DELETE
+            Case xbFindType.TrushFile
                 ' With nothing selected, the right-clicked item is selected first as if
                 ' left-clicked.
                 If SelectedItemCount = 0 Then
                     Call PCL_MouseClick(sender, e)
                 End If
                 Return ctmTRUSH
-            Case xbFindType.Comp_Explorer
+            Case xbFindType.Explorer
                 ctmEXPLORER.Tag = rcc
                 Return ctmEXPLORER
 
@@ -178,14 +178,14 @@ Partial Public Class XB
                 '--------------------
                 'Pic ContextMenu Load
 
-                If DisplayType = xbFindType.Album_LargeIconMode Then
+                If DisplayType = xbFindType.AlbumFile Then
                     ' Album_LargeIconModeの場合は利用可能
                     Dim cnt As Integer = 0
                     ' The submenus are cleared and refilled on every open, so entries always match
                     ' the current lists.
                     tsmPICTURE_MOVE_ALBUM.DropDownItems.Clear()
 
-                    Dim rsc = GetState(xbFindType.Album_LargeIconMode)
+                    Dim rsc = GetState(xbFindType.AlbumFile)
 
                     ' The folder of the album now shown is kept in the Tag and used below to leave
                     ' that album out of the move targets.
@@ -260,14 +260,14 @@ Partial Public Class XB
 
                 ' rcc must be a valid index into dsCurrentBmp here.
                 Me.tsmPICTURE_OPEN_ALBUM.Tag = dsCurrentBmp(rcc).FileInfo.AlbumId
-                If DisplayType <> xbFindType.Album_LargeIconMode Then
+                If DisplayType <> xbFindType.AlbumFile Then
                     Me.tsmPICTURE_OPEN_ALBUM.Enabled = True
                 Else
                     Me.tsmPICTURE_OPEN_ALBUM.Enabled = False
                 End If
 
                 ' The queue view offers removal from the queue in place of delete.
-                If DisplayType <> xbFindType.Queue_LargeIconMode Then
+                If DisplayType <> xbFindType.QueueFile Then
                     Me.tsmiPICTUREDEL.Enabled = True
                     Me.tsmPICTURE_QUEUE_DEL.Enabled = False
                 Else
@@ -384,7 +384,7 @@ Partial Public Class XB
                         ViewBoardDraggedPoint.Y = -1
                     End If
                     pnlVIEWBOARD.Refresh()
-                Case xbFindType.Album_LargeIconMode
+                Case xbFindType.AlbumFile
 
                     ' Only 2 pixels of movement are needed here before the mouse-up treats the
                     ' gesture as a rectangle selection.
@@ -534,8 +534,8 @@ Partial Public Class XB
 
                 ' Album folders are the library folder plus the album ID. A library at C:\Lib with
                 ' ID A01 gives C:\Lib\A01.
-                drAlbumPath = Me.CurrentProjectLibraryFolder + "\" + dsCurrentBmp.Item(draggedIndex).FileInfo.AlbumId
-                dsAlbumPath = Me.CurrentProjectLibraryFolder + "\" + dsCurrentBmp.Item(dropIndex).FileInfo.AlbumId
+                drAlbumPath = Me.CurrentProjectLibraryFolder + "/" + dsCurrentBmp.Item(draggedIndex).FileInfo.AlbumId
+                dsAlbumPath = Me.CurrentProjectLibraryFolder + "/" + dsCurrentBmp.Item(dropIndex).FileInfo.AlbumId
 
                 drAlbumID = dsCurrentBmp.Item(draggedIndex).FileInfo.AlbumId
                 dsAlbumID = dsCurrentBmp.Item(dropIndex).FileInfo.AlbumId
@@ -672,7 +672,7 @@ Partial Public Class XB
                             ' In the list views, items are keyed by FolderPath plus "\" plus
                             ' FileName, and their Selected state mirrors the picture's Checked
                             ' flag.
-                            lsvMAIN.Items(Me.dsCurrentBmp(index).FolderPath + "\" + Me.dsCurrentBmp(index).FileName).Selected = Me.dsCurrentBmp(index).Checked
+                            lsvMAIN.Items(Me.dsCurrentBmp(index).FolderPath + "/" + Me.dsCurrentBmp(index).FileName).Selected = Me.dsCurrentBmp(index).Checked
                         End If
                     End If
                 Next

@@ -48,14 +48,14 @@ Partial Public Class XB
                 '■ライブラリ
                 '--------------------------------------------------------------------------------------------------------------------------
                 Select Case Me.CurrentViewStyle
-                    Case xbViewStyle.PictureView
+                    Case xbViewStyle.xb_thumbnail
                         'プレビューボード描画からのイベント
                         intIndex = GetClickablePictureIndex(Me.hasBmpRect, e)
                         ' -1 means the click hit no picture.
                         If intIndex = -1 Then
                             Exit Sub
                         End If
-                    Case xbViewStyle.ListView
+                    Case xbViewStyle.win_tile
                         'リスト表示からのイベント
                         intIndex = CInt(sender)
                         ' sender must convert to an Integer row index. Only the upper bound is
@@ -64,7 +64,7 @@ Partial Public Class XB
                             Exit Sub
                         End If
 
-                    Case xbViewStyle.DetailView
+                    Case xbViewStyle.win_detail
                         '詳細表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
@@ -130,7 +130,7 @@ Partial Public Class XB
                     'キーワードのファイルリストに切り替え
                     DispKeywordFile(Me.dsCurrentBmp(intIndex).Text, Me.LoadAsync)
 
-                ElseIf Me.DisplayType = xbFindType.DispTrush Then
+                ElseIf Me.DisplayType = xbFindType.Trush Then
                     '■現在、ゴミ箱サブ表示中 => ゴミ箱表示＆ビュー切替え
                     '------------------------------------------------------------------------------------
                     '編集中データを切り替えているため、後でフォームを更新するときのために変数の値を保存しておく
@@ -144,14 +144,14 @@ Partial Public Class XB
                     Me.cmdEXEC.ImageKey = "oparate-stop"
 
                     'タグ検索中は、DisplayTypeにフラグを置きdispFileInfoRenew関数で処理中断してもらう
-                    Me.DisplayType = xbFindType.Undefined
+                    Me.DisplayType = xbFindType.None
                     Me.ClearDispFileInfo()
 
                     '検索結果の前にある、検索条件をDBから削除する
-                    DeleteState(xbFindType.AlbumInTrushSub)
+                    DeleteState(xbFindType.TrushSub)
                     ' Criteria saved for the deeper trash levels are dropped before new results
                     ' replace them. The new level is saved only after its results are shown.
-                    DeleteState(xbFindType.AlbumInTrushSubFile)
+                    DeleteState(xbFindType.TrushFile)
 
                     ' Read before the search so the title shows the clicked album's name.
                     Dim strAlbumName As String = Me.dsCurrentBmp(intIndex).Text
@@ -165,14 +165,14 @@ Partial Public Class XB
 
                     ' Set before the search so the next double-click on a result goes to the
                     ' AlbumInTrushSub branch, even when nothing was found.
-                    Me.DisplayType = xbFindType.AlbumInTrushSub
+                    Me.DisplayType = xbFindType.TrushSub
                     If SearchObj.SearchTrushSub(Me.dsCurrentBmp(intIndex).FileInfo.AlbumId) Then
                         Dim dsFileInfo As csFileInfo() = SearchObj.dsFileInfo
 
                         Me.AllItemCount = dsFileInfo.Count
                         ' DispFindFile returns how many items it showed, which can differ from the
                         ' total found.
-                        Me.DisplayItemCount = Me.DispFindFile(xbFindType.AlbumInTrushSub, dsFileInfo, Nothing, False)
+                        Me.DisplayItemCount = Me.DispFindFile(xbFindType.TrushSub, dsFileInfo, Nothing, False)
                         Me.SetFormText("【ゴミ箱】  -  【" & strAlbumName & "】")
                     Else
                         Me.AllItemCount = 0
@@ -190,9 +190,9 @@ Partial Public Class XB
 
                     SetStatus("")
 
-                    SaveState(xbFindType.AlbumInTrushSub, Nothing)
+                    SaveState(xbFindType.TrushSub, Nothing)
 
-                ElseIf Me.DisplayType = xbFindType.AlbumInTrushSub Then
+                ElseIf Me.DisplayType = xbFindType.TrushSub Then
                     '■現在、ゴミ箱アルバム内ファイル表示中 => 画像イメージ表示
                     '------------------------------------------------------------------------------------
                     '編集中データを切り替えているため、後でフォームを更新するときのために変数の値を保存しておく
@@ -204,11 +204,11 @@ Partial Public Class XB
                     Me.cmdEXEC.ImageKey = "oparate-stop"
 
                     'タグ検索中は、DisplayTypeにフラグを置きdispFileInfoRenew関数で処理中断してもらう
-                    Me.DisplayType = xbFindType.Undefined
+                    Me.DisplayType = xbFindType.None
                     Me.ClearDispFileInfo()
 
                     '検索結果の前にある、検索条件をDBから削除する
-                    DeleteState(xbFindType.AlbumInTrushSubFile)
+                    DeleteState(xbFindType.TrushFile)
 
                     Dim SearchObj As New clsSearch
                     SearchObj.ProjectConfigPath = Me.CurrentProjectPath
@@ -222,12 +222,12 @@ Partial Public Class XB
 
                     ' No branch matches AlbumInTrushSubFile, so later double-clicks on these
                     ' results fall through to the image-open branch.
-                    Me.DisplayType = xbFindType.AlbumInTrushSubFile
+                    Me.DisplayType = xbFindType.TrushFile
                     If SearchObj.SearchTrushSubFile(Me.dsCurrentBmp(intIndex).FileInfo.Option, Me.dsCurrentBmp(intIndex).FileInfo.AlbumId) Then
                         Dim dsFileInfo As csFileInfo() = SearchObj.dsFileInfo
 
                         Me.AllItemCount = dsFileInfo.Count
-                        Me.DisplayItemCount = Me.DispFindFile(xbFindType.AlbumInTrushSubFile, dsFileInfo, Nothing, False)
+                        Me.DisplayItemCount = Me.DispFindFile(xbFindType.TrushFile, dsFileInfo, Nothing, False)
                     Else
                         Me.AllItemCount = 0
                         Me.DisplayItemCount = 0
@@ -243,7 +243,7 @@ Partial Public Class XB
 
                     SetStatus("")
 
-                    SaveState(xbFindType.AlbumInTrushSubFile, Nothing)
+                    SaveState(xbFindType.TrushFile, Nothing)
 
                 Else
                     '■画像イメージ表示
@@ -253,7 +253,7 @@ Partial Public Class XB
                     ' at "Open App 2 Path". Any other value acts like "1". Folder entries move the
                     ' tree selection instead, except under "2", where no folder check is made.
                     If CurrentString = "1" OrElse CurrentString = "" Then
-                        If Me.dsCurrentBmp(intIndex).FileInfo.InfoType = csFileInfoType.FolderInfo Then
+                        If Me.dsCurrentBmp(intIndex).FileInfo.InfoType = csFileInfoType.WinFolder Then
                             ' Needs a selected node in trvEXPLORER. The first child whose text
                             ' equals the folder's last path segment is selected and expanded. With
                             ' no match nothing happens.
@@ -262,7 +262,7 @@ Partial Public Class XB
                                 Dim FolderPath As String = Me.dsCurrentBmp(intIndex).FolderPath
                                 ' Last path segment: "C:\Pics\Cats" gives "Cats". With no "\"
                                 ' InStrRev returns 0 and the whole string is kept.
-                                FolderPath = Mid(FolderPath, InStrRev(FolderPath, "\") + 1)
+                                FolderPath = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
                                 If treeNodeFolder.Text = FolderPath Then
                                     '検索結果にフォルダが存在する場合
                                     Me.Cursor = Cursors.WaitCursor
@@ -280,11 +280,11 @@ Partial Public Class XB
                     ElseIf CurrentString = "2" Then
                         OpenPictureProgramView(ReadConfig(Me.CurrentProjectPath, "Open App 2 Path"), intIndex, False)
                     Else
-                        If Me.dsCurrentBmp(intIndex).FileInfo.InfoType = csFileInfoType.FolderInfo Then
+                        If Me.dsCurrentBmp(intIndex).FileInfo.InfoType = csFileInfoType.WinFolder Then
                             For Each treeNodeFolder As csTreeNode In Me.trvEXPLORER.SelectedNode.Nodes
                                 '最小のディレクトリ名を取得
                                 Dim FolderPath As String = Me.dsCurrentBmp(intIndex).FolderPath
-                                FolderPath = Mid(FolderPath, InStrRev(FolderPath, "\") + 1)
+                                FolderPath = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
                                 If treeNodeFolder.Text = FolderPath Then
                                     '検索結果にフォルダが存在する場合
                                     Me.Cursor = Cursors.WaitCursor
@@ -303,20 +303,20 @@ Partial Public Class XB
                 End If
             Case xbDisplayMode.Explorer
                 Select Case Me.CurrentViewStyle
-                    Case xbViewStyle.PictureView
+                    Case xbViewStyle.xb_thumbnail
                         'プレビューボード描画からのイベント
                         intIndex = GetClickablePictureIndex(Me.hasBmpRect, e)
                         If intIndex = -1 Then
                             Exit Sub
                         End If
-                    Case xbViewStyle.ListView
+                    Case xbViewStyle.win_tile
                         'リスト表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
                             Exit Sub
                         End If
 
-                    Case xbViewStyle.DetailView
+                    Case xbViewStyle.win_detail
                         '詳細表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
@@ -327,11 +327,11 @@ Partial Public Class XB
 
                 '■エクスプローラ
                 Select Case Me.dsCurrentBmp(intIndex).FileInfo.InfoType
-                    Case csFileInfoType.FolderInfo
+                    Case csFileInfoType.WinFolder
                         For Each treeNodeFolder As csTreeNode In Me.TreeView1.SelectedNode.Nodes
                             '最小のディレクトリ名を取得
                             Dim FolderPath As String = Me.dsCurrentBmp(intIndex).FolderPath
-                            FolderPath = Mid(FolderPath, InStrRev(FolderPath, "\") + 1)
+                            FolderPath = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
                             If treeNodeFolder.Text = FolderPath Then
                                 '検索結果にフォルダが存在する場合
                                 Me.Cursor = Cursors.WaitCursor
@@ -342,7 +342,7 @@ Partial Public Class XB
                             End If
                         Next
                     ' Image entries leave the tree unchanged.
-                    Case csFileInfoType.ImageFileInfo
+                    Case csFileInfoType.WinFile
                 End Select
                 Me.pnlVIEWBOARD.ResumeLayout()
                 Me.ResumeLayout()
@@ -496,7 +496,7 @@ Partial Public Class XB
         Me.cmdEXEC.Text = ""
         cmdEXEC.ImageKey = ""
 
-        DeleteState(xbFindType.TagAndOr)
+        DeleteState(xbFindType.TagTreeFile)
         DeleteState(xbFindType.TagTree)
 
         'ビューの内容を消す
@@ -588,7 +588,7 @@ Partial Public Class XB
     Private Function SetTagInfoByTreeNode(ByVal DataFolder As String, ByVal Target As TreeNodeCollection) As Boolean
         Dim StrBuffer As String
 
-        StrBuffer = DataFolder & "\tag.xif"
+        StrBuffer = DataFolder & "/tag.xif"
         If System.IO.File.Exists(StrBuffer) = False Then
             Return False
         End If
@@ -613,7 +613,7 @@ Partial Public Class XB
     Private Function SetTagInfoByListBox(ByVal DataFolder As String, ByVal Target As ListBox) As Boolean
         Dim StrBuffer As String
 
-        StrBuffer = DataFolder & "\tag.xif"
+        StrBuffer = DataFolder & "/tag.xif"
         If System.IO.File.Exists(StrBuffer) = False Then
             Return False
         End If
@@ -704,7 +704,7 @@ Partial Public Class XB
         End If
     End Sub
     Private Sub SetViewBoard()
-        SetViewBoard(xbFindType.Undefined)
+        SetViewBoard(xbFindType.None)
     End Sub
 
     Private Sub SetViewBoard(ByVal FindType As csCore.xbFindType)
@@ -717,7 +717,7 @@ Partial Public Class XB
     ''' </summary>
     Private Sub SetViewBoard(ByVal FindType As csCore.xbFindType, ByVal UserOption As csCore.UserOptionInfo)
         Select Case FindType
-            Case xbFindType.Undefined
+            Case xbFindType.None
                 'プロジェクトで設定してあったViewBoardにリセットする
                 ImageClose(Me.CurrentViewBoardBitmap)
                 ImageClose(Me.CurrentBackGroundBitmap)
@@ -731,7 +731,7 @@ Partial Public Class XB
                 Me.CurrentViewBoardDispTimingOption = Me.ProjectViewBoardDispTimingOption
                 ' Album display always uses the album paint course, whatever the project setting.
                 If Me.DisplayType = xbFindType.Album Then
-                    Me.CurrentViewBoardPaintCourseOption = pvViewCource.Album
+                    Me.CurrentViewBoardPaintCourseOption = pvViewCource.LeftToRight
                 Else
                     Me.CurrentViewBoardPaintCourseOption = Me.ProjectViewBoardPaintCourseOption
                 End If
@@ -773,10 +773,10 @@ Partial Public Class XB
                 Me.CurrentIMVBackColorOpacityValue = Me.ProjectIMVBackColorOpacityValue
                 Me.CurrentViewScrollDirection = Me.ProjectViewScrollDirection
 
-            Case xbFindType.UserOption
+            Case xbFindType.MiniAlbumFile
                 ' Project values are applied first, so a missing or unused user option leaves them
                 ' in place.
-                Call Me.SetViewBoard(xbFindType.Undefined)
+                Call Me.SetViewBoard(xbFindType.None)
                 'ファイルがない事故の防止
                 If IsNothing(UserOption) Then Exit Sub
                 'カスタム表示設定がある場合
@@ -797,7 +797,7 @@ Partial Public Class XB
                     End Select
                 End If
             Case Else
-                Call Me.SetViewBoard(xbFindType.Undefined)
+                Call Me.SetViewBoard(xbFindType.None)
         End Select
 
     End Sub
@@ -831,7 +831,7 @@ Partial Public Class XB
                 Call Me.tabLIBRARY_SelectedIndexChanged(Me.tabLIBRARY, Nothing)
             Case 1
                 Me.DisplayMode = xbDisplayMode.Explorer
-                Me.DisplayType = xbFindType.Undefined
+                Me.DisplayType = xbFindType.None
                 Me.cmdEXEC.Text = "戻る"
                 ' Back is enabled only when a non-root folder is selected. Tab indexes other than
                 ' 0 and 1 only save and repaint.

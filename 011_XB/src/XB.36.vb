@@ -25,7 +25,7 @@ Partial Public Class XB
 
         ' Tag holds the index in dsCurrentBmp of the item the menu was opened on.
         AlbumID = dsCurrentBmp(ctmALBUM.Tag).FileInfo.AlbumId
-        sCatalogFile = CurrentProjectLibraryFolder & "\" & AlbumID & "\catalog.xif"
+        sCatalogFile = CurrentProjectLibraryFolder & "/" & AlbumID & "/catalog.xif"
 
         If File.Exists(sCatalogFile) = True Then
             Cursor = Cursors.WaitCursor
@@ -205,7 +205,7 @@ Partial Public Class XB
         frmSplash.Text = "サムネイル更新中"
         frmSplash.Show(Me)
 
-        For Each sFile As String In Directory.GetFiles(CurrentProjectLibraryFolder & "\" & AlbumID)
+        For Each sFile As String In Directory.GetFiles(CurrentProjectLibraryFolder & "/" & AlbumID)
 
             If CheckFile(sFile, False) = True Then
                 ' Lets the splash form repaint during the loop.
@@ -228,7 +228,7 @@ Partial Public Class XB
                 ' The thumbnail tree mirrors the library tree with "library" replaced by "thumb",
                 ' e.g. "D:\p\library\A1\x.jpg" becomes "D:\p\thumb\A1\x.jpg". Every occurrence is
                 ' replaced, case-sensitively.
-                sThumbnailFolderPath = Replace(CurrentProjectLibraryFolder & "\" & AlbumID, "library", "thumb")
+                sThumbnailFolderPath = Replace(CurrentProjectLibraryFolder & "/" & AlbumID, "library", "thumb")
                 If Directory.Exists(sThumbnailFolderPath) = False Then
                     Directory.CreateDirectory(sThumbnailFolderPath)
                 End If
@@ -301,7 +301,7 @@ Partial Public Class XB
         frmSplash.Text = "システムキー更新中"
         frmSplash.Show(Me)
 
-        catalogFilePath = CurrentProjectLibraryFolder & "\" & AlbumID & "\catalog.xif"
+        catalogFilePath = CurrentProjectLibraryFolder & "/" & AlbumID & "/catalog.xif"
         ' No resolver, so loading never fetches external DTDs or entities referenced by the
         ' catalog.
         cf.XmlResolver = Nothing
@@ -311,7 +311,7 @@ Partial Public Class XB
                 If cfn.Name = "file" Then
                     ' An entry without a Name attribute throws into the outer Catch, which ends
                     ' the loop before the catalog is saved.
-                    sFilePath = CurrentProjectLibraryFolder & "\" & AlbumID & "\" & cfn.Attributes.GetNamedItem("Name").Value
+                    sFilePath = CurrentProjectLibraryFolder & "/" & AlbumID & "/" & cfn.Attributes.GetNamedItem("Name").Value
                     If File.Exists(sFilePath) Then
                         Application.DoEvents()
                         frmSplash.PerformStep()
@@ -432,13 +432,13 @@ Partial Public Class XB
         frmSplash.Text = "システムキー更新中"
         frmSplash.Show(Me)
 
-        catalogFilePath = CurrentProjectLibraryFolder & "\" & AlbumID & "\catalog.xif"
+        catalogFilePath = CurrentProjectLibraryFolder & "/" & AlbumID & "/catalog.xif"
         cf.XmlResolver = Nothing
         cf.Load(catalogFilePath)
         Try
             For Each cfn In cf.Item("root")
                 If cfn.Name = "file" Then
-                    sFilePath = CurrentProjectLibraryFolder & "\" & AlbumID & "\" & cfn.Attributes.GetNamedItem("Name").Value
+                    sFilePath = CurrentProjectLibraryFolder & "/" & AlbumID & "/" & cfn.Attributes.GetNamedItem("Name").Value
                     If File.Exists(sFilePath) Then
                         Application.DoEvents()
                         frmSplash.PerformStep()

@@ -17,7 +17,8 @@ Partial Public Class XB
 
 #Region "メンバー変数"
 
-    Public Property Processing As Boolean
+    ' Processing is built from its fuller copy in XB.9.vb.
+    'Public Property Processing As Boolean
 
 #End Region
 
@@ -58,14 +59,14 @@ Partial Public Class XB
         ' 1.
         Dim intLoopCon As Integer = 1
 
-        strAlbumPath = CurrentProjectLibraryFolder & "\" & strAlbumID & "\catalog.xif"
+        strAlbumPath = CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif"
 
         Dim xmlDataDocument As XmlDocument = New XmlDocument
         Call xmlDataDocument.Load(strAlbumPath)
         Try
             For Each nodeFile As XmlNode In xmlDataDocument.Item("root")
                 If nodeFile.Name = "file" Then
-                    Dim strFilePath As String = CurrentProjectLibraryFolder & "\" & strAlbumID & "\" & nodeFile.Attributes.GetNamedItem("Name").Value
+                    Dim strFilePath As String = CurrentProjectLibraryFolder & "/" & strAlbumID & "/" & nodeFile.Attributes.GetNamedItem("Name").Value
                     If File.Exists(strFilePath) Then
                         Application.DoEvents()
                         Call frmSplash.PerformStep()
@@ -186,10 +187,10 @@ Partial Public Class XB
         ' The new catalog is built in a fixed temp.xif in the data folder and written over
         ' catalog.xif only after all entries are added. Listed files that no longer exist are
         ' left out of the new catalog.
-        Dim tmpCatalogPath As String = CurrentProjectDataFolder & "\temp.xif"
-        Dim albumFolder As String = CurrentProjectLibraryFolder & "\" & strAlbumId
+        Dim tmpCatalogPath As String = CurrentProjectDataFolder & "/temp.xif"
+        Dim albumFolder As String = CurrentProjectLibraryFolder & "/" & strAlbumId
 
-        Dim catalogPath As String = albumFolder & "\catalog.xif"
+        Dim catalogPath As String = albumFolder & "/catalog.xif"
         Dim xmlCatalogDocument As XmlDocument = New XmlDocument
         Call xmlCatalogDocument.Load(catalogPath)
 
@@ -204,7 +205,7 @@ Partial Public Class XB
         Try
             For Each nodeFile As XmlNode In xmlCatalogDocument.Item("root")
                 If nodeFile.Name = "file" Then
-                    Dim strFilePath As String = CurrentProjectLibraryFolder & "\" & strAlbumId & "\" & nodeFile.Attributes.GetNamedItem("Name").Value
+                    Dim strFilePath As String = CurrentProjectLibraryFolder & "/" & strAlbumId & "/" & nodeFile.Attributes.GetNamedItem("Name").Value
                     If File.Exists(strFilePath) Then
                         Application.DoEvents()
                         Call frmSplash.PerformStep()
@@ -258,7 +259,7 @@ Partial Public Class XB
         Try
             ' The folder path is quoted so that paths containing spaces reach Explorer as one
             ' argument.
-            Call Shell("explorer """ & CurrentProjectLibraryFolder & "\" & strAlbumID & """", AppWinStyle.NormalFocus)
+            Call Shell("explorer """ & CurrentProjectLibraryFolder & "/" & strAlbumID & """", AppWinStyle.NormalFocus)
         Catch ex As Exception
 
         End Try
@@ -305,7 +306,7 @@ Partial Public Class XB
             Dim lngMaxC As Integer = 0
             ' This pass counts only files accepted by CheckFile, the same filter the move loop
             ' uses, so the progress total matches the files moved.
-            For Each tmpPath As String In Directory.GetFiles(CurrentProjectLibraryFolder & "\" & strAlbumID)
+            For Each tmpPath As String In Directory.GetFiles(CurrentProjectLibraryFolder & "/" & strAlbumID)
                 If CheckFile(tmpPath, False) Then lngMaxC = lngMaxC + 1
             Next
 
@@ -315,14 +316,14 @@ Partial Public Class XB
             Dim lngMax As Integer = lngMaxC
             Dim lngC As Integer = 0
 
-            Dim albumCatalogPath As String = CurrentProjectLibraryFolder & "\" & strAlbumID & "\catalog.xif"
+            Dim albumCatalogPath As String = CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif"
 
-            Dim tmpCatalog1Path As String = CurrentProjectTrushFolder & "\" & "library\" & strDeleteDate & "\" & strAlbumID & "\catalog.xif"
+            Dim tmpCatalog1Path As String = CurrentProjectTrushFolder & "/" & "library/" & strDeleteDate & "/" & strAlbumID & "/catalog.xif"
 
-            If Not Directory.Exists(CurrentProjectTrushFolder & "\" & "library\" & strDeleteDate & "\" & strAlbumID) Then Call Directory.CreateDirectory(CurrentProjectTrushFolder & "\" & "library\" & strDeleteDate & "\" & strAlbumID)
+            If Not Directory.Exists(CurrentProjectTrushFolder & "/" & "library/" & strDeleteDate & "/" & strAlbumID) Then Call Directory.CreateDirectory(CurrentProjectTrushFolder & "/" & "library/" & strDeleteDate & "/" & strAlbumID)
             ' The matching thumbnail trash folder is derived by replacing "library" with
             ' "\thumb" in the library trash path.
-            If Not Directory.Exists(Replace(CurrentProjectTrushFolder & "\" & "library\" & strDeleteDate & "\" & strAlbumID, "library", "\thumb")) Then Call Directory.CreateDirectory(Replace(CurrentProjectTrushFolder & "\" & "library\" & strDeleteDate & "\" & strAlbumID, "library", "\thumb"))
+            If Not Directory.Exists(Replace(CurrentProjectTrushFolder & "/" & "library/" & strDeleteDate & "/" & strAlbumID, "library", "/thumb")) Then Call Directory.CreateDirectory(Replace(CurrentProjectTrushFolder & "/" & "library/" & strDeleteDate & "/" & strAlbumID, "library", "/thumb"))
 
             Dim tmpCatalog1 As CatalogEdit = New CatalogEdit(tmpCatalog1Path)
             Call tmpCatalog1.Create()
@@ -333,7 +334,7 @@ Partial Public Class XB
             Dim xmlTempDocument As XmlDocument = New XmlDocument
             Call xmlTempDocument.Load(tmpCatalog1Path)
 
-            For Each strFilePath As String In Directory.GetFiles(CurrentProjectLibraryFolder & "\" & strAlbumID)
+            For Each strFilePath As String In Directory.GetFiles(CurrentProjectLibraryFolder & "/" & strAlbumID)
 
                 If CheckFile(strFilePath, False) Then
 
@@ -375,24 +376,24 @@ Partial Public Class XB
                         If AlbumList(lngC).Count <= 0 Then
                             Dim tmpAlbum As AlbumInfo = AlbumList(lngC)
 
-                            If System.IO.File.Exists(CurrentProjectLibraryFolder & "\" & strAlbumID & "\catalog.xif") Then
-                                Call System.IO.File.Delete(CurrentProjectLibraryFolder & "\" & strAlbumID & "\catalog.xif")
+                            If System.IO.File.Exists(CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif") Then
+                                Call System.IO.File.Delete(CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif")
                             End If
 
-                            If Directory.Exists(CurrentProjectLibraryFolder & "\" & strAlbumID) Then
+                            If Directory.Exists(CurrentProjectLibraryFolder & "/" & strAlbumID) Then
                                 ' Directory.Delete without recursion throws on a folder that
                                 ' still holds files, so leftovers are first moved out with
                                 ' MoveUnknownFile.
-                                If Directory.GetFiles(CurrentProjectLibraryFolder & "\" & strAlbumID).Count > 0 Then
-                                    Call MoveUnknownFile(CurrentProjectLibraryFolder & "\" & strAlbumID)
+                                If Directory.GetFiles(CurrentProjectLibraryFolder & "/" & strAlbumID).Count > 0 Then
+                                    Call MoveUnknownFile(CurrentProjectLibraryFolder & "/" & strAlbumID)
                                 End If
-                                Call Directory.Delete(CurrentProjectLibraryFolder & "\" & strAlbumID)
+                                Call Directory.Delete(CurrentProjectLibraryFolder & "/" & strAlbumID)
                             End If
-                            If Directory.Exists(CurrentProjectThumbFolder & "\" & strAlbumID) Then
-                                If Directory.GetFiles(CurrentProjectThumbFolder & "\" & strAlbumID).Count > 0 Then
-                                    Call MoveUnknownFile(CurrentProjectThumbFolder & "\" & strAlbumID)
+                            If Directory.Exists(CurrentProjectThumbFolder & "/" & strAlbumID) Then
+                                If Directory.GetFiles(CurrentProjectThumbFolder & "/" & strAlbumID).Count > 0 Then
+                                    Call MoveUnknownFile(CurrentProjectThumbFolder & "/" & strAlbumID)
                                 End If
-                                Call Directory.Delete(CurrentProjectThumbFolder & "\" & strAlbumID)
+                                Call Directory.Delete(CurrentProjectThumbFolder & "/" & strAlbumID)
                             End If
 
                             ' The loop exits right after the removal, so it never continues
@@ -408,14 +409,14 @@ Partial Public Class XB
             If catalogChange Then
 
                 Call SaveMainCatalog()
-                Call DeleteState(xbFindType.ftTAG)
-                Call DeleteState(xbFindType.ftALBUM)
-                DisplayType = xbFindType.ftCATEGORY
+                Call DeleteState(xbFindType.Tag)
+                Call DeleteState(xbFindType.Album)
+                DisplayType = xbFindType.None
                 ' A simulated left click on the first tree node redisplays the category view.
                 ' This needs trvLIBRARY to have at least one node.
                 Call trvLIBRARY_NodeMouseClick(trvLIBRARY, New TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes(0), System.Windows.Forms.MouseButtons.Left, 1, 0, 0))
             Else
-                Call SaveState(xbFindType.ftTAG, Nothing)
+                Call SaveState(xbFindType.Tag, Nothing)
             End If
 
         Catch ex As Exception
@@ -453,7 +454,7 @@ Partial Public Class XB
         Me.Cursor = Cursors.WaitCursor
         Processing = True
 
-        Call SaveState(xbFindType.ftALBUM, Nothing)
+        Call SaveState(xbFindType.Album, Nothing)
 
         Call WriteAlbumInfo(CurrentProjectDataFolder, AlbumList)
 
@@ -485,7 +486,7 @@ Partial Public Class XB
 
         strTagID = GetTagID(TagList, strTagName)
 
-        strTagIndexPath = CurrentProjectIndexFolder & "\tag\" & strTagID & ".xif"
+        strTagIndexPath = CurrentProjectIndexFolder & "/tag/" & strTagID & ".xif"
 
         ' The tag's index file must exist before searching. Without it the user is told and
         ' nothing opens.
@@ -498,7 +499,7 @@ Partial Public Class XB
             strSearchConNm(0).Mark = "="
             ' The search uses the single criterion tag = name. When it returns Nothing, no
             ' viewer is started.
-            Dim csData() As csFileInfo = GetSearchFileInfo(xbFindType.ftCATEGORY, strSearchConNm, True)
+            Dim csData() As csFileInfo = GetSearchFileInfo(xbFindType.TagFile, strSearchConNm, True)
             If Not IsNothing(csData) Then
                 ' The external viewer is the program configured under "Open App 2 Path" for
                 ' the project.

@@ -72,7 +72,7 @@ Partial Public Class XB
     Next
 
     DeleteSelectedItemDim(False)
-    SaveState(xbFindType.UpdHide, Nothing)
+    SaveState(xbFindType.Tag, Nothing)
 
     ScrollValueSet()
     pnlVIEWBOARD.Refresh()
@@ -117,7 +117,7 @@ Partial Public Class XB
     Dim xmlIndexFileName As String
     Dim xmlIndexDoc As XmlDocument
     Dim bmp As Bitmap
-    xmlIndexFileName = CurrentProjectIndexFolder + "\tag\" + tagID + ".xif"
+    xmlIndexFileName = CurrentProjectIndexFolder + "/tag/" + tagID + ".xif"
     xmlIndexDoc = New XmlDocument
     xmlIndexDoc.XmlResolver = Nothing
     xmlIndexDoc.Load(xmlIndexFileName)
@@ -137,7 +137,7 @@ Partial Public Class XB
           ' Consecutive index entries from the same album reuse the document already in hand.
           If libAlNameOld <> libAlName Then
             If catalogDocumentCash.ContainsKey(libAlName) = False Then
-              catalogFileName = CurrentProjectLibraryFolder + "\" + libAlName + "\catalog.xif"
+              catalogFileName = CurrentProjectLibraryFolder + "/" + libAlName + "/catalog.xif"
               catalogDocument = New XmlDocument
               catalogDocument.XmlResolver = Nothing
               catalogDocument.Load(catalogFileName)
@@ -152,7 +152,7 @@ Partial Public Class XB
           For Each libNode As XmlNode In catalogDocument("root")
             ' Only the first catalog node whose Name equals the index entry's FileName is updated.
             If libNode.Attributes.GetNamedItem("Name").Value = xmlIndexNode.Attributes.GetNamedItem("FileName").Value Then
-              Dim fileName As String = CurrentProjectLibraryFolder + "\" + libAlName + "\" + xmlIndexNode.Attributes.GetNamedItem("FileName").Value
+              Dim fileName As String = CurrentProjectLibraryFolder + "/" + libAlName + "/" + xmlIndexNode.Attributes.GetNamedItem("FileName").Value
               If File.Exists(fileName) = False Then
                 ' A missing image file leaves its Key unchanged and is not counted.
                 Exit For
@@ -212,7 +212,7 @@ Partial Public Class XB
       ' already written stay written.
       If catalogDocumentCash.Count <> 0 Then
         For Each CatID As String In catalogDocumentCash.Keys
-          catalogFileName = CurrentProjectLibraryFolder + "\" + CatID + "\catalog.xif"
+          catalogFileName = CurrentProjectLibraryFolder + "/" + CatID + "/catalog.xif"
           catalogDocument = CType(catalogDocumentCash(CatID), XmlDocument)
           catalogDocument.Save(catalogFileName)
         Next
@@ -269,7 +269,7 @@ Partial Public Class XB
     Dim xmlIndexFileName As String
     Dim xmlIndexDoc As XmlDocument
     Dim bmp As Bitmap
-    xmlIndexFileName = CurrentProjectIndexFolder + "\tag\" + tagID + ".xif"
+    xmlIndexFileName = CurrentProjectIndexFolder + "/tag/" + tagID + ".xif"
     xmlIndexDoc = New XmlDocument
     xmlIndexDoc.XmlResolver = Nothing
     xmlIndexDoc.Load(xmlIndexFileName)
@@ -286,7 +286,7 @@ Partial Public Class XB
           libAlName = xmlIndexNode.Attributes.GetNamedItem("AlbumID").Value
           If libAlNameOld <> libAlName Then
             If catalogDocumentCash.ContainsKey(libAlName) = False Then
-              catalogFileName = CurrentProjectLibraryFolder + "\" + libAlName + "\catalog.xif"
+              catalogFileName = CurrentProjectLibraryFolder + "/" + libAlName + "/catalog.xif"
               catalogDocument = New XmlDocument
               catalogDocument.XmlResolver = Nothing
               catalogDocument.Load(catalogFileName)
@@ -300,7 +300,7 @@ Partial Public Class XB
 
           For Each libNode As XmlNode In catalogDocument("root")
             If libNode.Attributes.GetNamedItem("Name").Value = xmlIndexNode.Attributes.GetNamedItem("FileName").Value Then
-              Dim fileName As String = CurrentProjectLibraryFolder + "\" + libAlName + "\" + xmlIndexNode.Attributes.GetNamedItem("FileName").Value
+              Dim fileName As String = CurrentProjectLibraryFolder + "/" + libAlName + "/" + xmlIndexNode.Attributes.GetNamedItem("FileName").Value
               If File.Exists(fileName) = False Then
                 Exit For
               End If
@@ -365,7 +365,7 @@ Partial Public Class XB
 
       If catalogDocumentCash.Count <> 0 Then
         For Each CatID As String In catalogDocumentCash.Keys
-          catalogFileName = CurrentProjectLibraryFolder + "\" + CatID + "\catalog.xif"
+          catalogFileName = CurrentProjectLibraryFolder + "/" + CatID + "/catalog.xif"
           catalogDocument = CType(catalogDocumentCash(CatID), XmlDocument)
           catalogDocument.Save(catalogFileName)
         Next

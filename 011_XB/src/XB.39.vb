@@ -41,7 +41,7 @@ Partial Public Class XB
         ' 1 / 12 )".
         Dim IndexCount As Integer = 1
 
-        Dim IndexFilePath As String = CurrentProjectIndexFolder & "\tag\" & CurrentTagName & ".xif"
+        Dim IndexFilePath As String = CurrentProjectIndexFolder & "/tag/" & CurrentTagName & ".xif"
         Dim xmlTAGSetting As New Xml.XmlDocument
         xmlTAGSetting.Load(IndexFilePath)
         Dim xmlLibSetting As Xml.XmlDocument
@@ -64,7 +64,7 @@ Partial Public Class XB
                     ' entry.
                     If LibSetFileName <> CurrentLibraryId Then
                         If Not htLibSetting.ContainsKey(CurrentLibraryId) Then
-                            LibrarySettingFileName = CurrentProjectLibraryFolder & "\" & CurrentLibraryId & "\catalog.xif"
+                            LibrarySettingFileName = CurrentProjectLibraryFolder & "/" & CurrentLibraryId & "/catalog.xif"
                             xmlLibSetting = New Xml.XmlDocument
                             xmlLibSetting.Load(LibrarySettingFileName)
                         Else
@@ -79,7 +79,7 @@ Partial Public Class XB
                     For Each nxndLibSet In xmlLibSetting.Item("root")
                         If nxndLibSet.Attributes.GetNamedItem("Name").Value = nxndTAGMain.Attributes.GetNamedItem("FileName").Value Then
                             '画像ファイルのオープン-----------------------------------------------------------------------
-                            OpenSourceFilePath = CurrentProjectLibraryFolder & "\" & CurrentLibraryId & "\" & nxndTAGMain.Attributes.GetNamedItem("FileName").Value
+                            OpenSourceFilePath = CurrentProjectLibraryFolder & "/" & CurrentLibraryId & "/" & nxndTAGMain.Attributes.GetNamedItem("FileName").Value
                             ' A missing image file is skipped without counting, so it is left out
                             ' of the tag count stored below.
                             If File.Exists(OpenSourceFilePath) = False Then
@@ -174,7 +174,7 @@ Partial Public Class XB
             If htLibSetting.Count <> 0 Then
                 Dim LibName As String
                 For Each LibName In htLibSetting.Keys
-                    LibrarySettingFileName = CurrentProjectLibraryFolder & "\" & LibName & "\catalog.xif"
+                    LibrarySettingFileName = CurrentProjectLibraryFolder & "/" & LibName & "/catalog.xif"
                     xmlLibSetting = CType(htLibSetting.Item(LibName), Xml.XmlDocument)
                     xmlLibSetting.Save(LibrarySettingFileName)
                 Next
@@ -329,8 +329,8 @@ Partial Public Class XB
                                     dsCurrentBmp(i).Text = NewTagName
 
                                     If Len(tinfo.KeyPicture) Then
-                                        dsCurrentBmp(i).FileInfo.FolderPath = Mid(tinfo.KeyPicture, 1, InStrRev(tinfo.KeyPicture, "\") - 1)
-                                        dsCurrentBmp(i).FileInfo.FileName = Mid(tinfo.KeyPicture, InStrRev(tinfo.KeyPicture, "\") + 1)
+                                        dsCurrentBmp(i).FileInfo.FolderPath = Mid(tinfo.KeyPicture, 1, InStrRev(tinfo.KeyPicture, IO.Path.DirectorySeparatorChar) - 1)
+                                        dsCurrentBmp(i).FileInfo.FileName = Mid(tinfo.KeyPicture, InStrRev(tinfo.KeyPicture, IO.Path.DirectorySeparatorChar) + 1)
                                     End If
 
                                     ImageClose(dsCurrentBmp(i).SourceBmp)
@@ -367,7 +367,7 @@ Partial Public Class XB
 
 
                 ' The library view state is saved after the displayed items have been changed.
-                SaveState(xbFindType.LibraryItem, Nothing)
+                SaveState(xbFindType.Tag, Nothing)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
@@ -438,7 +438,7 @@ Partial Public Class XB
             Next
 
             DeleteSelectedItemDim(False)
-            SaveState(xbFindType.LibraryItem, Nothing)
+            SaveState(xbFindType.Tag, Nothing)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

@@ -19,7 +19,7 @@ Partial Public Class XB
     ''' <param name="TagLists">タグ情報を保持するリストの参照</param>
     Private Sub TagReplace(ByVal LibraryPath As String, ByVal IndexPath As String, ByVal OldTagID As String, ByVal OldTagName As String, ByVal NewTagName As String, ByRef TagLists As System.Collections.Generic.List(Of TagInfo))
         Try
-            Dim CatalogPath As String = IndexPath & "\tag\" & OldTagID & ".xif"
+            Dim CatalogPath As String = IndexPath & "/tag/" & OldTagID & ".xif"
             If System.IO.File.Exists(CatalogPath) = False Then
                 ' Leaves before any album catalog is opened, so a missing index file changes
                 ' nothing.
@@ -55,7 +55,7 @@ Partial Public Class XB
                     'リストに追加
                     AlbumLists.Add(AlbumID)
                     Dim tDoc As New XmlDocument
-                    tDoc.Load(LibraryPath & "\" & AlbumID & "\catalog.xif")
+                    tDoc.Load(LibraryPath & "/" & AlbumID & "/catalog.xif")
                     Docs.Add(tDoc)
                 End If
                 ' AlbumLists and Docs are filled together, so an album ID's position in AlbumLists
@@ -145,7 +145,7 @@ Partial Public Class XB
             If Docs.Count <> 0 Then
                 Dim v As Integer
                 For v = 0 To Docs.Count - 1
-                    Dim CatalogFilePath As String = LibraryPath & "\" & AlbumLists(v) & "\catalog.xif"
+                    Dim CatalogFilePath As String = LibraryPath & "/" & AlbumLists(v) & "/catalog.xif"
                     Docs(v).Save(CatalogFilePath)
                 Next
             End If
@@ -187,7 +187,7 @@ Partial Public Class XB
     Private Sub TagDelete(ByVal LibraryPath As String, ByVal IndexPath As String, ByVal TagID As String, ByVal TagName As String, ByRef TagLists As System.Collections.Generic.List(Of TagInfo))
         Try
 
-            Dim CatalogPath As String = IndexPath & "\tag\" & TagID & ".xif"
+            Dim CatalogPath As String = IndexPath & "/tag/" & TagID & ".xif"
             If System.IO.File.Exists(CatalogPath) = False Then
                 MsgBox("インデックスファイルが見つかりません" & vbNewLine & "処理を中断します")
                 Exit Sub
@@ -209,7 +209,7 @@ Partial Public Class XB
                     'リストに追加
                     AlbumLists.Add(AlbumID)
                     Dim tDoc As New XmlDocument
-                    tDoc.Load(LibraryPath & "\" & AlbumID & "\catalog.xif")
+                    tDoc.Load(LibraryPath & "/" & AlbumID & "/catalog.xif")
                     Docs.Add(tDoc)
                 End If
                 Dim xIndex As Integer = AlbumLists.IndexOf(AlbumID)
@@ -243,7 +243,7 @@ Partial Public Class XB
             If Docs.Count <> 0 Then
                 Dim v As Integer
                 For v = 0 To Docs.Count - 1
-                    Dim CatalogFilePath As String = LibraryPath & "\" & AlbumLists(v) & "\catalog.xif"
+                    Dim CatalogFilePath As String = LibraryPath & "/" & AlbumLists(v) & "/catalog.xif"
                     Docs(v).Save(CatalogFilePath)
                 Next
             End If
@@ -289,7 +289,7 @@ Partial Public Class XB
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         Me.Processing = True
 
-        Me.SaveState(xbFindType.TagOption, Nothing)
+        Me.SaveState(xbFindType.Tag, Nothing)
 
         ProjectEdit.WriteTagInfo(CurrentProjectDataFolder, TagList)
 
@@ -317,7 +317,7 @@ Partial Public Class XB
             ' The total sets the progress maximum. For example, one folder holding one album with
             ' 3 images and no subfolders gives 3 + 1 + 1 = 5. Each subfolder of an album adds its
             ' file count plus 1.
-            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "\" & LibraryPathName)
+            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "/" & LibraryPathName)
                 For Each SourceAlbumFolderPath As String In Directory.GetDirectories(SourceFolderPath)
                     For Each SourceImageFileName As String In Directory.GetFiles(SourceAlbumFolderPath)
                         pCount += 1
@@ -341,8 +341,8 @@ Partial Public Class XB
             frmSplash.Show(Me)
 
             ' Only files are deleted here; the folders under data are kept.
-            If Directory.Exists(CurrentProjectTrushFolder & "\data") = True Then
-                For Each TagPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "\data")
+            If Directory.Exists(CurrentProjectTrushFolder & "/data") = True Then
+                For Each TagPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "/data")
                     Dim TagFileName As String
                     For Each TagFileName In Directory.GetFiles(TagPath)
                         File.Delete(TagFileName)
@@ -350,7 +350,7 @@ Partial Public Class XB
                 Next
             End If
 
-            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "\" & LibraryPathName)
+            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "/" & LibraryPathName)
                 For Each SourceAlbumFolderPath As String In Directory.GetDirectories(SourceFolderPath)
                     For Each SourceImageFileName As String In Directory.GetFiles(SourceAlbumFolderPath)
 
@@ -385,7 +385,7 @@ Partial Public Class XB
             Next
 
             'ゴミ箱のサムネイル、mipファイルを削除する
-            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "\thumb")
+            For Each SourceFolderPath As String In Directory.GetDirectories(CurrentProjectTrushFolder & "/thumb")
                 For Each SourceAlbumFolderPath As String In Directory.GetDirectories(SourceFolderPath)
                     For Each SourceImageFileName As String In Directory.GetFiles(SourceAlbumFolderPath)
 
@@ -486,7 +486,7 @@ Partial Public Class XB
         '選択アルバムグループグループの設定
         Dim oForm As New AlbumManagerForm
         oForm.LibraryPath = CurrentProjectLibraryFolder
-        oForm.AlbumManagerSettingPath = CurrentProjectDataFolder & "\albummanager.xif"
+        oForm.AlbumManagerSettingPath = CurrentProjectDataFolder & "/albummanager.xif"
         oForm.AlbumGroupList = AlbumGroupList
         oForm.AlbumList = AlbumList
         oForm.ShowDialog()
@@ -511,7 +511,7 @@ Partial Public Class XB
     Private Sub OpenTagManager()
 
         Dim oForm As New TagManagerForm
-        oForm.TagManagerSettingPath = CurrentProjectDataFolder & "\tagmanager.xif"
+        oForm.TagManagerSettingPath = CurrentProjectDataFolder & "/tagmanager.xif"
         oForm.TagGroupList = TagGroupList
         oForm.TagList = TagList
         oForm.ShowDialog()
@@ -526,7 +526,7 @@ Partial Public Class XB
     Private Sub OpenQueueManager()
 
         Dim oForm As New QueueManagerForm
-        oForm.QueueManagerSettingPath = CurrentProjectDataFolder & "\queuemanager.xif"
+        oForm.QueueManagerSettingPath = CurrentProjectDataFolder & "/queuemanager.xif"
         oForm.QueueGroupList = QueueGroupList
         oForm.QueueList = QueueList
         oForm.ShowDialog()
@@ -637,8 +637,8 @@ Partial Public Class XB
         ' The saved trash views are discarded after the files are deleted, because their contents
         ' no longer exist.
         DeleteState(xbFindType.Trush)
-        DeleteState(xbFindType.TrushAlbumList)
-        DeleteState(xbFindType.TrushAlbum)
+        DeleteState(xbFindType.TrushSub)
+        DeleteState(xbFindType.TrushFile)
 
         'ゴミ箱表示中の場合
         If DisplayType = xbFindType.Trush Then
@@ -686,13 +686,13 @@ Partial Public Class XB
             LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(LeftContainerIndex).Width)
             RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(RightContainerIndex).Width)
         End If
-        ChangeDisplayMode(xbDisplayMode.Danboolike)
+        ChangeDisplayMode(xbDisplayMode.Danbooru)
 
     End Sub
 
     Private Sub mnuMODE_EXPLORER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ChangeDisplayMode(xbDisplayMode.MediaExplorer)
+        ChangeDisplayMode(xbDisplayMode.Explorer)
 
     End Sub
 
@@ -736,7 +736,7 @@ Partial Public Class XB
             frmSplash.Msg = "サムネイルを更新しています( " & ic & " / " & SelectedItemCount & " )"
 
             AlbumFolder = dsCurrentBmp(CInt(b)).FileInfo.AlbumId
-            Dim org As New System.IO.FileStream(dsCurrentBmp(CInt(b)).FileInfo.FolderPath & "\" & dsCurrentBmp(CInt(b)).FileInfo.FileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim org As New System.IO.FileStream(dsCurrentBmp(CInt(b)).FileInfo.FolderPath & "/" & dsCurrentBmp(CInt(b)).FileInfo.FileName, IO.FileMode.Open, IO.FileAccess.Read)
             Dim oImage As Drawing.Bitmap = CType(Drawing.Bitmap.FromStream(org, True, True), Drawing.Bitmap)
             org.Close()
 
@@ -781,7 +781,7 @@ Partial Public Class XB
             oEncoder = ImageModules.GetEncoderJpeg()
 
             'Jpeg形式で保存
-            oBmp.Save(Replace(dsCurrentBmp(CInt(b)).FileInfo.FolderPath & "\" & dsCurrentBmp(CInt(b)).FileInfo.FileName, "library", "thumb"), oEncoder, myEncoderParameters)
+            oBmp.Save(Replace(dsCurrentBmp(CInt(b)).FileInfo.FolderPath & "/" & dsCurrentBmp(CInt(b)).FileInfo.FileName, "library", "thumb"), oEncoder, myEncoderParameters)
 
             oGraph.Dispose()
 

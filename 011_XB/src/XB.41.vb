@@ -192,8 +192,8 @@ Partial Public Class XB
             Exit Sub
         End If
         If DisplayType = xbFindType.Trush OrElse
-            DisplayType = xbFindType.TrushRecoverNewAlbum OrElse
-            DisplayType = xbFindType.TrushRecoverOrgAlbum Then
+            DisplayType = xbFindType.TrushSub OrElse
+            DisplayType = xbFindType.TrushFile Then
             MsgBox("ゴミ箱表示時は使用できません")
             Exit Sub
         End If
@@ -226,8 +226,8 @@ Partial Public Class XB
             Exit Sub
         End If
         If DisplayType = xbFindType.Trush OrElse
-            DisplayType = xbFindType.TrushRecoverNewAlbum OrElse
-            DisplayType = xbFindType.TrushRecoverOrgAlbum Then
+            DisplayType = xbFindType.TrushSub OrElse
+            DisplayType = xbFindType.TrushFile Then
             MsgBox("ゴミ箱表示時は使用できません")
             Exit Sub
         End If
@@ -252,13 +252,13 @@ Partial Public Class XB
         Else
             SelFileInfo = CType(obj, csFileInfo)
         End If
-        Dim strFilePath = SelFileInfo.FolderPath & "\" & SelFileInfo.FileName
+        Dim strFilePath = SelFileInfo.FolderPath & "/" & SelFileInfo.FileName
 
         Dim app1Option As String = CatalogModules.ReadConfig(CurrentProjectPath, "Editer App Option")
         ' "1" opens the built-in editor, and only under the Development license. "2" runs the
         ' external program. Any other value does nothing.
         If app1Option = "1" Then
-            If Me.LicenseMode <> xbLicenseMode.Development Then
+            If Me.LicenseMode <> xbLicenseMode.Test Then
                 MsgBox("未実装(作成中)です")
                 Exit Sub
             End If
@@ -338,8 +338,8 @@ Partial Public Class XB
             Exit Sub
         End If
         If DisplayType = xbFindType.Trush OrElse
-            DisplayType = xbFindType.TrushRecoverNewAlbum OrElse
-            DisplayType = xbFindType.TrushRecoverOrgAlbum Then
+            DisplayType = xbFindType.TrushSub OrElse
+            DisplayType = xbFindType.TrushFile Then
             MsgBox("ゴミ箱表示時は使用できません")
             Exit Sub
         End If
@@ -385,14 +385,14 @@ Partial Public Class XB
                 ' strTrushFiePath holds the folder of the last file in the loop, so this cleanup
                 ' assumes every selected file came from the same trash folder. Directory.Delete is
                 ' not recursive and throws if anything is left, so catalog.xif has to go first.
-                If System.IO.File.Exists(strTrushFiePath & "\catalog.xif") Then System.IO.File.Delete(strTrushFiePath & "\catalog.xif")
+                If System.IO.File.Exists(strTrushFiePath & "/catalog.xif") Then System.IO.File.Delete(strTrushFiePath & "/catalog.xif")
                 System.IO.Directory.Delete(strTrushFiePath)
                 ' Replace changes every "library" in the path, case-sensitively, to find the
                 ' mirrored thumbnail folder: "X:\p\library\t\a" becomes "X:\p\thumb\t\a". A folder
                 ' higher up whose name contains "library" would be changed too.
                 System.IO.Directory.Delete(Replace(strTrushFiePath, "library", "thumb"))
                 '親アルバムが空の場合も削除
-                strTrushFiePath = Mid(strTrushFiePath, 1, InStrRev(strTrushFiePath, "\") - 1)
+                strTrushFiePath = Mid(strTrushFiePath, 1, InStrRev(strTrushFiePath, IO.Path.DirectorySeparatorChar) - 1)
                 If System.IO.Directory.GetDirectories(strTrushFiePath).Count = 0 Then
                     System.IO.Directory.Delete(strTrushFiePath)
                     System.IO.Directory.Delete(Replace(strTrushFiePath, "library", "thumb"))
@@ -400,8 +400,8 @@ Partial Public Class XB
 
                 ' Once the folder is gone, the cached state of every view that could point at it
                 ' is dropped. Reselecting the trash node then rebuilds that view from scratch.
-                Call DeleteState(xbFindType.TrushRecoverOrgAlbum)
-                Call DeleteState(xbFindType.TrushRecoverNewAlbum)
+                Call DeleteState(xbFindType.TrushFile)
+                Call DeleteState(xbFindType.TrushSub)
                 Call DeleteState(xbFindType.Trush)
                 Call DeleteState(xbFindType.MiniAlbum)
                 Call DeleteState(xbFindType.Album)
@@ -430,8 +430,8 @@ Partial Public Class XB
 
             ' Every recovered file goes into this single new album and keeps its file name.
             ' Cancelling the name dialog leaves the trash untouched.
-            Dim strDstFolderPath = CurrentProjectLibraryFolder & "\" & NewAlbumID
-            Dim xmlDstCatalog As New CatalogEdit(strDstFolderPath & "\catalog.xif")
+            Dim strDstFolderPath = CurrentProjectLibraryFolder & "/" & NewAlbumID
+            Dim xmlDstCatalog As New CatalogEdit(strDstFolderPath & "/catalog.xif")
             xmlDstCatalog.Create()
 
             Dim strTrushFiePath As String
@@ -454,18 +454,18 @@ Partial Public Class XB
 
 
             If DisplayItemCount = 0 Then
-                If System.IO.File.Exists(strTrushFiePath & "\catalog.xif") Then System.IO.File.Delete(strTrushFiePath & "\catalog.xif")
+                If System.IO.File.Exists(strTrushFiePath & "/catalog.xif") Then System.IO.File.Delete(strTrushFiePath & "/catalog.xif")
                 System.IO.Directory.Delete(strTrushFiePath)
                 System.IO.Directory.Delete(Replace(strTrushFiePath, "library", "thumb"))
                 '親アルバムが空の場合も削除
-                strTrushFiePath = Mid(strTrushFiePath, 1, InStrRev(strTrushFiePath, "\") - 1)
+                strTrushFiePath = Mid(strTrushFiePath, 1, InStrRev(strTrushFiePath, IO.Path.DirectorySeparatorChar) - 1)
                 If System.IO.Directory.GetDirectories(strTrushFiePath).Count = 0 Then
                     System.IO.Directory.Delete(strTrushFiePath)
                     System.IO.Directory.Delete(Replace(strTrushFiePath, "library", "thumb"))
                 End If
 
-                Call DeleteState(xbFindType.TrushRecoverOrgAlbum)
-                Call DeleteState(xbFindType.TrushRecoverNewAlbum)
+                Call DeleteState(xbFindType.TrushFile)
+                Call DeleteState(xbFindType.TrushSub)
                 Call DeleteState(xbFindType.Trush)
                 Call DeleteState(xbFindType.MiniAlbum)
                 Call DeleteState(xbFindType.Album)
@@ -479,7 +479,7 @@ Partial Public Class XB
     End Sub
 
     Private Sub MoveFileInfoOnTrushFileToLibraryOrgAlbum(ByVal SrcFolderPath As String, ByVal SrcFileName As String)
-        Dim strSrcCatalogPath As String = SrcFolderPath & "\catalog.xif"
+        Dim strSrcCatalogPath As String = SrcFolderPath & "/catalog.xif"
         Dim xmlSrcCatlog As New XmlDocument
         xmlSrcCatlog.Load(strSrcCatalogPath)
         ' Only the first "file" entry under "root" whose Name matches is moved. Its AlbumID
@@ -488,8 +488,8 @@ Partial Public Class XB
             If (xmlNode.Name = "file" AndAlso xmlNode.Attributes.GetNamedItem("Name").Value = SrcFileName) Then
                 Dim AlbumID As String = xmlNode.Attributes.GetNamedItem("AlbumID").Value
                 Dim AlbumName As String = xmlNode.Attributes.GetNamedItem("AlbumName").Value
-                Dim strDstFolderPath = Me.CurrentProjectLibraryFolder & "\" & AlbumID
-                Dim strDstCatalogPath As String = strDstFolderPath & "\catalog.xif"
+                Dim strDstFolderPath = Me.CurrentProjectLibraryFolder & "/" & AlbumID
+                Dim strDstCatalogPath As String = strDstFolderPath & "/catalog.xif"
                 ' If the original album folder no longer exists, it is created again from the ID
                 ' and name stored in the trash entry, along with an empty catalog.
                 If Not System.IO.Directory.Exists(strDstFolderPath) Then
@@ -512,9 +512,9 @@ Partial Public Class XB
     End Sub
 
     Private Sub MoveFileInfoOnTrushFileToLibraryNewAlbum(ByVal SrcFolderPath As String, ByVal SrcFileName As String, ByVal DstFolderPath As String, ByVal DstFileName As String)
-        Dim strSrcCatalogPath As String = SrcFolderPath & "\catalog.xif"
+        Dim strSrcCatalogPath As String = SrcFolderPath & "/catalog.xif"
         ' The destination catalog must already exist. The caller creates it once before its loop.
-        Dim strDstCatalogPath As String = DstFolderPath & "\catalog.xif"
+        Dim strDstCatalogPath As String = DstFolderPath & "/catalog.xif"
 
         Dim xmlSrcCatlog As New XmlDocument
         xmlSrcCatlog.Load(strSrcCatalogPath)

@@ -23,7 +23,7 @@ Partial Public Class XB
       ' The album path is relative to the library folder: "C:\Lib\Trips\Summer" with library
       ' "C:\Lib" gives "Trips\Summer". It is the key for the album lookup and the tag and keyword
       ' index entries.
-      Dim AlbumPath As String = Replace(DstFolderPath, CurrentProjectLibraryFolder & "\", "")
+      Dim AlbumPath As String = Replace(DstFolderPath, CurrentProjectLibraryFolder & "/", "")
 
 
       ' Used only when DstAlbumAdd is set. A -1 here throws at the count update, after the file
@@ -50,7 +50,7 @@ Partial Public Class XB
           ' "photo(3).jpg". Only the library folder is checked, and the thumbnail takes the same
           ' name. A colliding name with no "." makes Mid get a length of -1, which throws, so
           ' False comes back before anything moves.
-          Do While System.IO.File.Exists(DstFolderPath & "\" & NewName)
+          Do While System.IO.File.Exists(DstFolderPath & "/" & NewName)
             NewName = Mid(sName, 1, InStrRev(sName, ".") - 1) & "(" & CStr(k) & ")" & Mid(sName, InStrRev(sName, "."))
             k = k + 1
           Loop
@@ -58,8 +58,8 @@ Partial Public Class XB
           ' The image moves before its thumbnail. If the thumbnail move throws, the image has
           ' already moved, neither document has changed, and False is returned. The thumbnail
           ' folder is found by replacing every "library" in the path with "thumb".
-          File.Move(SrcFolderPath & "\" & sName, DstFolderPath & "\" & NewName)
-          File.Move(Replace(SrcFolderPath, "library", "thumb") & "\" & sName, Replace(DstFolderPath, "library", "thumb") & "\" & NewName)
+          File.Move(SrcFolderPath & "/" & sName, DstFolderPath & "/" & NewName)
+          File.Move(Replace(SrcFolderPath, "library", "thumb") & "/" & sName, Replace(DstFolderPath, "library", "thumb") & "/" & NewName)
 
           Dim NewNode As Xml.XmlElement
 
@@ -146,7 +146,7 @@ Partial Public Class XB
 
                   ' Each tag's index entry uses the new name and album path, so a renamed file is
                   ' indexed under its new name.
-                  TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, Tag.InnerText, AlbumPath, NewName, Nothing, csFileInfoType.xbImage, "")
+                  TagIndexCatalogAdd(CurrentProjectIndexFolder, TagList, Tag.InnerText, AlbumPath, NewName, Nothing, csFileInfoType.XBFile, "")
 
                 End If
 
@@ -255,7 +255,7 @@ Partial Public Class XB
 
         ' Only the view board mode moves anything. The tree modes do nothing.
         Select Case DisplayMode
-            Case xbDisplayMode.ViewBoard
+            Case xbDisplayMode.Library
 
                 VB.CurrentBmp = dsCurrentBmp
                 VB.pnlViewBoard = pnlVIEWBOARD
@@ -349,14 +349,14 @@ Partial Public Class XB
 
     ' Cycles OnTree, OnList, Hidden and back to OnTree.
     Select Case LibraryViewVisibleType
-      Case xbLibraryViewVisibleType.OnTree
-        LibraryViewDispSet(xbLibraryViewVisibleType.OnList)
+      Case xbLibraryViewVisibleType.Show_1
+        LibraryViewDispSet(xbLibraryViewVisibleType.Show_2)
 
-      Case xbLibraryViewVisibleType.OnList
+      Case xbLibraryViewVisibleType.Show_2
         LibraryViewDispSet(xbLibraryViewVisibleType.Hidden)
 
       Case xbLibraryViewVisibleType.Hidden
-        LibraryViewDispSet(xbLibraryViewVisibleType.OnTree)
+        LibraryViewDispSet(xbLibraryViewVisibleType.Show_1)
 
     End Select
   End Sub
@@ -364,12 +364,12 @@ Partial Public Class XB
 
   Private Sub ChangeFileInfoViewVisible()
     Select Case FileInfoViewVisibleType
-      Case xbFileInfoViewVisibleType.OnTop
-        FileInfoViewDispSet(xbFileInfoViewVisibleType.Under)
-      Case xbFileInfoViewVisibleType.Under
+      Case xbFileInfoViewVisibleType.Show_1
+        FileInfoViewDispSet(xbFileInfoViewVisibleType.Show_2)
+      Case xbFileInfoViewVisibleType.Show_2
         FileInfoViewDispSet(xbFileInfoViewVisibleType.Hidden)
       Case xbFileInfoViewVisibleType.Hidden
-        FileInfoViewDispSet(xbFileInfoViewVisibleType.OnTop)
+        FileInfoViewDispSet(xbFileInfoViewVisibleType.Show_1)
     End Select
   End Sub
 
@@ -390,7 +390,7 @@ Partial Public Class XB
   Private Sub OpenExport()
 
     If isParentObjects() Then Exit Sub
-    If DisplayType = xbFindType.QueueFileList Then Exit Sub
+    If DisplayType = xbFindType.QueueFile Then Exit Sub
 
 
     Dim frmExport As New ExportForm
@@ -461,7 +461,7 @@ Partial Public Class XB
 
       ' This list must stay the same as in isChildObjects and isSelectableObjects, which return
       ' its negation.
-      Case xbFindType.QueueList, xbFindType.SearchKeyword, xbFindType.xbDir, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.SearchTag
+      Case xbFindType.Queue, xbFindType.Keyword, xbFindType.Album, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.Tag
         Return True
 
       Case Else
@@ -475,7 +475,7 @@ Partial Public Class XB
   End Function
   Private Function isChildObjects(Type As xbFindType) As Boolean
     Select Case Type
-      Case xbFindType.QueueList, xbFindType.SearchKeyword, xbFindType.xbDir, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.SearchTag
+      Case xbFindType.Queue, xbFindType.Keyword, xbFindType.Album, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.Tag
         Return False
       Case Else
         Return True
@@ -488,7 +488,7 @@ Partial Public Class XB
   End Function
   Private Function isSelectableObjects(Type As xbFindType) As Boolean
     Select Case Type
-      Case xbFindType.QueueList, xbFindType.SearchKeyword, xbFindType.xbDir, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.SearchTag
+      Case xbFindType.Queue, xbFindType.Keyword, xbFindType.Album, xbFindType.ReFile, xbFindType.SearchPharase, xbFindType.Tag
         Return False
       Case Else
         Return True
@@ -663,11 +663,11 @@ Partial Public Class XB
     For j As Integer = 0 To dsCurrentBmp.Count - 1
 
       Select Case dsCurrentBmp(j).FileInfo.InfoType
-        Case csFileInfoType.xbImage, csFileInfoType.xbAnime
-          mDim.Add(dsCurrentBmp(j).FolderPath & "\" & dsCurrentBmp(j).FileName)
+        Case csFileInfoType.XBFile, csFileInfoType.XBFile
+          mDim.Add(dsCurrentBmp(j).FolderPath & "/" & dsCurrentBmp(j).FileName)
 
           mIndexs.Add(j)
-          If dsCurrentBmp(Index).FolderPath & "\" & dsCurrentBmp(Index).FileName = dsCurrentBmp(j).FolderPath & "\" & dsCurrentBmp(j).FileName Then
+          If dsCurrentBmp(Index).FolderPath & "/" & dsCurrentBmp(Index).FileName = dsCurrentBmp(j).FolderPath & "/" & dsCurrentBmp(j).FileName Then
             vIndex = mCnt
           End If
           mCnt += 1
@@ -709,7 +709,7 @@ Partial Public Class XB
 
     ' Albums use their own stored viewer options. Every other source gets the fixed defaults
     ' below.
-    If DisplayType = xbFindType.xbAlbum Then
+    If DisplayType = xbFindType.AlbumFile Then
       Dim j As Integer
       Dim aId As Integer = dsCurrentBmp(Index).FileInfo.AlbumId
       j = GetAlbumIndex(AlbumList, aId)
@@ -725,9 +725,9 @@ Partial Public Class XB
 
 
     Else
-      PictureView.ViewMode = pvViewMode.フォームフィットスケール
+      PictureView.ViewMode = pvViewMode.Page
       PictureView.ViewStyle = pvViewStyle.Single
-      PictureView.ViewCource = pvViewCource.Right
+      PictureView.ViewCource = pvViewCource.RightToLeft
       PictureView.ThumbnailDisp = False
       PictureView.ThumbnailPosition = pvThumbnailPosition.Right
       PictureView.BookmarkDisp = False
@@ -817,14 +817,14 @@ Partial Public Class XB
     TableLayoutPanel3.Visible = True
     Me.ResumeLayout()
 
-    If DisplayType = xbFindType.xbAlbum Then
+    If DisplayType = xbFindType.AlbumFile Then
       Dim bmpInfo As BitmapInfo = dsCurrentBmp(PictureView.Index)
       Dim j As Integer = GetAlbumIndex(AlbumList, bmpInfo.FileInfo.AlbumId)
 
       ' The last shown file is recorded only when the album is still in the list.
       If j <> -1 Then
         Dim aInfo As AlbumInfo = AlbumList(j)
-        aInfo.LastDispFile = bmpInfo.FileInfo.FolderPath & "\" & bmpInfo.FileInfo.FileName
+        aInfo.LastDispFile = bmpInfo.FileInfo.FolderPath & "/" & bmpInfo.FileInfo.FileName
         LastDispFilePath = aInfo.LastDispFile
         AlbumList(j) = aInfo
 

@@ -32,21 +32,21 @@ Partial Public Class XB
                             ' Archive entries keep a FolderPath relative to the program
                             ' folder, so it is prefixed with Application.StartupPath to get a
                             ' full path.
-                            sw.WriteLine(Application.StartupPath & "\" & Me.dsCurrentBmp(i).FolderPath & "\" & Me.dsCurrentBmp(i).FileName)
+                            sw.WriteLine(Application.StartupPath & IO.Path.DirectorySeparatorChar & Me.dsCurrentBmp(i).FolderPath & "/" & Me.dsCurrentBmp(i).FileName)
                         Else
-                            sw.WriteLine(Me.dsCurrentBmp(i).FolderPath & "\" & Me.dsCurrentBmp(i).FileName)
+                            sw.WriteLine(Me.dsCurrentBmp(i).FolderPath & "/" & Me.dsCurrentBmp(i).FileName)
                         End If
 
                     End If
                 Next
             End Using
-            statement += """" & Application.StartupPath & "\pathlists.sz7"" "
+            statement += """" & Application.StartupPath & "/pathlists.sz7"" "
         Else
             For i As Integer = 0 To Me.dsCurrentBmp.Count - 1
                 If isSelectFileOnly = False OrElse (isSelectFileOnly = True AndAlso Me.dsCurrentBmp(i).Checked = True) Then
                     ' Each path is quoted so spaces in folders survive the command line. The
                     ' trailing space separates the arguments.
-                    statement += """" & Me.dsCurrentBmp(i).FolderPath & "\" & Me.dsCurrentBmp(i).FileName & """ "
+                    statement += """" & Me.dsCurrentBmp(i).FolderPath & "/" & Me.dsCurrentBmp(i).FileName & """ "
                 End If
             Next
         End If
@@ -70,13 +70,13 @@ Partial Public Class XB
         If ReadConfig(Me.CurrentProjectPath, "Open App Use sz7") = "1" Then
             Using sw As New StreamWriter("pathlists.sz7", False, System.Text.Encoding.GetEncoding("shift-jis"))
                 For i As Integer = 0 To dsFileInfo.Count - 1
-                    sw.WriteLine(Application.StartupPath & "\" & dsFileInfo(i).FolderPath & "\" & dsFileInfo(i).FileName)
+                    sw.WriteLine(Application.StartupPath & IO.Path.DirectorySeparatorChar & dsFileInfo(i).FolderPath & "/" & dsFileInfo(i).FileName)
                 Next
             End Using
-            statement += """" & Application.StartupPath & "\pathlists.sz7"" "
+            statement += """" & Application.StartupPath & "/pathlists.sz7"" "
         Else
             For i As Integer = 0 To dsFileInfo.Count - 1
-                statement += """" & dsFileInfo(i).FolderPath & "\" & dsFileInfo(i).FileName & """ "
+                statement += """" & dsFileInfo(i).FolderPath & "/" & dsFileInfo(i).FileName & """ "
             Next
         End If
         Try
@@ -147,7 +147,7 @@ Partial Public Class XB
                 Else
                     ' TargetPath becomes the lowercase extension. A name with no dot gives
                     ' InStrRev 0, so the whole file name is kept.
-                    TargetPath = Mid$(TargetPath, InStrRev(TargetPath, "\") + 1)
+                    TargetPath = Mid$(TargetPath, InStrRev(TargetPath, IO.Path.DirectorySeparatorChar) + 1)
                     TargetPath = Mid$(TargetPath, InStrRev(TargetPath, ".") + 1)
                     TargetPath = LCase$(TargetPath)
                     If TargetPath = "pdf" Then
@@ -222,12 +222,12 @@ Partial Public Class XB
                 ImportFiles(Me.DragDroppedPath, "", False)
             Else
                 TargetPath = Me.DragDroppedPath(0).ToString
-                TargetPath = Mid$(TargetPath, InStrRev(TargetPath, "\") + 1)
+                TargetPath = Mid$(TargetPath, InStrRev(TargetPath, IO.Path.DirectorySeparatorChar) + 1)
                 TargetPath = Mid$(TargetPath, InStrRev(TargetPath, ".") + 1)
                 TargetPath = LCase$(TargetPath)
                 If TargetPath = "pdf" Then
                     ' Trial mode blocks PDF and archive import before any import work starts.
-                    If Me.LicenseMode = xbLicenseMode.Trial Then
+                    If Me.LicenseMode = xbLicenseMode.Evaluation Then
                         MsgBox("評価モード時はPDFファイルのインポート機能は使用出来ません")
                         Exit Sub
                     End If
@@ -237,7 +237,7 @@ Partial Public Class XB
                 Dim sizinfo As LoadArchiverTypeInfo
                 For Each sizinfo In GlobalResource.LoadArchiverTypeList
                     If InStr(sizinfo.Extension, TargetPath) > 0 Then
-                        If Me.LicenseMode = xbLicenseMode.Trial Then
+                        If Me.LicenseMode = xbLicenseMode.Evaluation Then
                             MsgBox("評価モード時はアーカイブファイルのインポート機能は使用出来ません")
                             Exit Sub
                         End If
@@ -263,9 +263,9 @@ Partial Public Class XB
 
         ' Imports can add albums, so the cached album state is dropped and the first tree node
         ' is re-clicked to rebuild the list.
-        If Me.DisplayType = xbFindType.FindAlbum Then
-            DeleteState(xbFindType.FindFromAlbum)
-            DeleteState(xbFindType.FindAlbum)
+        If Me.DisplayType = xbFindType.Album Then
+            DeleteState(xbFindType.AlbumFile)
+            DeleteState(xbFindType.Album)
             Me.DisplayType = xbFindType.None
             trvLIBRARY_NodeMouseClick(Me.trvLIBRARY, New TreeNodeMouseClickEventArgs(Me.trvLIBRARY.Nodes(0), MouseButtons.Left, 1, 0, 0))
             Me.pnlVIEWBOARD.Refresh()
@@ -286,7 +286,7 @@ Partial Public Class XB
         SetWindowMode(xbWindowMode.Notify)
     End Sub
     Private Sub tsmNOTIFY_RESUME_WINDOW_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmNOTIFY_RESUME_WINDOW.Click
-        SetWindowMode(xbWindowMode.Normal)
+        SetWindowMode(xbWindowMode.Window)
     End Sub
     Private Sub SetWindowMode(ByVal value As xbWindowMode)
         ' Repeating the current mode does nothing, so the tray icon is not set up twice.
@@ -294,7 +294,7 @@ Partial Public Class XB
         Me.WindowMode = value
         Select Case value
             ' Zoom is a visible window like Normal, so both hide the tray icon.
-            Case xbWindowMode.Normal, xbWindowMode.Zoom
+            Case xbWindowMode.Window, xbWindowMode.FullScreen
                 Me.Visible = True
                 Me.ShowInTaskbar = True
                 Me.NotifyIcon1.Visible = False
@@ -356,22 +356,22 @@ Partial Public Class XB
         Dim Deletedxif As csCore.CatalogEdit
         Dim CurrentAlbumXDoc As New XmlDocument
         Dim DeletedXDoc As New XmlDocument
-        If Me.DisplayType = xbFindType.FindFromAlbum Then
+        If Me.DisplayType = xbFindType.AlbumFile Then
             ' In the album view every displayed item belongs to one album, so the first item's
             ' AlbumId names the catalog for the whole run.
             AlbumID = Me.dsCurrentBmp(0).FileInfo.AlbumId
-            Albumfolder = Me.CurrentProjectLibraryFolder & "\" & AlbumID
-            DeletedAlbumXifPath = Albumfolder & "\catalog.xif"
-            TargetAlbumOf1Photo = Me.CurrentProjectTrushFolder & "\library\" & ProcessingDate & "\" & AlbumID & "\catalog.xif"
+            Albumfolder = Me.CurrentProjectLibraryFolder & "/" & AlbumID
+            DeletedAlbumXifPath = Albumfolder & "/catalog.xif"
+            TargetAlbumOf1Photo = Me.CurrentProjectTrushFolder & "/library/" & ProcessingDate & "/" & AlbumID & "/catalog.xif"
 
 
             ' Trash layout: <trash>\library\<timestamp>\<album>\catalog.xif, with a matching
             ' thumb tree produced by replacing "library" in the path.
-            If System.IO.Directory.Exists(Me.CurrentProjectTrushFolder & "\library\" & ProcessingDate & "\" & AlbumID) = False Then
-                System.IO.Directory.CreateDirectory(Me.CurrentProjectTrushFolder & "\library\" & ProcessingDate & "\" & AlbumID)
+            If System.IO.Directory.Exists(Me.CurrentProjectTrushFolder & "/library/" & ProcessingDate & "/" & AlbumID) = False Then
+                System.IO.Directory.CreateDirectory(Me.CurrentProjectTrushFolder & "/library/" & ProcessingDate & "/" & AlbumID)
             End If
-            If System.IO.Directory.Exists(Replace(Me.CurrentProjectTrushFolder & "\library\" & ProcessingDate & "\" & AlbumID, "library", "\thumb")) = False Then
-                System.IO.Directory.CreateDirectory(Replace(Me.CurrentProjectTrushFolder & "\library\" & ProcessingDate & "\" & AlbumID, "library", "\thumb"))
+            If System.IO.Directory.Exists(Replace(Me.CurrentProjectTrushFolder & "/library/" & ProcessingDate & "/" & AlbumID, "library", "/thumb")) = False Then
+                System.IO.Directory.CreateDirectory(Replace(Me.CurrentProjectTrushFolder & "/library/" & ProcessingDate & "/" & AlbumID, "library", "/thumb"))
             End If
 
             Deletedxif = New CatalogEdit(TargetAlbumOf1Photo)
@@ -401,7 +401,7 @@ Partial Public Class XB
             ' are not held open.
             ImageClose(Me.dsCurrentBmp(key).SourceBmp)
             ImageClose(Me.dsCurrentBmp(key).ThumbBmp)
-            If Me.DisplayType = xbFindType.FindFromAlbum Then
+            If Me.DisplayType = xbFindType.AlbumFile Then
                 ' Both catalog documents are changed only in memory here. They are written
                 ' once after the loop, so if an item throws, neither catalog.xif is saved even
                 ' though earlier files may already have moved to the trash.
@@ -413,7 +413,7 @@ Partial Public Class XB
             End If
         Next
 
-        If Me.DisplayType = xbFindType.FindFromAlbum Then
+        If Me.DisplayType = xbFindType.AlbumFile Then
             CurrentAlbumXDoc.Save(DeletedAlbumXifPath)
             DeletedXDoc.Save(TargetAlbumOf1Photo)
         End If
@@ -433,8 +433,8 @@ Partial Public Class XB
 
         ' Removing the last picture of an album deletes the album itself. AlbumID here is the
         ' album of the last processed item.
-        If Me.DisplayType = xbFindType.FindFromAlbum AndAlso Me.DisplayItemCount = 0 Then
-            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.FindFromAlbum), DispState)
+        If Me.DisplayType = xbFindType.AlbumFile AndAlso Me.DisplayItemCount = 0 Then
+            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.AlbumFile), DispState)
             Dim hasItem As Boolean = False
             If Me.AlbumList.Count <> 0 Then
                 For i As Integer = 0 To Me.AlbumList.Count - 1
@@ -443,23 +443,23 @@ Partial Public Class XB
                         ' the view state is saved and the album stays.
                         If Me.AlbumList(i).Count <= 0 Then
                             DeletedAlbumInfo = Me.AlbumList(i)
-                            If IO.File.Exists(Me.CurrentProjectLibraryFolder & "\" & AlbumID & "\catalog.xif") Then
-                                IO.File.Delete(Me.CurrentProjectLibraryFolder & "\" & AlbumID & "\catalog.xif")
+                            If IO.File.Exists(Me.CurrentProjectLibraryFolder & "/" & AlbumID & "/catalog.xif") Then
+                                IO.File.Delete(Me.CurrentProjectLibraryFolder & "/" & AlbumID & "/catalog.xif")
                             End If
-                            If IO.Directory.Exists(Me.CurrentProjectLibraryFolder & "\" & AlbumID) Then
-                                If Directory.GetFiles(Me.CurrentProjectLibraryFolder & "\" & AlbumID).Count > 0 Then
-                                    MoveUnknownFile(Me.CurrentProjectLibraryFolder & "\" & AlbumID)
+                            If IO.Directory.Exists(Me.CurrentProjectLibraryFolder & "/" & AlbumID) Then
+                                If Directory.GetFiles(Me.CurrentProjectLibraryFolder & "/" & AlbumID).Count > 0 Then
+                                    MoveUnknownFile(Me.CurrentProjectLibraryFolder & "/" & AlbumID)
                                 End If
                                 ' Directory.Delete without recursion throws IOException on a
                                 ' non-empty folder, so leftover files are moved out by
                                 ' MoveUnknownFile first.
-                                IO.Directory.Delete(Me.CurrentProjectLibraryFolder & "\" & AlbumID)
+                                IO.Directory.Delete(Me.CurrentProjectLibraryFolder & "/" & AlbumID)
                             End If
-                            If IO.Directory.Exists(Me.CurrentProjectThumbFolder & "\" & AlbumID) Then
-                                If Directory.GetFiles(Me.CurrentProjectThumbFolder & "\" & AlbumID).Count > 0 Then
-                                    MoveUnknownFile(Me.CurrentProjectThumbFolder & "\" & AlbumID)
+                            If IO.Directory.Exists(Me.CurrentProjectThumbFolder & "/" & AlbumID) Then
+                                If Directory.GetFiles(Me.CurrentProjectThumbFolder & "/" & AlbumID).Count > 0 Then
+                                    MoveUnknownFile(Me.CurrentProjectThumbFolder & "/" & AlbumID)
                                 End If
-                                IO.Directory.Delete(Me.CurrentProjectThumbFolder & "\" & AlbumID)
+                                IO.Directory.Delete(Me.CurrentProjectThumbFolder & "/" & AlbumID)
                             End If
 
                             Me.AlbumList.Remove(DeletedAlbumInfo)
@@ -472,20 +472,20 @@ Partial Public Class XB
             End If
 
             If hasItem Then
-                Me.DeleteState(xbFindType.FindFromAlbum)
-                Me.DeleteState(xbFindType.FindAlbum)
+                Me.DeleteState(xbFindType.AlbumFile)
+                Me.DeleteState(xbFindType.Album)
 
                 Me.DisplayType = xbFindType.None
                 ' Re-clicking the first tree node rebuilds the album list without the removed
                 ' album.
                 Me.trvLIBRARY_NodeMouseClick(Me.trvLIBRARY, New TreeNodeMouseClickEventArgs(Me.trvLIBRARY.Nodes(0), MouseButtons.Left, 1, 0, 0))
             Else
-                Me.SaveState(xbFindType.FindFromAlbum, Nothing)
+                Me.SaveState(xbFindType.AlbumFile, Nothing)
             End If
         End If
 
-        If Me.DisplayType = xbFindType.FindFromTag AndAlso Me.DisplayItemCount = 0 Then
-            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.FindFromTag), DispState)
+        If Me.DisplayType = xbFindType.TagFile AndAlso Me.DisplayItemCount = 0 Then
+            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.TagFile), DispState)
 
             For i As Integer = 0 To Me.TagList.Count - 1
                 ' cr(0) holds the tag the view was filtered by. The tag disappears from the
@@ -497,16 +497,16 @@ Partial Public Class XB
                     Exit For
                 End If
             Next
-            Me.DeleteState(xbFindType.FindFromTag)
-            Me.DeleteState(xbFindType.FindTag)
+            Me.DeleteState(xbFindType.TagFile)
+            Me.DeleteState(xbFindType.Tag)
             Me.DisplayType = xbFindType.None
             ' Both the tag-result state and the tag-list state are cleared before re-clicking,
             ' so the tree rebuilds from current data.
             Me.trvLIBRARY_NodeMouseClick(Me.trvLIBRARY, New TreeNodeMouseClickEventArgs(Me.trvLIBRARY.Nodes(1), MouseButtons.Left, 1, 0, 0))
         End If
 
-        If Me.DisplayType = xbFindType.FindFromKeyword AndAlso Me.DisplayItemCount = 0 Then
-            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.FindFromKeyword), DispState)
+        If Me.DisplayType = xbFindType.KeywordFile AndAlso Me.DisplayItemCount = 0 Then
+            Dim dsThreadState As DispState = CType(Me.hasDispState(xbFindType.KeywordFile), DispState)
             If Me.KeywordList.Count <> 0 Then
                 For i As Integer = 0 To Me.KeywordList.Count - 1
                     ' cr(0) holds the keyword the view was filtered by, matched against
@@ -519,8 +519,8 @@ Partial Public Class XB
 
             End If
 
-            Me.DeleteState(xbFindType.FindFromKeyword)
-            Me.DeleteState(xbFindType.FindKeyword)
+            Me.DeleteState(xbFindType.KeywordFile)
+            Me.DeleteState(xbFindType.Keyword)
 
             Me.DisplayType = xbFindType.None
             ' The third tree node is re-clicked to show the keyword list without the emptied

@@ -465,7 +465,7 @@ Partial Public Class XB
                     ' Directory.Delete without the recursive flag needs an empty folder, so the
                     ' files are deleted first. A subfolder inside the thumbnail folder still makes
                     ' it throw.
-                    For Each fi As String In Directory.GetFiles(CurrentProjectThumbFolder & "\" & listError(idx))
+                    For Each fi As String In Directory.GetFiles(CurrentProjectThumbFolder & "/" & listError(idx))
                         'スプラッシュスクリーンのプログレスインクリメント
                         Application.DoEvents()
                         frmSplash.PerformStep()
@@ -474,7 +474,7 @@ Partial Public Class XB
 
                         File.Delete(fi)
                     Next
-                    Directory.Delete(CurrentProjectThumbFolder & "\" & listError(idx))
+                    Directory.Delete(CurrentProjectThumbFolder & "/" & listError(idx))
                 Next
             Else
                 MsgBox("不正サムネイル情報は見つかりませんでした")
@@ -533,7 +533,7 @@ Partial Public Class XB
                 ClearDispFileInfo()
                 Exit Sub
 
-            Case xbFindType.Rate
+            Case xbFindType.Tag
                 'ディスプレイ情報クリア
                 ClearDispFileInfo()
                 Exit Sub
@@ -716,7 +716,7 @@ Partial Public Class XB
                 ClearDispFileInfo()
                 Exit Sub
 
-            Case xbFindType.Rate
+            Case xbFindType.Tag
                 'ディスプレイ情報クリア
                 ClearDispFileInfo()
                 Exit Sub

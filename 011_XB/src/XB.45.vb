@@ -23,15 +23,15 @@ Partial Public Class XB
             SelectedItem = New Hashtable
             ' No partial-name selection is done for these display types; only the file info panel
             ' is cleared.
-            If DisplayType = xbFindType.xbFTUnknwon Then
+            If DisplayType = xbFindType.None Then
                 ClearDispFileInfo()
                 Exit Sub
             End If
-            If DisplayType = xbFindType.xbFTNothing Then
+            If DisplayType = xbFindType.None Then
                 ClearDispFileInfo()
                 Exit Sub
             End If
-            If DisplayType = xbFindType.xbFTSearchResult Then
+            If DisplayType = xbFindType.FindFile Then
                 ClearDispFileInfo()
                 Exit Sub
             End If
@@ -156,7 +156,7 @@ Partial Public Class XB
             us.UpdFlg = "a"
             us.AlbumID = AlbumID
             us.FileName = FileName
-            us.UpdType = xbUpdateStackType.xbUSTTag
+            us.UpdType = xbUpdateStackType.Tag
             us.Value = TagName
             UpdateStack.Add(us)
         Catch ex As Exception
@@ -228,8 +228,8 @@ Partial Public Class XB
             AlbumFileRenameForm1.AlbumFileCount = AlbumFileCount
             If AlbumFileRenameForm1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Try
-                    AlbumPath = CurrentProjectLibraryFolder & "\" & AlbumId
-                    CatalogFile = CurrentProjectLibraryFolder & "\" & AlbumId & "\catalog.xif"
+                    AlbumPath = CurrentProjectLibraryFolder & "/" & AlbumId
+                    CatalogFile = CurrentProjectLibraryFolder & "/" & AlbumId & "/catalog.xif"
                     If Not File.Exists(CatalogFile) Then
                         MsgBox("カタログファイルが存在しません" & vbCrLf & "処理を中断します")
                         Exit Sub
@@ -264,12 +264,12 @@ Partial Public Class XB
                         frmSplash.Msg = "ファイル名変更中・・・( " & Progress & " / " & MaxProgress & " )"
                         frmSplash.Refresh()
 
-                        OldFileName = CurrentProjectLibraryFolder & "\" & AlbumId & "\" & xmlnode.Attributes.GetNamedItem("Name").Value
+                        OldFileName = CurrentProjectLibraryFolder & "/" & AlbumId & "/" & xmlnode.Attributes.GetNamedItem("Name").Value
                         ' The number is zero-padded to NewFileKeta digits. With NewFileName
                         ' "trip", NewFileKeta 3 and FileNo 7 this gives "trip007", and the old
                         ' extension is appended, so IMG_1.jpg becomes trip007.jpg.
                         NewFileName1 = NewFileName & Format(FileNo, StrDup(NewFileKeta, "0"))
-                        NewFilePath = CurrentProjectLibraryFolder & "\" & AlbumId & "\" & NewFileName1 & System.IO.Path.GetExtension(xmlnode.Attributes.GetNamedItem("Name").Value)
+                        NewFilePath = CurrentProjectLibraryFolder & "/" & AlbumId & "/" & NewFileName1 & System.IO.Path.GetExtension(xmlnode.Attributes.GetNamedItem("Name").Value)
                         ' Numbers already taken on disk are skipped, and FileNo stays advanced, so
                         ' later files continue after the gap. If trip002.jpg exists, file 2
                         ' becomes trip003.jpg and file 3 tries trip004.jpg. The check includes the
@@ -277,7 +277,7 @@ Partial Public Class XB
                         While File.Exists(NewFilePath)
                             FileNo = FileNo + 1
                             NewFileName1 = NewFileName & Format(FileNo, StrDup(NewFileKeta, "0"))
-                            NewFilePath = CurrentProjectLibraryFolder & "\" & AlbumId & "\" & NewFileName1 & System.IO.Path.GetExtension(xmlnode.Attributes.GetNamedItem("Name").Value)
+                            NewFilePath = CurrentProjectLibraryFolder & "/" & AlbumId & "/" & NewFileName1 & System.IO.Path.GetExtension(xmlnode.Attributes.GetNamedItem("Name").Value)
                         End While
                         Try
                             Rename(OldFileName, NewFilePath)
@@ -408,11 +408,11 @@ Partial Public Class XB
 
                     ' Filtering always starts from the saved album state. ds.cr(0).Value is used
                     ' as the album directory name, so that state must hold at least one criterion.
-                    ds = GetState(xbFindType.xbFTAlbum)
+                    ds = GetState(xbFindType.AlbumFile)
 
                     CurrentAlbumName = ProjectEdit.GetAlbumName(CurrentProjectLibraryFolder, AlbumList, ds.cr(0).Value)
                     CurrentAlbumDirectoryName = ds.cr(0).Value
-                    FindFile(xbFindType.xbFTAlbum, ds.cr, uopt, False, aryFin, False)
+                    FindFile(xbFindType.AlbumFile, ds.cr, uopt, False, aryFin, False)
                     For Each fi As csFileInfo In aryFin
                         '条件が含まれているかの判定
                         flgadd = True
@@ -490,11 +490,11 @@ Partial Public Class XB
                     Enabled = False
                     Processing = True
 
-                    ds = GetState(xbFindType.xbFTAlbum)
+                    ds = GetState(xbFindType.AlbumFile)
 
                     CurrentAlbumName = ProjectEdit.GetAlbumName(CurrentProjectLibraryFolder, AlbumList, ds.cr(0).Value)
                     CurrentAlbumDirectoryName = ds.cr(0).Value
-                    FindFile(xbFindType.xbFTAlbum, ds.cr, uopt, False, aryFin, False)
+                    FindFile(xbFindType.AlbumFile, ds.cr, uopt, False, aryFin, False)
                     For Each fi As csFileInfo In aryFin
                         '条件が含まれているかの判定
                         flgadd = True

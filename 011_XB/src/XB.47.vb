@@ -21,7 +21,8 @@ Partial Public Class XB
 
     ' キュー一覧
 
-    Public Property Processing As Boolean
+    ' Processing is built from its fuller copy in XB.9.vb.
+    'Public Property Processing As Boolean
 
 #End Region
 
@@ -110,7 +111,7 @@ Partial Public Class XB
         Next
 
         Call DeleteSelectedItemDim(False)
-        SaveState(xbFindType.xbfindQueue, Nothing)
+        SaveState(xbFindType.Queue, Nothing)
         ScrollValueSet()
 
         pnlVIEWBOARD.Refresh()
@@ -136,7 +137,7 @@ Partial Public Class XB
 
         Try
             ' For example, QueueID "Q1" gives IndexFolder\queue\Q1.xif.
-            Dim strFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+            Dim strFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
             If System.IO.File.Exists(strFilePath) Then
                 ' DefaultButton2 makes Cancel the default, so Enter does not confirm.
                 Dim MsgBoxResult As MsgBoxResult = MsgBox("選択されたキュー【" & QueueName & "】のカタログを再構築します。" & vbCrLf & "宜しいですか？", _
@@ -166,7 +167,7 @@ Partial Public Class XB
         Dim QueueName As String = CoreModules.GetQueueName(QueueID, QueueList)
 
         Try
-            Dim strFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+            Dim strFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
             If System.IO.File.Exists(strFilePath) Then
                 Dim MsgBoxResult As MsgBoxResult = MsgBox("選択されたキュー【" & QueueName & "】を削除します。" & vbCrLf & "宜しいですか？", _
                                                           MsgBoxStyle.DefaultButton2 + MsgBoxStyle.OkCancel)
@@ -232,7 +233,7 @@ Partial Public Class XB
                 ' キュー情報ファイルの書き込み
                 ProjectEdit.WriteQueueInfo(CurrentProjectDataFolder, QueueList)
 
-                SaveState(xbFindType.xbfindQueue, Nothing)
+                SaveState(xbFindType.Queue, Nothing)
                 ScrollValueSet()
 
                 pnlVIEWBOARD.Refresh()
@@ -273,7 +274,7 @@ Partial Public Class XB
         Cursor = Cursors.WaitCursor
         Processing = True
 
-        SaveState(xbFindType.xbfindQueue, Nothing)
+        SaveState(xbFindType.Queue, Nothing)
 
         ' キュー情報ファイルの書き込み
         ProjectEdit.WriteQueueInfo(CurrentProjectDataFolder, QueueList)
@@ -301,14 +302,14 @@ Partial Public Class XB
 
         ' Without a queue data state there is no queue to remove from. Its first condition value
         ' is used as the queue ID.
-        Dim sta As DispState = GetState(xbFindType.xbfindQueueDat)
+        Dim sta As DispState = GetState(xbFindType.QueueFile)
         If IsNothing(sta) Then
             Exit Sub
         End If
 
         Dim QueueID As String = sta.cr(0).Value
         Dim QueueName As String = CoreModules.GetQueueName(QueueID, QueueList)
-        Dim strFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+        Dim strFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
 
         If System.IO.File.Exists(strFilePath) Then
             Dim MsgBoxResult As MsgBoxResult
@@ -373,7 +374,7 @@ Partial Public Class XB
 
                             ' The key picture is stored as the full path Library\AlbumID\FileName.
                             ' If it points at the removed file it is cleared.
-                            If MylogCls.KeyPicture = CurrentProjectLibraryFolder & "\" & strDelAlbumID & "\" & strDelFileName Then
+                            If MylogCls.KeyPicture = CurrentProjectLibraryFolder & "/" & strDelAlbumID & "/" & strDelFileName Then
                                 MylogCls.KeyPicture = ""
                             End If
 
@@ -419,11 +420,11 @@ Partial Public Class XB
 
             ' Once the queue view has nothing left to show, both queue states are dropped and the
             ' view switches by simulating a left click on tree node 2.
-            If Me.DisplayType = xbFindType.xbfindQueueDat AndAlso Me.DisplayItemCount = 0 Then
+            If Me.DisplayType = xbFindType.QueueFile AndAlso Me.DisplayItemCount = 0 Then
 
-                DeleteState(xbFindType.xbfindQueueDat)
-                DeleteState(xbFindType.xbfindQueue)
-                DisplayType = xbFindType.xbfindNoSet
+                DeleteState(xbFindType.QueueFile)
+                DeleteState(xbFindType.Queue)
+                DisplayType = xbFindType.None
 
                 Call trvLIBRARY_NodeMouseClick(trvLIBRARY, New TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(2), MouseButtons.Left, 1, 0, 0))
 
@@ -493,7 +494,7 @@ Partial Public Class XB
         End If
 
         ' Priorities cannot be changed from the queue data view.
-        If Me.DisplayType = xbFindType.xbfindQueueDat Then
+        If Me.DisplayType = xbFindType.QueueFile Then
             MsgBox("キューファイルからの優先度設定は実行出来ません")
             Exit Sub
         End If
@@ -529,10 +530,10 @@ Partial Public Class XB
 
             ' The catalog view uses one catalog, taken from the first displayed picture's album.
             ' It is edited in memory and saved once after the loop.
-            If Me.DisplayType = xbFindType.xbfindCatalog Then
+            If Me.DisplayType = xbFindType.AlbumFile Then
                 strQueID = Me.dsCurrentBmp(0).FileInfo.AlbumID
 
-                strFilePath = Me.CurrentProjectLibraryFolder & "\" & strQueID & "\catalog.xif"
+                strFilePath = Me.CurrentProjectLibraryFolder & "/" & strQueID & "/catalog.xif"
                 Doc = New XmlDocument
                 Doc.Load(strFilePath)
             End If
@@ -547,7 +548,7 @@ Partial Public Class XB
                 frmSplash.Activate()
 
                 strQueID = dsCurrentBmp(CInt(KEY)).FileInfo.AlbumID
-                If Me.DisplayType = xbFindType.xbfindCatalog Then
+                If Me.DisplayType = xbFindType.AlbumFile Then
                     Call PrioritySetCatalog(Doc, Me.CurrentProjectLibraryFolder, strQueID, Me.dsCurrentBmp(CInt(KEY)).FileName, IncParam, isIncrement)
                 Else
                     ' In other views each picture loads and saves its own album catalog.
@@ -562,7 +563,7 @@ Partial Public Class XB
                 End If
             Next
 
-            If Me.DisplayType = xbFindType.xbfindCatalog Then
+            If Me.DisplayType = xbFindType.AlbumFile Then
                 Doc.Save(strFilePath)
             End If
         Catch ex As Exception
@@ -591,7 +592,7 @@ Partial Public Class XB
     ''' </summary>
     Private Sub PrioritySetCatalog(ByRef Doc As XmlDocument, ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, _
                                         ByVal IncParam As Integer, ByVal isIncrement As Boolean)
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
         Dim node As System.Xml.XmlNode
 
@@ -620,9 +621,9 @@ Partial Public Class XB
     ''' </summary>
     Private Sub PrioritySetCatalog(ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, _
                                         ByVal IncParam As Integer, ByVal isIncrement As Boolean)
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
-        Dim strFullPath As String = LibraryPath & "\catalog.xif"
+        Dim strFullPath As String = LibraryPath & "/catalog.xif"
         Dim Doc As XmlDocument
         Doc = New XmlDocument
 

@@ -73,9 +73,9 @@ Partial Public Class XB
             ' In find-result mode one catalog is loaded once, from the album of the first item in
             ' dsCurrentBmp, and is saved once after the loop. Every selected file is then matched
             ' against that single document.
-            If DisplayType = xbFindType.xbFindResult Then
+            If DisplayType = xbFindType.AlbumFile Then
                 CurrentAlbumId = dsCurrentBmp(0).FileInfo.AlbumId
-                LibraryPath = CurrentProjectLibraryFolder & "\" & CurrentAlbumId & "\catalog.xif"
+                LibraryPath = CurrentProjectLibraryFolder & "/" & CurrentAlbumId & "/catalog.xif"
                 CatalogDoc = New XmlDocument
                 ' With no resolver, loading does not fetch external DTDs or entities that the
                 ' catalog file refers to.
@@ -101,7 +101,7 @@ Partial Public Class XB
 
                 CurrentAlbumId = dsCurrentBmp(index).FileInfo.AlbumId
 
-                If DisplayType = xbFindType.xbFindResult Then
+                If DisplayType = xbFindType.AlbumFile Then
                     VisibleSetCatalog(CatalogDoc, CurrentProjectLibraryFolder, CurrentAlbumId, dsCurrentBmp(index).FileName, isHidden)
                 Else
                     ' In this mode each call loads and saves its own album catalog. If an item
@@ -114,7 +114,7 @@ Partial Public Class XB
                     dsCurrentBmp(index).FileInfo.Hidden = False
                 End If
             Next
-            If DisplayType = xbFindType.xbFindResult Then
+            If DisplayType = xbFindType.AlbumFile Then
                 ' This is reached only if no item threw. A failure leaves the in-memory Hidden
                 ' flags of earlier items changed but nothing saved in this mode.
                 CatalogDoc.Save(LibraryPath)
@@ -139,7 +139,7 @@ Partial Public Class XB
 
     Private Sub VisibleSetCatalog(ByRef Doc As XmlDocument, ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, ByVal isHidden As Boolean)
 
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
         ' If the document element is not named root, Item returns Nothing and the For Each throws.
         For Each nl As XmlNode In Doc.Item("root")
@@ -162,9 +162,9 @@ Partial Public Class XB
 
     Private Sub VisibleSetCatalog(ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, ByVal isHidden As Boolean)
 
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
-        Dim CatalogPath As String = LibraryPath & "\catalog.xif"
+        Dim CatalogPath As String = LibraryPath & "/catalog.xif"
         Dim Doc As New XmlDocument
         Doc.XmlResolver = Nothing
         Doc.Load(CatalogPath)
@@ -311,9 +311,9 @@ Partial Public Class XB
             frmSplash.Msg = "可視状態設定中・・・"
             frmSplash.Show(Me)
 
-            If DisplayType = xbFindType.xbFindResult Then
+            If DisplayType = xbFindType.AlbumFile Then
                 CurrentAlbumId = dsCurrentBmp(0).FileInfo.AlbumId
-                LibraryPath = CurrentProjectLibraryFolder & "\" & CurrentAlbumId & "\catalog.xif"
+                LibraryPath = CurrentProjectLibraryFolder & "/" & CurrentAlbumId & "/catalog.xif"
                 CatalogDoc = New XmlDocument
                 CatalogDoc.XmlResolver = Nothing
                 CatalogDoc.Load(LibraryPath)
@@ -331,7 +331,7 @@ Partial Public Class XB
 
                 CurrentAlbumId = dsCurrentBmp(index).FileInfo.AlbumId
 
-                If DisplayType = xbFindType.xbFindResult Then
+                If DisplayType = xbFindType.AlbumFile Then
                     MemoSetCatalog(CatalogDoc, CurrentProjectLibraryFolder, CurrentAlbumId, dsCurrentBmp(index).FileName, Memo)
                 Else
                     MemoSetCatalog(CurrentProjectLibraryFolder, CurrentAlbumId, dsCurrentBmp(index).FileName, Memo)
@@ -340,7 +340,7 @@ Partial Public Class XB
             Next
             ' The catalog is saved only when the whole loop succeeded, the same rule as in
             ' HiddenSet.
-            If DisplayType = xbFindType.xbFindResult Then
+            If DisplayType = xbFindType.AlbumFile Then
                 CatalogDoc.Save(LibraryPath)
             End If
         Catch ex As Exception
@@ -361,7 +361,7 @@ Partial Public Class XB
 
     Private Sub MemoSetCatalog(ByRef Doc As XmlDocument, ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, ByVal Memo As String)
 
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
         For Each nl As XmlNode In Doc.Item("root")
             If nl.Name = "file" Then
@@ -385,9 +385,9 @@ Partial Public Class XB
 
     Private Sub MemoSetCatalog(ByVal LibraryPath As String, ByVal AlbumID As String, ByVal FileName As String, ByVal Memo As String)
 
-        LibraryPath = LibraryPath & "\" & AlbumID
+        LibraryPath = LibraryPath & "/" & AlbumID
 
-        Dim CatalogPath As String = LibraryPath & "\catalog.xif"
+        Dim CatalogPath As String = LibraryPath & "/catalog.xif"
         Dim Doc As New XmlDocument
         Doc.XmlResolver = Nothing
         Doc.Load(CatalogPath)

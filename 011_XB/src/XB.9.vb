@@ -135,7 +135,7 @@ Partial Public Class XB
 		Select Case LicenseMode
 			Case csCore.xbLicenseMode.Test
 				MeText = MeText & " 【テストモード】 "
-			Case csCore.xbLicenseMode.Tryout
+			Case csCore.xbLicenseMode.Evaluation
 				MeText = MeText & " 【評価モード】 "
 		End Select
 		' Len is used as a condition, so any non-zero length counts as True. Len of Nothing is 0,

@@ -381,11 +381,11 @@ Partial Public Class XB
         Me.PictureView.ThumbnailPosition = csCore.pvThumbnailPosition.BOTTOM
         Me.PictureView.ThumbnailTextBackColor = System.Drawing.Color.Empty
         Me.PictureView.ThumbnailTextForeColor = System.Drawing.Color.Empty
-        Me.PictureView.ViewCource = csCore.pvViewCource.HOLIZON
+        Me.PictureView.ViewCource = csCore.pvViewCource.LeftToRight
         Me.PictureView.ViewMargin = 0
-        Me.PictureView.ViewMode = csCore.pvViewMode.FIT
-        Me.PictureView.ViewPosition = csCore.pvViewPosition.CENTER
-        Me.PictureView.ViewStyle = csCore.pvViewStyle.STATIC
+        Me.PictureView.ViewMode = csCore.pvViewMode.Page
+        Me.PictureView.ViewPosition = csCore.pvViewPosition.Center1
+        Me.PictureView.ViewStyle = csCore.pvViewStyle.Single
         Me.PictureView.Visible = False
         Me.PictureView.ZoomRatio = 1.0!
         '

@@ -20,7 +20,7 @@ Partial Public Class XB
     Dim i As Integer
     Dim xmldoc As XmlDocument
 
-    CatalogPath = FolderPath + "\catalog.xif"
+    CatalogPath = FolderPath + "/catalog.xif"
 
     'テンポラリカタログを作っておく
     CatalogEditObject = New CatalogEdit(CatalogPath)
@@ -99,7 +99,7 @@ Partial Public Class XB
     Dim i As Integer
     Dim xmldoc As XmlDocument
 
-    CatalogPath = FolderPath + "\catalog.xif"
+    CatalogPath = FolderPath + "/catalog.xif"
 
     'テンポラリカタログを作っておく
     CatalogEditObject = New CatalogEdit(CatalogPath)
@@ -160,14 +160,14 @@ Partial Public Class XB
     Dim SrcKeywordObject As KeywordInfo
     Dim SrcTagObject As TagInfo
 
-    SrcFolderPath = SrcFolderPath + "\" + SrcFolderID
+    SrcFolderPath = SrcFolderPath + "/" + SrcFolderID
 
     ' For example, DstFolderPath "D:\proj", DelFolderID "trash" and DstFolderID "A01" give
     ' "D:\proj\library\trash\A01".
-    DstFolderPath = DstFolderPath + "\library\" + DelFolderID + "\" + DstFolderID
+    DstFolderPath = DstFolderPath + "/library/" + DelFolderID + "/" + DstFolderID
 
-    Dim SrcCatalogPath As String = SrcFolderPath + "\catalog.xif"
-    DstCatalogPath = DstFolderPath + "\catalog.xif"
+    Dim SrcCatalogPath As String = SrcFolderPath + "/catalog.xif"
+    DstCatalogPath = DstFolderPath + "/catalog.xif"
 
     ' The album index is taken before the loop and used once for each moved entry when the album
     ' count is decremented.
@@ -176,8 +176,8 @@ Partial Public Class XB
     If Directory.Exists(DstFolderPath) = False Then Directory.CreateDirectory(DstFolderPath)
     ' Replace substitutes every occurrence of "library" in the path, so the thumb folder mirrors
     ' the library folder tree.
-    If Directory.Exists(Replace(DstFolderPath, "library", "\thumb")) = False Then
-      Directory.CreateDirectory(Replace(DstFolderPath, "library", "\thumb"))
+    If Directory.Exists(Replace(DstFolderPath, "library", "/thumb")) = False Then
+      Directory.CreateDirectory(Replace(DstFolderPath, "library", "/thumb"))
     End If
 
     'テンポラリカタログを作っておく
@@ -313,14 +313,14 @@ Partial Public Class XB
     DstXmlDocument.Save(DstCatalogPath)
 
     'ファイル移動
-    FileCopy(SrcFolderPath + "\" + SrcFileName, DstFolderPath + "\" + DstFileName)
+    FileCopy(SrcFolderPath + "/" + SrcFileName, DstFolderPath + "/" + DstFileName)
     ' The source is deleted only after FileCopy returns; a failed copy throws before anything is
     ' deleted.
-    Kill(SrcFolderPath + "\" + SrcFileName)
+    Kill(SrcFolderPath + "/" + SrcFileName)
     ' A thumbnail is optional and is moved only if it exists, under the new DstFileName.
-    If File.Exists(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName) Then
-      FileCopy(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName, Replace(DstFolderPath, "library", "thumb") + "\" + DstFileName)
-      Kill(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName)
+    If File.Exists(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName) Then
+      FileCopy(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName, Replace(DstFolderPath, "library", "thumb") + "/" + DstFileName)
+      Kill(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName)
     End If
   End Sub
   ''' <summary>
@@ -355,9 +355,9 @@ Partial Public Class XB
     Dim SrcKeywordObject As KeywordInfo
     Dim SrcTagObject As TagInfo
 
-    SrcFolderPath = SrcFolderPath + "\" + SrcFolderID
+    SrcFolderPath = SrcFolderPath + "/" + SrcFolderID
 
-    DstFolderPath = DstFolderPath + "\library\" + DelFolderID + "\" + DstFolderID
+    DstFolderPath = DstFolderPath + "/library/" + DelFolderID + "/" + DstFolderID
 
     For Each SrcXmlNode In SrcXmlDocument("root")
       If SrcXmlNode.Name = "file" Then
@@ -367,16 +367,16 @@ Partial Public Class XB
           Try
             ' The files are moved before the catalog is touched. If the main file move throws, the
             ' method leaves both documents and all counters unchanged.
-            If File.Exists(SrcFolderPath + "\" + SrcFileName) Then
+            If File.Exists(SrcFolderPath + "/" + SrcFileName) Then
               ' The file keeps its source name at the destination.
-              FileCopy(SrcFolderPath + "\" + SrcFileName, DstFolderPath + "\" + SrcFileName)
-              Kill(SrcFolderPath + "\" + SrcFileName)
+              FileCopy(SrcFolderPath + "/" + SrcFileName, DstFolderPath + "/" + SrcFileName)
+              Kill(SrcFolderPath + "/" + SrcFileName)
             End If
             Try
               ' A failed thumbnail move is ignored so that the catalog update still runs.
-              If File.Exists(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName) Then
-                FileCopy(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName, Replace(DstFolderPath, "library", "thumb") + "\" + SrcFileName)
-                Kill(Replace(SrcFolderPath, "library", "thumb") + "\" + SrcFileName)
+              If File.Exists(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName) Then
+                FileCopy(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName, Replace(DstFolderPath, "library", "thumb") + "/" + SrcFileName)
+                Kill(Replace(SrcFolderPath, "library", "thumb") + "/" + SrcFileName)
               End If
             Catch Ex As Exception
 

@@ -19,7 +19,7 @@ Partial Public Class XB
 
         ' The wait cursor is set only for background loading with thumbnail memory;
         ' timSAVE_STATE_Tick restores it once every load has reported back.
-        If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse AndAlso Async Then Me.Cursor = Cursors.WaitCursor
+        If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all AndAlso Async Then Me.Cursor = Cursors.WaitCursor
 
         'Data
 
@@ -55,7 +55,7 @@ Partial Public Class XB
         Me.pnlVIEWBOARD.Refresh()
 
 
-        If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse AndAlso Async Then
+        If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all AndAlso Async Then
             ' Checks every 5 ms whether all background loads have finished.
             Me.timSAVE_STATE.Interval = 5
             Me.timSAVE_STATE.Enabled = True
@@ -85,22 +85,22 @@ Partial Public Class XB
         ' Tiles are twice as wide as tall, leaving room for text beside the image.
         Me.lsvMAIN.TileSize = New Size(Me.TileSize * 2, Me.TileSize)
 
-        If DisplayMode = xbDisplayMode.DefaultMode Then
+        If DisplayMode = xbDisplayMode.Library Then
             Select Case DisplayType
-                Case xbFindType.アルバム一覧
+                Case xbFindType.Album
                     Me.lsvMAIN.Columns.Add("アルバム名", 500, HorizontalAlignment.Left)
-                Case xbFindType.タグ一覧
+                Case xbFindType.Tag
                     Me.lsvMAIN.Columns.Add("タグ名", 500, HorizontalAlignment.Left)
-                Case xbFindType.キュー一覧
+                Case xbFindType.Queue
                     Me.lsvMAIN.Columns.Add("キュー名", 500, HorizontalAlignment.Left)
-                Case xbFindType.キーワード一覧
+                Case xbFindType.Keyword
                     Me.lsvMAIN.Columns.Add("キーワード", 500, HorizontalAlignment.Left)
                 Case Else
                     For Each far In csCore.GlobalResource.FileListViewItemTypeList
                         Me.lsvMAIN.Columns.Add(far.Caption, far.Width, HorizontalAlignment.Left)
                     Next
             End Select
-        ElseIf DisplayMode = xbDisplayMode.FolderView Then
+        ElseIf DisplayMode = xbDisplayMode.Explorer Then
             Me.lsvMAIN.Columns.Add("名前", 200, HorizontalAlignment.Left)
             Me.lsvMAIN.Columns.Add("種別", 200, HorizontalAlignment.Left)
             Me.lsvMAIN.Columns.Add("タグ", 200, HorizontalAlignment.Left)
@@ -147,16 +147,16 @@ Partial Public Class XB
             dsCurrentBmp.Add(bi)
 
             Select Case DisplayMode
-                Case xbDisplayMode.DefaultMode, xbDisplayMode.PictureFolderMode
-                    If FindType <> xbFindType.フォルダー表示 Then
-                        If bi.FileInfo.InfoType <> csCore.csFileInfoType.FileInfo Then
-                            If Async AndAlso isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse Then
-                                If Me.CurrentViewBoardImageSourceOption = xbImageSource.ファイルキャッシュ Then
+                Case xbDisplayMode.Library, xbDisplayMode.PictureFolderMode
+                    If FindType <> xbFindType.Explorer Then
+                        If bi.FileInfo.InfoType <> csCore.csFileInfoType.WinFile Then
+                            If Async AndAlso isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then
+                                If Me.CurrentViewBoardImageSourceOption = xbImageSource.thumbnail Then
                                     ' The cache path replaces every "library" in the full path
                                     ' with "thumb"; e.g. "D:\library\a.jpg" becomes
                                     ' "D:\thumb\a.jpg". Files with no cached thumbnail get no
                                     ' load and no handler.
-                                    s = Replace(f.FolderPath & "\" & f.FileName, "library", "thumb")
+                                    s = Replace(f.FolderPath & "/" & f.FileName, "library", "thumb")
                                     If System.IO.File.Exists(s) Then
                                         ' The handler is attached before LoadImage so that a
                                         ' load finishing at once is still counted.
@@ -165,21 +165,21 @@ Partial Public Class XB
                                     End If
                                 Else
 
-                                    s = f.FolderPath & "\" & f.FileName
+                                    s = f.FolderPath & "/" & f.FileName
                                     AddHandler dsCurrentBmp(i).LoadComplete, AddressOf Bitmap_LoadComplete
                                     dsCurrentBmp(i).LoadImage(s, i, Async, Me.TrackBar1.Maximum)
                                 End If
                             End If
                         Else
-                            If csCoreModulesFile.CheckFile(f.FolderPath & "\" & f.FileName, False) Then
-                                s = f.FolderPath & "\" & f.FileName
+                            If csCoreModulesFile.CheckFile(f.FolderPath & "/" & f.FileName, False) Then
+                                s = f.FolderPath & "/" & f.FileName
                                 AddHandler dsCurrentBmp(i).LoadComplete, AddressOf Bitmap_LoadComplete
                                 dsCurrentBmp(i).LoadImage(s, i, Async, Me.TrackBar1.Maximum)
                             Else
                                 Dim ii As System.Drawing.Icon
                                 ' Files that CheckFile rejects are shown with the icon
                                 ' associated with their file type instead of their content.
-                                ii = System.Drawing.Icon.ExtractAssociatedIcon(f.FolderPath & "\" & f.FileName)
+                                ii = System.Drawing.Icon.ExtractAssociatedIcon(f.FolderPath & "/" & f.FileName)
 
                                 dsCurrentBmp(i).SourceBmp = ii.ToBitmap
 
@@ -209,7 +209,7 @@ Partial Public Class XB
                     Else
 
                         Select Case f.InfoType
-                            Case csCore.csFileInfoType.FolderInfo
+                            Case csCore.csFileInfoType.WinFolder
                                 Dim d As New System.IO.DirectoryInfo(f.FolderPath)
                                 Dim iconName As String
                                 ' The key includes the folder attributes, so folders with
@@ -249,13 +249,13 @@ Partial Public Class XB
                                 ' Takes the text after the last backslash, e.g. "C:\a\b" gives
                                 ' "b"; with no backslash InStrRev returns 0 and the whole path
                                 ' is kept.
-                                dsCurrentBmp(i).Text = Mid(f.FolderPath, InStrRev(f.FolderPath, "\") + 1)
-                            Case csCore.csFileInfoType.FileInfo
-                                If csCoreModulesFile.CheckFile(f.FolderPath & "\" & f.FileName, False) Then
+                                dsCurrentBmp(i).Text = Mid(f.FolderPath, InStrRev(f.FolderPath, IO.Path.DirectorySeparatorChar) + 1)
+                            Case csCore.csFileInfoType.WinFile
+                                If csCoreModulesFile.CheckFile(f.FolderPath & "/" & f.FileName, False) Then
 
                                 Else
                                     Dim ii As System.Drawing.Icon
-                                    ii = System.Drawing.Icon.ExtractAssociatedIcon(f.FolderPath & "\" & f.FileName)
+                                    ii = System.Drawing.Icon.ExtractAssociatedIcon(f.FolderPath & "/" & f.FileName)
 
                                     dsCurrentBmp(i).SourceBmp = ii.ToBitmap
 
@@ -280,18 +280,18 @@ Partial Public Class XB
                     End If
 
                     If UseViewMode_Win_Detail OrElse UseViewMode_Win_Tile Then
-                        Dim fn As String = dsCurrentBmp(i).FolderPath & "\" & dsCurrentBmp(i).FileName
+                        Dim fn As String = dsCurrentBmp(i).FolderPath & "/" & dsCurrentBmp(i).FileName
 
                         Select Case Me.DisplayType
-                            Case xbFindType.アルバム一覧
+                            Case xbFindType.Album
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileInfo.AlbumName, "")
-                            Case xbFindType.タグ一覧
+                            Case xbFindType.Tag
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileInfo.AlbumName, "")
-                            Case xbFindType.キュー一覧
+                            Case xbFindType.Queue
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileInfo.AlbumName, "")
-                            Case xbFindType.キーワード一覧
+                            Case xbFindType.Keyword
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileInfo.AlbumName, "")
-                            Case xbFindType.フォルダー表示
+                            Case xbFindType.Explorer
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileName, "")
                             Case Else
                                 lsi = New csListViewItem(fn, dsCurrentBmp(i).FileName, "")
@@ -328,22 +328,22 @@ Partial Public Class XB
                         lsiColl.Add(lsi)
                     End If
                     '個別処理
-                    If FindType = xbFindType.アルバム一覧 Then
+                    If FindType = xbFindType.Album Then
 
                         ' List-type results show the album name instead of the file name.
                         dsCurrentBmp(i).Text = f.AlbumName
                     End If
 
-                    If FindType = xbFindType.タグ一覧 Then
+                    If FindType = xbFindType.Tag Then
                         dsCurrentBmp(i).Text = f.AlbumName
                     End If
 
-                    If FindType = xbFindType.キュー一覧 Then
+                    If FindType = xbFindType.Queue Then
 
                         dsCurrentBmp(i).Text = f.AlbumName
                     End If
 
-                    If FindType = xbFindType.キーワード一覧 Then
+                    If FindType = xbFindType.Keyword Then
 
                         dsCurrentBmp(i).Text = f.AlbumName
                     End If
@@ -356,12 +356,12 @@ Partial Public Class XB
                         dsCurrentBmp(i).Text = f.AlbumName
                     End If
 
-                Case xbDisplayMode.FolderView
+                Case xbDisplayMode.Explorer
                     Select Case f.InfoType
-                        Case csFileInfoType.FolderInfo
-                            lsi = Me.lsvMAIN.Items.Add(Mid(f.FolderPath, InStrRev(f.FolderPath, "\") + 1))
+                        Case csFileInfoType.WinFolder
+                            lsi = Me.lsvMAIN.Items.Add(Mid(f.FolderPath, InStrRev(f.FolderPath, IO.Path.DirectorySeparatorChar) + 1))
                             lsi.SubItems.Add("")
-                        Case csFileInfoType.FileInfo
+                        Case csFileInfoType.WinFile
                             lsi = Me.lsvMAIN.Items.Add(dsCurrentBmp(i).FileName)
                             lsi.SubItems.Add("ファイル")
 
@@ -381,16 +381,16 @@ Partial Public Class XB
             i += 1
             ' Caps apply only in DefaultMode with option "1"; a limit of 0 means no cap. i
             ' includes heading entries, so the cap counts headings as well as files.
-            If Me.DisplayMode = xbDisplayMode.DefaultMode Then
+            If Me.DisplayMode = xbDisplayMode.Library Then
                 If Me.DispFileLimitOption = "1" Then
                     Select Case FindType
-                        Case xbFindType.周辺画像
+                        Case xbFindType.AlbumFile
                             If Me.DispFileLimitAlbum <> 0 AndAlso i = Me.DispFileLimitAlbum Then Exit For
-                        Case xbFindType.キーワード検索
+                        Case xbFindType.FindFile
                             If Me.DispFileLimitFind <> 0 AndAlso i = Me.DispFileLimitFind Then Exit For
-                        Case xbFindType.タグ検索, xbFindType.タグ検索_タグ一覧経由
+                        Case xbFindType.TagTreeFile, xbFindType.TagFile
                             If Me.DispFileLimitTag <> 0 AndAlso i = Me.DispFileLimitTag Then Exit For
-                        Case xbFindType.フォトビューア
+                        Case xbFindType.MiniAlbumFile
                             If Me.DispFileLimitMiniAlbum <> 0 AndAlso i = Me.DispFileLimitMiniAlbum Then Exit For
 
                     End Select
@@ -407,7 +407,7 @@ Partial Public Class XB
 
         If Not Async Then
 
-            If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse Then Application.DoEvents()
+            If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then Application.DoEvents()
 
             i = 0
             For Each f As csFileInfo In Result
@@ -415,9 +415,9 @@ Partial Public Class XB
                 ' Suspend is seen here at the top of the next item.
                 If Suspend Then Exit For
 
-                If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse Then
+                If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then
                     Select Case FindType
-                        Case xbFindType.アルバム一覧
+                        Case xbFindType.Album
                             ' For the album list, UI messages are processed only on every
                             ' second item.
                             If i Mod 2 = 0 Then Application.DoEvents()
@@ -427,17 +427,17 @@ Partial Public Class XB
                 End If
 
                 Select Case Me.DisplayMode
-                    Case xbDisplayMode.DefaultMode, xbDisplayMode.PictureFolderMode
-                        If Me.CurrentViewBoardImageSourceOption = xbImageSource.ファイルキャッシュ Then
-                            If isThumbnailBitmapMemory = xbThumbnailBitmapMemory.AllData OrElse isThumbnailBitmapMemory = xbThumbnailBitmapMemory.LoadIsCompleted Then
-                                s = Replace(f.FolderPath & "\" & f.FileName, "library", "thumb")
+                    Case xbDisplayMode.Library, xbDisplayMode.PictureFolderMode
+                        If Me.CurrentViewBoardImageSourceOption = xbImageSource.thumbnail Then
+                            If isThumbnailBitmapMemory = xbThumbnailBitmapMemory.yes OrElse isThumbnailBitmapMemory = xbThumbnailBitmapMemory.no_item Then
+                                s = Replace(f.FolderPath & "/" & f.FileName, "library", "thumb")
                                 If System.IO.File.Exists(s) Then
                                     dsCurrentBmp(i).LoadImage(s, i, Async)
                                 End If
                             End If
                         Else
-                            If isThumbnailBitmapMemory = xbThumbnailBitmapMemory.AllData OrElse isThumbnailBitmapMemory = xbThumbnailBitmapMemory.LoadIsCompleted Then
-                                s = f.FolderPath & "\" & f.FileName
+                            If isThumbnailBitmapMemory = xbThumbnailBitmapMemory.yes OrElse isThumbnailBitmapMemory = xbThumbnailBitmapMemory.no_item Then
+                                s = f.FolderPath & "/" & f.FileName
                                 dsCurrentBmp(i).LoadImage(s, i, Async)
 
                                 Dim ss As Size = ImageModules.GetResize(Me.TrackBar1.Maximum, dsCurrentBmp(i).SourceBmp.Size, False)
@@ -454,7 +454,7 @@ Partial Public Class XB
                             End If
                         End If
 
-                    Case xbDisplayMode.FolderView
+                    Case xbDisplayMode.Explorer
 
                     Case xbDisplayMode.AudioFileMode
 
@@ -477,23 +477,23 @@ Partial Public Class XB
                 End If
 
                 i += 1
-                If Me.DisplayMode = xbDisplayMode.DefaultMode Then
+                If Me.DisplayMode = xbDisplayMode.Library Then
                     If Me.DispFileLimitOption = "1" Then
                         Select Case FindType
-                            Case xbFindType.周辺画像
+                            Case xbFindType.AlbumFile
                                 If Me.DispFileLimitAlbum <> 0 AndAlso i = Me.DispFileLimitAlbum Then Exit For
-                            Case xbFindType.キーワード検索
+                            Case xbFindType.FindFile
                                 If Me.DispFileLimitFind <> 0 AndAlso i = Me.DispFileLimitFind Then Exit For
-                            Case xbFindType.タグ検索, xbFindType.タグ検索_タグ一覧経由
+                            Case xbFindType.TagTreeFile, xbFindType.TagFile
                                 If Me.DispFileLimitTag <> 0 AndAlso i = Me.DispFileLimitTag Then Exit For
-                            Case xbFindType.フォトビューア
+                            Case xbFindType.MiniAlbumFile
                                 If Me.DispFileLimitMiniAlbum <> 0 AndAlso i = Me.DispFileLimitMiniAlbum Then Exit For
 
                         End Select
                     End If
                 End If
 
-                If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.NotUse Then
+                If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then
                     ' The status count leaves out headings.
                     tslSTATUS.Text = "検索結果を開いています( " & i - BreakerCount & " / " & ResultCount & " )"
                     ScrollValueSet()
@@ -592,7 +592,7 @@ Partial Public Class XB
             ds = GetState(DisplayType)
             SaveState(DisplayType, ds.cr)
             ' DefaultMode draws on the view board; other modes use the preview view.
-            If DisplayMode = xbDisplayMode.DefaultMode Then
+            If DisplayMode = xbDisplayMode.Library Then
                 Me.pnlVIEWBOARD.Refresh()
             Else
                 Me.PreviewView1.Refresh()

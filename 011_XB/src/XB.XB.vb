@@ -50,56 +50,56 @@ Partial Public Class XB
         Processing = True
         Suspend = False
         Select Case DisplayType
-            Case xbFindType.Display_AlbumFolder
-                DeleteState(xbFindType.Display_AlbumFolder)
-                DisplayType = xbFindType.Display_AlbumTree
+            Case xbFindType.Album
+                DeleteState(xbFindType.Album)
+                DisplayType = xbFindType.None
                 ' Drops the saved folder state and replays a left click on the matching library
                 ' root. Root indexes are 0 album, 1 tagged, 2 queue, 3 keyword and 4 mini album,
                 ' and they must stay in step with the tree's node order.
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(0), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
-            Case xbFindType.Display_AlbumFile
+            Case xbFindType.AlbumFile
                 ' For the file views, the first saved criterion holds the value the view was
                 ' opened with, here the album folder name.
-                Dim d As DispState = GetState(xbFindType.Display_AlbumFile)
+                Dim d As DispState = GetState(xbFindType.AlbumFile)
                 CurrentAlbumName = GetAlbumName(CurrentProjectLibraryFolder, AlbumList, d.cr(0).Value)
                 CurrentAlbumDirectoryName = d.cr(0).Value
                 DispAlbumFile(d.cr(0).Value, LoadAsync)
 
-            Case xbFindType.Display_TaggedFolder
-                DeleteState(xbFindType.Display_TaggedFolder)
-                DisplayType = xbFindType.Display_AlbumTree
+            Case xbFindType.Tag
+                DeleteState(xbFindType.Tag)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(1), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
-            Case xbFindType.Display_TaggedFile
-                Dim d As DispState = GetState(xbFindType.Display_TaggedFile)
+            Case xbFindType.TagFile
+                Dim d As DispState = GetState(xbFindType.TagFile)
                 DispTagFile(d.cr(0).Value, LoadAsync)
 
-            Case xbFindType.Display_QueueFolder
-                DeleteState(xbFindType.Display_QueueFolder)
-                DisplayType = xbFindType.Display_AlbumTree
+            Case xbFindType.Queue
+                DeleteState(xbFindType.Queue)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(2), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
-            Case xbFindType.Display_QueueFile
-                Dim d As DispState = GetState(xbFindType.Display_QueueFile)
+            Case xbFindType.QueueFile
+                Dim d As DispState = GetState(xbFindType.QueueFile)
                 DispQueueFile(d.cr(0).Value, LoadAsync)
 
-            Case xbFindType.Display_KeywordFolder
-                DeleteState(xbFindType.Display_KeywordFolder)
-                DisplayType = xbFindType.Display_AlbumTree
+            Case xbFindType.Keyword
+                DeleteState(xbFindType.Keyword)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(3), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
-            Case xbFindType.Display_KeywordFile
-                Dim d As DispState = GetState(xbFindType.Display_KeywordFile)
+            Case xbFindType.KeywordFile
+                Dim d As DispState = GetState(xbFindType.KeywordFile)
                 DispKeywordFile(d.cr(0).Value, LoadAsync)
 
-            Case xbFindType.Display_MiniAlbumFolder
-                DeleteState(xbFindType.Display_MiniAlbumFolder)
-                DisplayType = xbFindType.Display_AlbumTree
+            Case xbFindType.MiniAlbum
+                DeleteState(xbFindType.MiniAlbum)
+                DisplayType = xbFindType.None
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(4), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
-            Case xbFindType.Display_MiniAlbumFile
-                Dim d As DispState = GetState(xbFindType.Display_MiniAlbumFile)
+            Case xbFindType.MiniAlbumFile
+                Dim d As DispState = GetState(xbFindType.MiniAlbumFile)
 
             Case Else
                 ' A VB Case with an empty body does nothing. Tab 2 does not fall through to tab 3,
@@ -148,7 +148,7 @@ Partial Public Class XB
                                 PictureToolEnabledControl(False)
                                 ' FindFile returns False when no image matches. The status, button
                                 ' and cursor are reset either way.
-                                If FindFile(xbFindType.Find_Tagged_File, j, LoadAsync) = False Then
+                                If FindFile(xbFindType.TagTreeFile, j, LoadAsync) = False Then
                                     MsgBox("対象画像が見つかりませんでした")
                                 End If
 
@@ -188,7 +188,7 @@ Partial Public Class XB
                                 j.SortInfo = GetDefaultSortInfo(True)
 
                                 PictureToolEnabledControl(False)
-                                If FindFile(xbFindType.Find_TaggedList_File, j, LoadAsync) = False Then
+                                If FindFile(xbFindType.TagListFile, j, LoadAsync) = False Then
                                     MsgBox("対象画像が見つかりませんでした")
                                 End If
 
@@ -271,8 +271,8 @@ Partial Public Class XB
                 cmdEXEC.Enabled = False
                 cmdEXEC.ImageKey = ""
                 SetFormText("【ミニアルバム】")
-                If DisplayType = xbFindType.Display_MiniAlbum Then
-                    SaveState(xbFindType.Display_MiniAlbum, Nothing)
+                If DisplayType = xbFindType.MiniAlbum Then
+                    SaveState(xbFindType.MiniAlbum, Nothing)
                 End If
 
             Else
@@ -320,7 +320,7 @@ Partial Public Class XB
                 ' text plus the "\" separator. For example "ABC\Trip\Day1" becomes "【ミニアルバム】  -
                 ' 【Trip】 - 【Day1】".
                 SetFormText("【ミニアルバム】" & "  -  【" & Replace(Mid(e.Node.FullPath, 5), "\", "】 - 【") & "】")
-                SaveState(xbFindType.Display_MiniAlbum, Nothing)
+                SaveState(xbFindType.MiniAlbum, Nothing)
             End If
 
         End If

@@ -64,7 +64,7 @@ Partial Public Class XB
             lblOBJECTVIEW_NAME.Text = .FileInfo.AlbumName
             lblOBJECTVIEW_COUNT.Text = Format(KeywordList(keywordIndex).Count, "#,##0")
           ' File-based modes show only the file name; the count label stays empty.
-          Case xbFindType.FileInfo, xbFindType.FileName, xbFindType.Comment
+          Case xbFindType.AlbumFile, xbFindType.TagFile, xbFindType.KeywordFile
             lblOBJECTVIEW_NAME.Text = .FileInfo.FileName
           Case Else
         End Select
@@ -223,7 +223,7 @@ Partial Public Class XB
     ' The user-defined sort needs usersort.xaf in the project setting folder. It is tested before
     ' the check marks or the form state change, so a missing file leaves everything as it was.
     If SortNo = 10 Then
-      If File.Exists(Me.CurrentProjectSettingFolder & "\usersort.xaf") = False Then
+      If File.Exists(Me.CurrentProjectSettingFolder & "/usersort.xaf") = False Then
         MsgBox("並び替えのユーザー定義情報が存在しない為、実行出来ません" & vbCrLf & "処理を中断します")
         Exit Sub
       End If
@@ -422,9 +422,9 @@ Partial Public Class XB
     Me.cmdEXEC.Enabled = True
     Me.cmdEXEC.ImageKey = "oparate-stop"
 
-    Const targetDispFindType As xbFindType = xbFindType.DispAllHashFiles
+    Const targetDispFindType As xbFindType = xbFindType.FindFile
 
-    Me.DisplayType = xbFindType.NON
+    Me.DisplayType = xbFindType.None
     Me.ClearDispFileInfo()
     Me.ClearDisp()
     Me.DisplayType = targetDispFindType

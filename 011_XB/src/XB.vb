@@ -752,7 +752,7 @@ Partial Public Class XB
 
     'libFilter_FilterMain 
     '/// <summary>表示制限の設定を格納するフィールド</summary>
-    Private hasDispState As System.Collections.Hashtable
+    Private hasDispState As New System.Collections.Hashtable
 
     '/// <summary>サムネイルに表示するサムネイル画像（形式）を格納するフィールド</summary>
     Private IconsThumbnailPicture As System.Drawing.Bitmap

@@ -248,7 +248,7 @@ Partial Public Class XB
             Dim lblDataExist As Boolean
             Dim lblCurrentQueueIndex As Integer
             ' For example, index folder C:\proj\idx and QueueID q1 give C:\proj\idx\queue\q1.xif.
-            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
             Dim KeyPicturePath As String
             Dim aQueueInfo As QueueInfo
             Dim lblFile As csCore.SplashForm
@@ -332,14 +332,14 @@ Partial Public Class XB
 
                                 ' For example, library folder C:\lib, AlbumID A1 and FileName
                                 ' x.jpg give C:\lib\A1\x.jpg.
-                                KeyPicturePath = CurrentProjectLibraryFolder & "\" & xmlAlbumID.Value & "\" & xmlFileName.Value
+                                KeyPicturePath = CurrentProjectLibraryFolder & "/" & xmlAlbumID.Value & "/" & xmlFileName.Value
 
 
                                 aQueueInfo.Count = aQueueInfo.Count + 1
                             End If
 
                         ' Link items are counted for progress but nothing is written for them.
-                        Case csFileInfoType.Link
+                        Case csFileInfoType.WinFile
 
                     End Select
 
@@ -411,7 +411,7 @@ Partial Public Class XB
             Dim lblCount As Integer
             Dim lblDataExist As Boolean
             Dim lblCurrentQueueIndex As Integer
-            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
             Dim KeyPicturePath As String
             Dim aQueueInfo As QueueInfo
             Dim lblFile As csCore.SplashForm
@@ -480,13 +480,13 @@ Partial Public Class XB
 
                                 xmlDoc.Item("root").AppendChild(xmlMaster)
 
-                                KeyPicturePath = CurrentProjectLibraryFolder & "\" & xmlAlbumID.Value & "\" & xmlFileName.Value
+                                KeyPicturePath = CurrentProjectLibraryFolder & "/" & xmlAlbumID.Value & "/" & xmlFileName.Value
 
 
                                 aQueueInfo.Count = aQueueInfo.Count + 1
                             End If
 
-                        Case csFileInfoType.Link
+                        Case csFileInfoType.WinFile
 
                     End Select
 
@@ -528,7 +528,7 @@ Partial Public Class XB
             Dim nodeCount As Integer
             Dim lblCurrentCount As Integer
             Dim lblCurrentQueueIndex As Integer
-            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+            Dim aQueueFilePath As String = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
             Dim lblFile As csCore.SplashForm
             Dim aQueueInfo As QueueInfo
 
@@ -576,7 +576,7 @@ Partial Public Class XB
 
                     ' An entry is kept only when its picture exists at library\AlbumID\FileName. A
                     ' missing attribute throws and the file is not saved.
-                    filePath = CurrentProjectLibraryFolder & "\" & aFileListItem.Attributes.GetNamedItem("AlbumID").Value & "\" & aFileListItem.Attributes.GetNamedItem("FileName").Value
+                    filePath = CurrentProjectLibraryFolder & "/" & aFileListItem.Attributes.GetNamedItem("AlbumID").Value & "/" & aFileListItem.Attributes.GetNamedItem("FileName").Value
                     If File.Exists(filePath) Then
                         fileCount += 1
                         Continue For
@@ -592,7 +592,7 @@ Partial Public Class XB
                     lblFile.PerformStep()
                     lblFile.Refresh()
 
-                    filePath = CurrentProjectLibraryFolder & "\" & aFileListItem.Attributes.GetNamedItem("AlbumID").Value & "\" & aFileListItem.Attributes.GetNamedItem("FileName").Value
+                    filePath = CurrentProjectLibraryFolder & "/" & aFileListItem.Attributes.GetNamedItem("AlbumID").Value & "/" & aFileListItem.Attributes.GetNamedItem("FileName").Value
                     If File.Exists(filePath) Then
                         fileCount += 1
                         Continue For
@@ -643,7 +643,7 @@ Partial Public Class XB
         Dim aPath As String
         Dim QueueID As String
         QueueID = dsCurrentBmp.Item(CType(Me.ctmQUEUE.Tag, Integer)).FileInfo.AlbumId
-        aPath = CurrentProjectIndexFolder & "\queue\" & QueueID & ".xif"
+        aPath = CurrentProjectIndexFolder & "/queue/" & QueueID & ".xif"
         If File.Exists(aPath) = True Then
             Cursor = Cursors.WaitCursor
 
@@ -654,7 +654,7 @@ Partial Public Class XB
             cr(0).Mark = "="
 
             Dim DataList() As csFileInfo
-            DataList = Me.GetSearchFileInfo(xbFindType.Normal, cr, True)
+            DataList = Me.GetSearchFileInfo(xbFindType.QueueFile, cr, True)
 
             ' If the search returns Nothing, no program is started.
             If IsNothing(DataList) = False Then

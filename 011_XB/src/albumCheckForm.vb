@@ -177,12 +177,12 @@ Public Class AlbumCheckForm
                     si = AlbumList(i)
 
                     cnt = 0
-                    If (IO.Directory.Exists(LibraryPath & "\" & al.DirectoryName)) Then
+                    If (IO.Directory.Exists(LibraryPath & "/" & al.DirectoryName)) Then
 
                         ' Only files directly in the folder that pass CheckFile are counted. If
                         ' the folder is missing, the count stays 0 and shows as a mismatch unless
                         ' the recorded count is also 0.
-                        For Each pthName As String In IO.Directory.GetFiles(LibraryPath & "\" & al.DirectoryName)
+                        For Each pthName As String In IO.Directory.GetFiles(LibraryPath & "/" & al.DirectoryName)
 
                             '通常ファイルかどうか調べる
                             If CheckFile(pthName) = False Then
@@ -248,7 +248,7 @@ Public Class AlbumCheckForm
         Select Case sitem
             Case 5
                 ' The path is quoted so that folder names with spaces still open.
-                Shell("explorer.exe " & Chr(34) & LibraryPath & "\" & AlbumList(CType(lvi.Tag, Integer)).DirectoryName & Chr(34), AppWinStyle.NormalFocus)
+                Shell("explorer.exe " & Chr(34) & LibraryPath & "/" & AlbumList(CType(lvi.Tag, Integer)).DirectoryName & Chr(34), AppWinStyle.NormalFocus)
 
         End Select
 

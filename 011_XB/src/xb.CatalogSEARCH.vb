@@ -113,15 +113,15 @@ Partial Public Class XB
     End Sub
 
     Private Sub tsbTREEVISIBLE_1_Click(sender As System.Object, e As System.EventArgs) Handles tsbTREEVISIBLE_1.Click
-        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.OnlyLibraryView)
+        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.Show_1)
     End Sub
 
     Private Sub tsbTREEVISIBLE_2_Click(sender As System.Object, e As System.EventArgs) Handles tsbTREEVISIBLE_2.Click
-        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.LibraryAndThumbnail)
+        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.Show_2)
     End Sub
 
     Private Sub tsbTREEVISIBLE_3_Click(sender As System.Object, e As System.EventArgs) Handles tsbTREEVISIBLE_3.Click
-        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.OnlyThumbnail)
+        LibraryViewDispSet(csCore.xbLibraryViewVisibleType.Hidden)
     End Sub
 
     Private Sub tsbDETAILDISP_ButtonClick(sender As System.Object, e As System.EventArgs) Handles tsbDETAILDISP.ButtonClick
@@ -129,23 +129,23 @@ Partial Public Class XB
     End Sub
 
     Private Sub tsbDETAILDISP_1_Click(sender As System.Object, e As System.EventArgs) Handles tsbDETAILDISP_1.Click
-        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.OnlyFileInfoViewList)
+        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.Show_1)
     End Sub
 
     Private Sub tsbDETAILDISP_2_Click(sender As System.Object, e As System.EventArgs) Handles tsbDETAILDISP_2.Click
-        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.GridAndList)
+        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.Show_2)
     End Sub
 
     Private Sub tsbDETAILDISP_3_Click(sender As System.Object, e As System.EventArgs) Handles tsbDETAILDISP_3.Click
-        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.OnlyFileInfoViewGrid)
+        FileInfoViewDispSet(csCore.xbFileInfoViewVisibleType.Hidden)
     End Sub
 
     Private Sub cmdTAG_LIST_CLEAR_Click(sender As System.Object, e As System.EventArgs) Handles cmdTAG_LIST_CLEAR.Click
         cmdEXEC.Enabled = False
         cmdEXEC.Text = ""
         cmdEXEC.ImageKey = ""
-        DeleteState(xbFindType.xbFindListMultiTag)
-        DeleteState(xbFindType.xbFindListMultiTagFolder)
+        DeleteState(xbFindType.TagListFile)
+        DeleteState(xbFindType.TagList)
         ClearDisp()
         pnlVIEWBOARD.Refresh()
 
@@ -164,8 +164,8 @@ Partial Public Class XB
             cmdEXEC.Enabled = False
             cmdEXEC.Text = ""
             cmdEXEC.ImageKey = ""
-            DeleteState(xbFindType.xbFindListMultiTag)
-            DeleteState(xbFindType.xbFindListMultiTagFolder)
+            DeleteState(xbFindType.TagListFile)
+            DeleteState(xbFindType.TagList)
             ClearDisp()
             pnlVIEWBOARD.Refresh()
         Else
@@ -282,7 +282,7 @@ Partial Public Class XB
             ' Reset so a result array already stored in htDuplicate is not passed back into
             ' FindFile for the next hash.
             ffi = Nothing
-            If FindFile(xbFindType.xbFindDetailSearch, mc, Nothing, False, ffi, False) Then
+            If FindFile(xbFindType.FindFile, mc, Nothing, False, ffi, False) Then
 
                 ' Only hashes that match more than one file, per AllItemCount after the search,
                 ' count as duplicates.
@@ -324,7 +324,7 @@ Partial Public Class XB
         ' Each FindFile call overwrote AllItemCount, so the total is restored from the running sum
         ' before display.
         AllItemCount = itemCount
-        DisplayItemCount = DispFindFile(xbFindType.xbFindDetailSearch, fArray, Nothing, False)
+        DisplayItemCount = DispFindFile(xbFindType.FindFile, fArray, Nothing, False)
 
     End Sub
 
@@ -359,7 +359,7 @@ Partial Public Class XB
 
         Dim fs As FileStream
 
-        fs = New FileStream(htFFI.FolderPath & "\" & htFFI.FileName, FileMode.Open, FileAccess.Read)
+        fs = New FileStream(htFFI.FolderPath & "/" & htFFI.FileName, FileMode.Open, FileAccess.Read)
         mcc(1).Image = System.Drawing.Image.FromStream(fs)
         fs.Close()
 
@@ -369,7 +369,7 @@ Partial Public Class XB
 
         fArray = Nothing
         Try
-            If FindFile(xbFindType.xbFindDetailSearch, mcc, Nothing, False, fArray, False) Then
+            If FindFile(xbFindType.FindFile, mcc, Nothing, False, fArray, False) Then
                 If AllItemCount > 1 Then
                     itemCount += AllItemCount
                     htSimilar.Add(pc, fArray)
@@ -408,7 +408,7 @@ Partial Public Class XB
         Next
 
         AllItemCount = itemCount
-        DisplayItemCount = DispFindFile(xbFindType.xbFindDetailSearch, fArray, Nothing, False)
+        DisplayItemCount = DispFindFile(xbFindType.FindFile, fArray, Nothing, False)
         SetStatus("")
 
     End Sub
@@ -433,7 +433,7 @@ Partial Public Class XB
         Dim fi As csFileInfo
         Dim fs As FileStream
 
-        If Me.DisplayType = xbFindType.xbFindListAlbum AndAlso Me.AlbumList.Count <> 0 Then
+        If Me.DisplayType = xbFindType.AlbumFile AndAlso Me.AlbumList.Count <> 0 Then
             For i = 0 To AlbumList.Count - 1
                 ' Albums match by directory name, and KeyPicture stores only the file name. The
                 ' tag, mini-album and keyword branches store the full path.
@@ -446,7 +446,7 @@ Partial Public Class XB
                     AlbumList(i) = ab
 
                     Dim disp As DispState
-                    disp = CType(hasDispState(xbFindType.xbFindListAlbumFolder), DispState)
+                    disp = CType(hasDispState(xbFindType.Album), DispState)
 
                     For j = 0 To disp.Bmp.Count - 1
                         If disp.Bmp(j).FileInfo.AlbumId = dsCurrentBmp(ckey).FileInfo.AlbumId Then
@@ -457,7 +457,7 @@ Partial Public Class XB
                             fi = dsCurrentBmp(ckey).FileInfo
                             ' Replace changes every "library" in the path, not only the folder
                             ' name. For example, "...\library\a.jpg" becomes "...\thumb\a.jpg".
-                            fs = New FileStream(Replace(fi.FolderPath & "\" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
+                            fs = New FileStream(Replace(fi.FolderPath & "/" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
                             disp.Bmp(j).SourceBmp = Image.FromStream(fs)
                             fs.Close()
                             disp.Bmp(j).ThumbSize = 0
@@ -466,16 +466,16 @@ Partial Public Class XB
                     Next
 
                     ' The edited state is written back so the folder view shows the new cover.
-                    hasDispState(xbFindType.xbFindListAlbumFolder) = disp
+                    hasDispState(xbFindType.Album) = disp
                     ' Only the first matching album is updated.
                     Exit Sub
                 End If
             Next
         End If
 
-        If Me.DisplayType = xbFindType.xbFindListTag Then
+        If Me.DisplayType = xbFindType.TagFile Then
             Dim setTagInfo As DispState
-            setTagInfo = GetState(xbFindType.xbFindListTag)
+            setTagInfo = GetState(xbFindType.TagFile)
 
             For i = 0 To TagList.Count - 1
                 ' cr(0) of the tag view state holds the shown tag's name. The folder tile is
@@ -483,11 +483,11 @@ Partial Public Class XB
                 If TagList(i).TagName = setTagInfo.cr(0).Value Then
                     Dim t As csCore.TagInfo
                     t = TagList(i)
-                    t.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "\" & dsCurrentBmp(ckey).FileInfo.FileName
+                    t.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "/" & dsCurrentBmp(ckey).FileInfo.FileName
                     TagList(i) = t
 
                     Dim disp As DispState
-                    disp = GetState(xbFindType.xbFindListFolder)
+                    disp = GetState(xbFindType.Tag)
 
                     For j = 0 To disp.Bmp.Count - 1
                         If disp.Bmp(j).FileInfo.AlbumId = t.TagID Then
@@ -495,7 +495,7 @@ Partial Public Class XB
                             b = disp.Bmp(j)
                             Call ImageClose(b.SourceBmp)
                             fi = dsCurrentBmp(ckey).FileInfo
-                            fs = New FileStream(Replace(fi.FolderPath & "\" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
+                            fs = New FileStream(Replace(fi.FolderPath & "/" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
                             disp.Bmp(j).SourceBmp = Image.FromStream(fs)
                             fs.Close()
                             disp.Bmp(j).ThumbSize = 0
@@ -503,7 +503,7 @@ Partial Public Class XB
                         End If
                     Next
 
-                    hasDispState(xbFindType.xbFindListFolder) = disp
+                    hasDispState(xbFindType.Tag) = disp
 
                     Exit Sub
                 End If
@@ -511,9 +511,9 @@ Partial Public Class XB
 
         End If
 
-        If DisplayType = xbFindType.xbFindListMiniAlbum Then
+        If DisplayType = xbFindType.QueueFile Then
             Dim setMiniAlbumInfo As DispState
-            setMiniAlbumInfo = GetState(xbFindType.xbFindListMiniAlbum)
+            setMiniAlbumInfo = GetState(xbFindType.QueueFile)
 
 
             For i = 0 To QueueList.Count - 1
@@ -521,11 +521,11 @@ Partial Public Class XB
                 If QueueList(i).QueueID = setMiniAlbumInfo.cr(0).Value Then
                     Dim qi As csCore.QueueInfo
                     qi = QueueList(i)
-                    qi.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "\" & dsCurrentBmp(ckey).FileInfo.FileName
+                    qi.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "/" & dsCurrentBmp(ckey).FileInfo.FileName
                     QueueList(i) = qi
 
                     Dim disp As DispState
-                    disp = GetState(xbFindType.xbFindListMiniAlbumFolder)
+                    disp = GetState(xbFindType.Queue)
 
                     For j = 0 To disp.Bmp.Count - 1
                         If disp.Bmp(j).FileInfo.AlbumId = qi.QueueID Then
@@ -533,7 +533,7 @@ Partial Public Class XB
                             b = disp.Bmp(j)
                             Call ImageClose(b.SourceBmp)
                             fi = dsCurrentBmp(ckey).FileInfo
-                            fs = New FileStream(Replace(fi.FolderPath & "\" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
+                            fs = New FileStream(Replace(fi.FolderPath & "/" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
                             disp.Bmp(j).SourceBmp = Image.FromStream(fs)
                             fs.Close()
                             disp.Bmp(j).ThumbSize = 0
@@ -541,7 +541,7 @@ Partial Public Class XB
                         End If
                     Next
 
-                    hasDispState(xbFindType.xbFindListMiniAlbumFolder) = disp
+                    hasDispState(xbFindType.Queue) = disp
 
                     Exit Sub
                 End If
@@ -549,20 +549,20 @@ Partial Public Class XB
 
         End If
 
-        If DisplayType = xbFindType.xbFindListKeyword Then
+        If DisplayType = xbFindType.KeywordFile Then
             Dim setKeywordInfo As DispState
-            setKeywordInfo = GetState(xbFindType.xbFindListKeyword)
+            setKeywordInfo = GetState(xbFindType.KeywordFile)
 
             If KeywordList.Count <> 0 Then
                 For i = 0 To KeywordList.Count - 1
                     If KeywordList(i).Value = setKeywordInfo.cr(0).Value Then
                         Dim ki As csCore.KeywordInfo
                         ki = KeywordList(i)
-                        ki.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "\" & dsCurrentBmp(ckey).FileInfo.FileName
+                        ki.KeyPicture = dsCurrentBmp(ckey).FileInfo.FolderPath & "/" & dsCurrentBmp(ckey).FileInfo.FileName
                         KeywordList(i) = ki
 
                         Dim disp As DispState
-                        disp = GetState(xbFindType.xbFindListKeywordFile)
+                        disp = GetState(xbFindType.Keyword)
 
                         For j = 0 To disp.Bmp.Count - 1
                             ' Keyword tiles are matched by AlbumName against the keyword value.
@@ -571,7 +571,7 @@ Partial Public Class XB
                                 b = disp.Bmp(j)
                                 Call ImageClose(b.SourceBmp)
                                 fi = dsCurrentBmp(ckey).FileInfo
-                                fs = New FileStream(Replace(fi.FolderPath & "\" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
+                                fs = New FileStream(Replace(fi.FolderPath & "/" & fi.FileName, "library", "thumb"), FileMode.Open, FileAccess.Read)
                                 disp.Bmp(j).SourceBmp = Image.FromStream(fs)
                                 fs.Close()
                                 disp.Bmp(j).ThumbSize = 0
@@ -579,7 +579,7 @@ Partial Public Class XB
                             End If
                         Next
 
-                        hasDispState(xbFindType.xbFindListKeywordFile) = disp
+                        hasDispState(xbFindType.Keyword) = disp
 
                         Exit Sub
                     End If

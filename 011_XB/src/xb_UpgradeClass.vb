@@ -18,11 +18,11 @@ Public Class UpgradeClass_1202
 		End Get
 		Set(value As String)
 			c_ProjectPath = value
-			' ProjectFolder is everything before the last "\". For example, "a\b\p.xbp" gives
-			' "a\b". A path with no "\" makes Mid throw, because the length becomes -1.
-			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-			DataFolderPath = ProjectFolder & "\" & "data"
-			LibraryFolderPath = ProjectFolder & "\" & "library"
+			' ProjectFolder is everything before the last path separator. For example, "a\b\p.xbp" gives
+			' "a\b". A path with no path separator makes Mid throw, because the length becomes -1.
+			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+			DataFolderPath = ProjectFolder & "/" & "data"
+			LibraryFolderPath = ProjectFolder & "/" & "library"
 		End Set
 	End Property
 	Private ProjectFolder As String, DataFolderPath As String, LibraryFolderPath As String
@@ -91,7 +91,7 @@ Public Class UpgradeClass_1202
 			' while the fourth folder is being processed.
 			frmSplash.Msg = "ライブラリをアップデート中( " & frmSplash.prgValue & " / " & frmSplash.prgMaximum & " )"
 
-			Dim catalogXmlPath As String = f & "\catalog.xif"
+			Dim catalogXmlPath As String = f & "/catalog.xif"
 			' A folder without catalog.xif is skipped, but it still advances the progress bar.
 			If File.Exists(catalogXmlPath) Then
 
@@ -103,7 +103,7 @@ Public Class UpgradeClass_1202
 				For Each node As Xml.XmlNode In doc("root")
 					If node.Name = "file" Then
 						'Item
-						Dim filePath As String = f & "\" & node.Attributes.GetNamedItem("Name").Value
+						Dim filePath As String = f & "/" & node.Attributes.GetNamedItem("Name").Value
 
 						Dim exifNodes = From nl As Xml.XmlNode In node.ChildNodes
 										Where nl.Name = "Exif"
@@ -163,9 +163,9 @@ Public Class UpgradeClass_1104
 		End Get
 		Set(value As String)
 			c_ProjectPath = value
-			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-			DataFolderPath = ProjectFolder & "\" & "data"
-			LibraryFolderPath = ProjectFolder & "\" & "library"
+			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+			DataFolderPath = ProjectFolder & "/" & "data"
+			LibraryFolderPath = ProjectFolder & "/" & "library"
 		End Set
 	End Property
 	Private ProjectFolder As String, DataFolderPath As String, LibraryFolderPath As String
@@ -222,7 +222,7 @@ Public Class UpgradeClass_1104
 			Application.DoEvents()
 			frmSplash.Msg = "ライブラリをアップデート中( " & frmSplash.prgValue & " / " & frmSplash.prgMaximum & " )"
 
-			Dim catalogXmlPath As String = f & "\catalog.xif"
+			Dim catalogXmlPath As String = f & "/catalog.xif"
 			If File.Exists(catalogXmlPath) Then
 
 				Dim doc As New Xml.XmlDocument
@@ -231,7 +231,7 @@ Public Class UpgradeClass_1104
 				For Each node As Xml.XmlNode In doc("root")
 					If node.Name = "file" Then
 						'Item
-						Dim filePath As String = f & "\" & node.Attributes.GetNamedItem("Name").Value
+						Dim filePath As String = f & "/" & node.Attributes.GetNamedItem("Name").Value
 
 						'Exif情報の更新
 						Do
@@ -314,9 +314,9 @@ Public Class UpgradeClass_1103
 		End Get
 		Set(value As String)
 			c_ProjectPath = value
-			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-			DataFolderPath = ProjectFolder & "\" & "data"
-			LibraryFolderPath = ProjectFolder & "\" & "library"
+			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+			DataFolderPath = ProjectFolder & "/" & "data"
+			LibraryFolderPath = ProjectFolder & "/" & "library"
 		End Set
 	End Property
 
@@ -384,7 +384,7 @@ Public Class UpgradeClass_1103
 	Private Function LibraryUpd() As Boolean
 
 		' album.xif must exist, or Load throws and the version is not updated.
-		Dim fn As String = DataFolderPath & "\" & "album.xif"
+		Dim fn As String = DataFolderPath & "/" & "album.xif"
 
 		Dim doc As New Xml.XmlDocument
 		doc.Load(fn)
@@ -423,9 +423,9 @@ Public Class UpgradeClass_0960
 		End Get
 		Set(value As String)
 			c_ProjectPath = value
-			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-			DataFolderPath = ProjectFolder & "\" & "data"
-			LibraryFolderPath = ProjectFolder & "\" & "library"
+			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+			DataFolderPath = ProjectFolder & "/" & "data"
+			LibraryFolderPath = ProjectFolder & "/" & "library"
 		End Set
 	End Property
 
@@ -496,7 +496,7 @@ Public Class UpgradeClass_0960
 
 	Private Function LibraryUpd() As Boolean
 
-		Dim fn As String = DataFolderPath & "\" & "album.xif"
+		Dim fn As String = DataFolderPath & "/" & "album.xif"
 
 		Dim doc As New Xml.XmlDocument
 		doc.Load(fn)
@@ -529,9 +529,9 @@ Public Class UpgradeClass_0920
 		End Get
 		Set(value As String)
 			c_ProjectPath = value
-			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, "\") - 1)
-			DataFolderPath = ProjectFolder & "\" & "data"
-			LibraryFolderPath = ProjectFolder & "\" & "library"
+			ProjectFolder = Mid(c_ProjectPath, 1, InStrRev(c_ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
+			DataFolderPath = ProjectFolder & "/" & "data"
+			LibraryFolderPath = ProjectFolder & "/" & "library"
 		End Set
 	End Property
 
@@ -596,7 +596,7 @@ Public Class UpgradeClass_0920
 
 	Private Function LibraryUpd() As Boolean
 
-		Dim fn As String = DataFolderPath & "\" & "album.xif"
+		Dim fn As String = DataFolderPath & "/" & "album.xif"
 
 		Dim doc As New Xml.XmlDocument
 		doc.Load(fn)

@@ -915,7 +915,7 @@ Partial Public Class MiniAlbumConfigForm
             ( _
                 ByVal cb2 As System.Windows.Forms.ComboBox _
             ) As Boolean
-        Dim Path As String = c_CurrentProjectDataFolder & "\album.xif"
+        Dim Path As String = c_CurrentProjectDataFolder & "/album.xif"
         Dim docXML As New System.Xml.XmlDocument
         ' With no resolver, external DTDs and entities referenced by the file are not fetched.
         docXML.XmlResolver = Nothing
@@ -946,7 +946,7 @@ Partial Public Class MiniAlbumConfigForm
 
         Target.Items.Add("")
 
-        Dim Path As String = c_CurrentProjectDataFolder & "\tag.xif"
+        Dim Path As String = c_CurrentProjectDataFolder & "/tag.xif"
 
         If IO.File.Exists(Path) = False Then
             Return False
@@ -982,7 +982,7 @@ Partial Public Class MiniAlbumConfigForm
 
         Target.Items.Add("")
 
-        Dim Path As String = c_CurrentProjectDataFolder & "\keyword.xif"
+        Dim Path As String = c_CurrentProjectDataFolder & "/keyword.xif"
 
         If IO.File.Exists(Path) = False Then
             Return False
@@ -1017,7 +1017,7 @@ Partial Public Class MiniAlbumConfigForm
 
         Target.Items.Add("")
 
-        Dim Path As String = c_CurrentProjectDataFolder & "\size.xif"
+        Dim Path As String = c_CurrentProjectDataFolder & "/size.xif"
 
         If IO.File.Exists(Path) = False Then
             Return False
@@ -1063,7 +1063,7 @@ Partial Public Class MiniAlbumConfigForm
 
         Target.Items.Add("")
 
-        Dim Path As String = c_CurrentProjectDataFolder & "\size.xif"
+        Dim Path As String = c_CurrentProjectDataFolder & "/size.xif"
 
         If IO.File.Exists(Path) = False Then
             Return False

@@ -1,0 +1,194 @@
+Imports System.Xml
+Imports csCore
+Imports csCore.CatalogModules
+Imports XB
+
+Public Class DialogTests
+    Private Shared Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Private Shared Sub WriteFile(path As String, text As String)
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
+        File.WriteAllText(path, text)
+    End Sub
+
+    Private Shared Function NewConfig(path As String, ParamArray pairs As String()) As String
+        Dim adds = ""
+        For i = 0 To pairs.Length - 1 Step 2
+            adds &= "<add key=""" & pairs(i) & """ value=""" & pairs(i + 1) & """ />"
+        Next
+        WriteFile(path, "<configuration><appSettings><add key=""none"" value=""none"" />" & adds & "</appSettings></configuration>")
+        Return path
+    End Function
+
+    ' Clicks a button; each window of the named type that opens meanwhile is handed to answer.
+    Private Shared Sub ClickAnswering(button As Button, typeName As String, answer As Action(Of Form))
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = typeName).ToList()
+                                           answer(f)
+                                       Next
+                                   End Sub
+            timer.Start()
+            button.PerformClick()
+        End Using
+    End Sub
+
+    ' A project's options dialog opens with the values saved in the project file, and OK writes
+    ' the changed option while the saved ones it did not touch stay as they were.
+    <Fact>
+    Public Sub ProjectOptionsOpenWithSavedValuesAndOkWritesTheChange()
+        Dim folder = NewFolder()
+        Dim xpf As String
+        Using c As New csCore.Forms.CreateProject()
+            c.Show()
+            c.rdoCRT_FOLDER_OPT_2.Checked = True
+            c.txtCRT_FOLDER.Text = folder
+            c.txtProjectName.Text = "p"
+            ClickAnswering(c.cmdCREATE, "MessageBoxForm", Sub(m) m.Close())
+            xpf = c.ProjectPath
+        End Using
+        Dim themes = Path.Combine(folder, "themes")
+        Directory.CreateDirectory(Path.Combine(themes, "赤"))
+        Directory.CreateDirectory(Path.Combine(themes, ReadConfig(xpf, "theme")))
+        Dim editor = Path.Combine(folder, "editor")
+        WriteFile(editor, "")
+        WriteConfig(xpf, "Editer App 2 Path", editor)
+        Dim saved = {"theme", "Thumbnail Size", "Thumbnail Bitmap Memory", "Folder Catalog Hide Option", "Editer App 2 Path", "PCL Size"}.ToDictionary(Function(k) k, Function(k) ReadConfig(xpf, k))
+        Using f As New ProjectOptionForm With {.SystemThemePath = themes, .ProjectConfigPath = xpf}
+            f.Show()
+            Assert.Equal(saved("theme"), f.cobICONTHEME.Text)
+            Assert.Equal(CDec(saved("Thumbnail Size")), f.nudTHUMBNAILSIZE.Value)
+            Assert.True(f.rdoTHUMBNAIL_BITMAP_MEMORY_3.Checked)
+            Assert.True(f.chkFOLDER_CATALOG_HIDE.Checked)
+            f.chkHIDDENDISP.Checked = True
+            f.cmdOK.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.False(f.ProjectReload)
+        End Using
+        Assert.Equal("True", ReadConfig(xpf, "Hidden File Disp"))
+        For Each kept In saved
+            Assert.Equal(kept.Value, ReadConfig(xpf, kept.Key))
+        Next
+    End Sub
+
+    ' The system options dialog, on the SystemSetting.cfg beside the program as XB opens it,
+    ' shows the saved setting, and OK writes the changed one that XB.LoadSystemSetting reads.
+    <Fact>
+    Public Sub SystemOptionsWriteTheSettingThatLoadSystemSettingReads()
+        Const cfg = "SystemSetting.cfg"
+        Dim before = ReadConfig(cfg, "Middle Button Action")
+        Try
+            WriteConfig(cfg, "Middle Button Action", "tasktray")
+            Using f As New SystemOptionForm With {.SystemConfigPath = cfg}
+                f.Show()
+                Assert.True(f.rdoMIDDLEBUTTON_3.Checked)
+                f.rdoMIDDLEBUTTON_2.Checked = True
+                f.cmdOK.PerformClick()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+            End Using
+            Const flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Using main As New Global.XB.XB()
+                GetType(Global.XB.XB).GetMethod("LoadSystemSetting", flags).Invoke(main, Nothing)
+                Assert.Equal("minimize", GetType(Global.XB.XB).GetField("MiddleButtonClickActionFlg", flags).GetValue(main))
+            End Using
+        Finally
+            WriteConfig(cfg, "Middle Button Action", before)
+        End Try
+    End Sub
+
+    ' The detailed filter: a file-name condition added through its dialog is written to the filter
+    ' catalog, which the search reads back and matches files against.
+    <Fact>
+    Public Sub FilterFormWritesTheCatalogThatTheSearchUses()
+        Dim folder = NewFolder()
+        Using f As New FilterForm With {.FilterPath = folder}
+            f.Show()
+            ClickAnswering(f.cmdADDFILTER_FILENAME, "FilterFileNameForm",
+                Sub(d)
+                    With CType(d, FilterFileNameForm)
+                        .txtFILE_NAME.Text = "cat"
+                        .cobMARK.SelectedIndex = 4
+                        .cmdOK.PerformClick()
+                    End With
+                End Sub)
+            Assert.Equal({"ファイル名", "cat", "を含む"}, f.lsvJOKEN1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+            f.cmdEXEC.PerformClick()
+        End Using
+        Dim criteria = CoreModules.GetFilterCatalog(folder, "lastfilter.xif")
+        Assert.Equal("name", criteria.Single().TypeName)
+        Assert.True(CoreModules.isMatching(New csFileInfo With {.FileName = "black cat.jpg"}, criteria(0)))
+        Assert.False(CoreModules.isMatching(New csFileInfo With {.FileName = "dog.jpg"}, criteria(0)))
+    End Sub
+
+    ' The tag manager edits a tag's entry (name, memo, group) in the list that its caller then
+    ' saves to the project's tag catalog; the other tags are left alone.
+    <Fact>
+    Public Sub TagManagerEditsATagThatTheProjectCatalogThenHolds()
+        Dim data = Path.Combine(NewFolder(), "data")
+        WriteFile(Path.Combine(data, "tag.xif"), "<root><tag TagName=""sunst"" Count=""3"" ID=""t1"" LastDispFile="""" Memo="""" />" &
+                                             "<tag TagName=""sea"" Count=""2"" ID=""t2"" LastDispFile="""" Memo=""blue"" /></root>")
+        WriteFile(Path.Combine(data, "taggroup.xif"), "<root><taggroup ID=""g1"" Name=""sky"" /></root>")
+        Dim tags As List(Of TagInfo) = Nothing, groups As List(Of TagGroupInfo) = Nothing
+        ProjectEdit.LoadTagInfo(data, tags)
+        ProjectEdit.LoadTagGroupInfo(data, groups)
+        Using f As New TagManagerForm With {.TagList = tags, .TagGroupList = groups, .TagManagerSettingPath = Path.Combine(data, "tagmanager.xif")}
+            f.Show()
+            Dim row = f.lsvTag.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "sunst")
+            Dim click = GetType(TagManagerForm).GetMethod("lsvTag_MouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(f, {f.lsvTag, New MouseEventArgs(MouseButtons.Left, 1, row.Bounds.X + 2, row.Bounds.Y + 2, 0)})
+            Assert.Equal("sunst", f.txtTAGNAME_UPD.Text)
+            f.txtTAGNAME_UPD.Text = "sunset"
+            f.txtTAGMEMO_UPD.Text = "evening"
+            f.cobTAGGROUP_UPD.SelectedIndex = 1
+            f.cmdSETTING_UPD.PerformClick()
+            Assert.Equal("sunset", row.Text)
+        End Using
+        ProjectEdit.WriteTagInfo(data, tags)
+        ProjectEdit.LoadTagInfo(data, tags)
+        Dim edited = tags.Single(Function(t) t.TagID = "t1")
+        Assert.Equal({"sunset", "evening", "g1"}, {edited.TagName, edited.Memo, edited.GroupID})
+        Assert.Equal({"sea", "blue", "none"}, tags.Where(Function(t) t.TagID = "t2").Select(Function(t) {t.TagName, t.Memo, t.GroupID}).Single())
+    End Sub
+
+    ' A project of version 0.8 goes through the whole upgrade chain in the order the program runs
+    ' it: every step succeeds and the catalogs gain what each version added.
+    <Fact>
+    Public Sub UpgradeChainBringsAnOldProjectsCatalogsUpToDate()
+        Dim project = NewFolder()
+        Dim xpf = NewConfig(Path.Combine(project, "ProjectSetting.xpf"), "Project Version", "0.8.0.0", "Project Readerble Version", "0.8.0.0")
+        WriteFile(Path.Combine(project, "data", "album.xif"), "<root><album AlbumName=""trip"" DirectoryName=""a1"" /></root>")
+        WriteFile(Path.Combine(project, "data", "tag.xif"), "<root><tag TagName=""sea"" Count=""1"" /></root>")
+        WriteFile(Path.Combine(project, "data", "keyword.xif"), "<root />")
+        WriteFile(Path.Combine(project, "library", "a1", "catalog.xif"), "<root><file Name=""p.jpg"" /></root>")
+        Using picture As New Bitmap(4, 4)
+            picture.Save(Path.Combine(project, "library", "a1", "p.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        WriteFile(Path.Combine(project, "ma", "ma.xif"), "<root><node /></root>")
+        Directory.CreateDirectory(Path.Combine(project, "tagkeymap"))
+        Directory.CreateDirectory(Path.Combine(project, "tagclicker"))
+        Using owner As New Form
+            owner.Show()
+            For Each upgradeType In {GetType(UpgradeClass_0900), GetType(UpgradeClass_0910), GetType(UpgradeClass_0960), GetType(UpgradeClass_1103),
+                              GetType(UpgradeClass_1104), GetType(UpgradeClass_1202), GetType(UpgradeClass_1220), GetType(UpgradeClass_1600),
+                              GetType(UpgradeClass_1700), GetType(UpgradeClass_1710), GetType(UpgradeClass_1800), GetType(UpgradeClass_1810)}
+                Dim upgrade As Object = Activator.CreateInstance(upgradeType, owner)
+                upgrade.ProjectPath = xpf
+                Assert.True(upgrade.UpgradeProject(), upgradeType.Name)
+            Next
+        End Using
+        Dim album As New XmlDocument : album.Load(Path.Combine(project, "data", "album.xif"))
+        Assert.Equal({"", "1"}, {album("root")("album").GetAttribute("LastDispFile"), album("root")("album").GetAttribute("Count")})
+        Dim catalog As New XmlDocument : catalog.Load(Path.Combine(project, "library", "a1", "catalog.xif"))
+        Assert.Equal("n", catalog("root")("file").GetAttribute("EBO"))
+        For Each kind In {"ma", "tagkeymap", "tagclicker"}
+            Dim list As New XmlDocument : list.Load(Path.Combine(project, kind, "list.xif"))
+            Dim file = list("root").FirstChild.Attributes("FileName").Value
+            Assert.True(IO.File.Exists(Path.Combine(project, kind, file)), kind)
+        Next
+        Assert.Equal({"150", "false"}, {ReadConfig(xpf, "IMV Thumbnail Size"), ReadConfig(xpf, "Use Project Filter")})
+    End Sub
+End Class

@@ -1,0 +1,140 @@
+Imports csCore
+Imports csView
+
+''' <summary>
+''' 005 csView: the picture viewer (PictureView with its toolbar PictureViewTool) and the folder
+''' browser (ExplorerView), driven the way XB drives them (XB.42.vb OpenPictureView, XB.30.vb).
+''' </summary>
+Public Class ViewTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly Host As New Form With {.Size = New Size(900, 600)}
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        Dim png As New ManagedImageTypeInfo With {.Name = "png", .Extension = "png", .Use = True, .LoadType = ManagedImageLoadTypeInfo.System}
+        GlobalResource.ManagedImageTypeList = New List(Of ManagedImageTypeInfo) From {png}
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Host.Close()
+        Host.Dispose()
+        Try
+            Directory.Delete(Dir, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Function MakePicture(name As String, c As Color) As String
+        Dim p As String = Path.Combine(Dir, name)
+        Using b As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(b)
+                g.Clear(c)
+            End Using
+            b.Save(p, Imaging.ImageFormat.Png)
+        End Using
+        Return p
+    End Function
+
+    ''' <summary>Opens a viewer on a red and a blue picture, as OpenPictureView does.</summary>
+    Private Function OpenViewer(style As pvViewStyle, cource As pvViewCource, ByRef tool As PictureViewTool) As PictureView
+        tool = New PictureViewTool()
+        Dim pv As New PictureView()
+        Host.Controls.Add(tool)
+        Host.Controls.Add(pv)
+        pv.pvtMAIN = tool
+        pv.IMVBackColor = Color.Black
+        pv.ContainerDim = {MakePicture("a.png", Color.Red), MakePicture("b.png", Color.Blue)}
+        pv.ViewMode = pvViewMode.Page
+        pv.ViewStyle = style
+        pv.ViewCource = cource
+        Host.Show()
+        pv.Index = -1
+        pv.SetIndex(0, False)
+        pv.ImageDisp(False)
+        Return pv
+    End Function
+
+    Private Shared Function PanelPixel(pv As PictureView, fx As Double, fy As Double) As Color
+        Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+        Using b As New Bitmap(pnl.Width, pnl.Height)
+            pnl.DrawToBitmap(b, New Rectangle(0, 0, pnl.Width, pnl.Height))
+            Return b.GetPixel(CInt(pnl.Width * fx), CInt(pnl.Height * fy))
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub PictureViewDrawsFirstPictureAndPagesToSecondWithMoveButton()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Assert.Equal(Color.Red.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), PanelPixel(pv, 0.01, 0.5).ToArgb())
+
+        Dim nexts As Integer = 0
+        AddHandler pv.ViewNext, Sub(s, e) nexts += 1
+        tool.tsbMOVE_RIGHT.PerformClick()
+        Assert.Equal(1, pv.Index)
+        Assert.True(nexts > 0)
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        ' The last picture is shown, so the "next" buttons are off and "previous" is on.
+        Assert.False(tool.tsbMOVE_RIGHT.Enabled)
+        Assert.True(tool.tsbMOVE_LEFT.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub PictureViewCloseButtonRaisesViewClose()
+        ' XB handles PictureView.ViewClose (XB.30.vb PictureView_ViewClose -> ClosePictureView).
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Dim closed As Boolean = False
+        AddHandler pv.ViewClose, Sub(s, e) closed = True
+        tool.tsbVIEWCLOSE.PerformClick()
+        Assert.True(closed)
+    End Sub
+
+    <Fact>
+    Public Sub PictureViewDoubleRightToLeftPutsFirstPageOnTheRight()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Double, pvViewCource.RightToLeft, tool)
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, 0.25, 0.5).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), PanelPixel(pv, 0.75, 0.5).ToArgb())
+        ' The toolbar's course button turns the spread the other way.
+        tool.tsbPAINTCOURCE.PerformButtonClick()
+        Assert.Equal(pvViewCource.LeftToRight, pv.ViewCource)
+        Assert.Equal(Color.Red.ToArgb(), PanelPixel(pv, 0.25, 0.5).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub PictureViewScrollModeButtonDrawsPicturesOneBelowAnother()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        ' Scroll mode reads the pictures from ContainerBmp, the board's list (XB.42.vb).
+        pv.ContainerBmp = pv.ContainerDim.Select(Function(p) New BitmapInfo With {.Type = "file", .FileInfo = New csFileInfo With {.FolderPath = Path.GetDirectoryName(p), .FileName = Path.GetFileName(p)}}).ToList()
+        tool.tsbVIEWMODE_SCROLL.PerformClick()
+        Assert.Equal(pvViewMode.Scroll, pv.ViewMode)
+        Dim tops = pv.hasBmpRect.Keys.Cast(Of Rectangle)().OrderBy(Function(r) r.Y).ToArray()
+        Assert.Equal(2, tops.Length)
+        Assert.True(tops(1).Y >= tops(0).Bottom)
+        Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, (tops(1).X + 100) / pnl.Width, (tops(1).Y + 50) / pnl.Height).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub ExplorerViewListsPicturesOfChosenFolder()
+        MakePicture("a.png", Color.Red)
+        MakePicture("b.png", Color.Blue)
+        File.WriteAllText(Path.Combine(Dir, "note.txt"), "not a picture")
+        Dim ev As New ExplorerView With {.LibraryPath = Path.Combine(Dir, "project", "library")}
+        Host.Controls.Add(ev)
+        Host.Show()
+        Dim tree = CType(ev.Controls.Find("trvEXPLORER", True)(0), TreeView)
+        Dim node As New csCore.Forms.csTreeNode With {.Text = "pictures", .Tag = Dir, .Type = "win_folder"}
+        tree.Nodes.Add(node)
+        tree.SelectedNode = node
+        Assert.Equal(2, ev.ContainerBmp.Count)
+        Assert.Equal({"a.png", "b.png"}, ev.ContainerBmp.Select(Function(b) b.FileName).OrderBy(Function(n) n).ToArray())
+        Assert.All(ev.ContainerBmp, Sub(b) Assert.NotNull(b.SourceBmp))
+        Assert.Equal(2, ev.ContainerDim.Length)
+    End Sub
+End Class
