@@ -185,6 +185,7 @@ Public Class ColorBalanceConvertForm
 
         If Me.rdoCOLOR_BALANCE_CALCTYPE1.Checked = True Then
 
+            eImage.Draw(Me.PreviewImage)
             eImage.Lock(Me.PreviewImage, False)
 
             eImage.AddColor(Me.trkCOLOR_BALANCE_R.Value, _
@@ -209,7 +210,7 @@ Public Class ColorBalanceConvertForm
 
             eImage.Draw(Me.PreviewImage)
 
-            eImage.Lock(Me.PreviewImage, True)
+            eImage.Lock(Me.PreviewImage, False)
 
         End If
 

@@ -188,7 +188,7 @@ Public Class EditBitmap
     ''' 初期化
     ''' コピー元となる画像を設定する
     ''' </summary>
-    Sub New(ByRef SourceBmp As Bitmap)
+    Sub New(ByVal SourceBmp As Bitmap)
         ' Only the reference is kept, so Lock and UnLock with OriginalLock True write straight
         ' into the caller's bitmap.
         SourceImage = SourceBmp

@@ -840,9 +840,10 @@ Public Class EditerForm
                 myColorMatrix.Matrix33 = 1
                 myColorMatrix.Matrix44 = 1
 
+                eb = New EditBitmap(BeforeBitmap)
                 eb.SetColorMatrix(myColorMatrix)
-                eb.Draw(OriginalBitmap)
-                eb.Lock(OriginalBitmap, True)
+                eb.Draw(PaintingBitmap)
+                eb.Lock(PaintingBitmap, False)
             End If
 
             eb.GetHistogramInfo()
@@ -877,9 +878,10 @@ Public Class EditerForm
                 myColorMatrix.Matrix33 = 1
                 myColorMatrix.Matrix44 = 1
 
+                eb = New EditBitmap(BeforeBitmapThumbnail)
                 eb.SetColorMatrix(myColorMatrix)
-                eb.Draw(OriginalBitmap)
-                eb.Lock(OriginalBitmap, True)
+                eb.Draw(PaintingBitmapThumbnail)
+                eb.Lock(PaintingBitmapThumbnail, False)
             End If
             eb.GetHistogramInfo()
             eb.UnLock(False)

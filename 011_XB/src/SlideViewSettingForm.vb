@@ -125,7 +125,7 @@ Public Class SlideViewSettingForm
                 Case rdoANIMATE_OPTION_1.Checked          ' ランダム
                     mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.Random
                 Case rdoANIMATE_OPTION_2.Checked          ' カスタム
-                    mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.SwipeRightOut
+                    mScreenAnimate.AnimateType = ScreenAnimate.AnimateTypeInfo.SwipeLeftDownOutToRightDownIn
             End Select
 
             ' The track bar limits this to 5 to 120 seconds.

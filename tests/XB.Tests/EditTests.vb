@@ -17,11 +17,12 @@ Public Class EditTests
     ' The colour balance button's handler opens ColorBalanceConvertForm with ShowDialog; this
     ' timer plays the user in that dialog (moves the sliders and presses 実施), so no test calls
     ' ShowDialog itself.
-    Private Shared Sub AnswerColorBalance(r As Integer, g As Integer, b As Integer)
+    Private Shared Sub AnswerColorBalance(multiply As Boolean, r As Integer, g As Integer, b As Integer)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each frm In Application.OpenForms.OfType(Of ColorBalanceConvertForm).ToList
+                               For Each frm In Application.OpenForms.OfType(Of ColorBalanceConvertForm).Where(Function(x) x.Modal).ToList
                                    t.Stop()
+                                   frm.rdoCOLOR_BALANCE_CALCTYPE2.Checked = multiply
                                    frm.trkCOLOR_BALANCE_R.Value = r
                                    frm.trkCOLOR_BALANCE_G.Value = g
                                    frm.trkCOLOR_BALANCE_B.Value = b
@@ -31,20 +32,44 @@ Public Class EditTests
         t.Start()
     End Sub
 
-    ' A grey picture opened in EditerForm (its histogram counts every pixel), corrected by +50 red
-    ' and -50 blue through the colour balance dialog, and saved: the picture's own file then holds
-    ' the corrected pixels.
-    <Fact>
-    Public Sub ColorBalanceChangesThePixelsAndSaveWritesThePictureFile()
+    ' A grey picture opened in EditerForm (its histogram counts every pixel), corrected through
+    ' the colour balance dialog, by adding +50 red and -50 blue or by multiplying red by 150 % and
+    ' blue by 50 %, and saved: the picture's own file then holds the corrected pixels.
+    <Theory>
+    <InlineData(False, 50, 0, -50)>
+    <InlineData(True, 150, 100, 50)>
+    Public Sub ColorBalanceChangesThePixelsAndSaveWritesThePictureFile(multiply As Boolean, r As Integer, g As Integer, b As Integer)
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".png")
         Using f = OpenGreyPicture(path)
-            AnswerColorBalance(50, 0, -50)
+            AnswerColorBalance(multiply, r, g, b)
             GetType(EditerForm).GetMethod("rdoCOLOR_BALANCE_CONVERT_MouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
                 .Invoke(f, {f.rdoCOLOR_BALANCE_CONVERT, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
             f.cmdSAVEFILE_OTHERFILE.PerformClick()
         End Using
         Using saved As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
             Assert.Equal(Color.FromArgb(150, 100, 50).ToArgb, saved.GetPixel(20, 15).ToArgb)
+        End Using
+    End Sub
+
+    ' The dialog's preview follows each slider move from the picture as given, in both modes (it
+    ' neither adds the moves up nor loses its source picture).
+    <Theory>
+    <InlineData(False, 50, -50)>
+    <InlineData(True, 150, 50)>
+    Public Sub ColorBalancePreviewFollowsTheSliders(multiply As Boolean, r As Integer, b As Integer)
+        Using bmp As New Bitmap(40, 30), f As New ColorBalanceConvertForm
+            Using gr = Graphics.FromImage(bmp)
+                gr.Clear(Color.FromArgb(100, 100, 100))
+            End Using
+            f.SetImage(bmp)
+            f.Show()
+            f.rdoCOLOR_BALANCE_CALCTYPE2.Checked = multiply
+            Dim scroll = GetType(ColorBalanceConvertForm).GetMethod("trkCOLOR_BALANCE_Scroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            f.trkCOLOR_BALANCE_R.Value = r
+            scroll.Invoke(f, {f.trkCOLOR_BALANCE_R, EventArgs.Empty})
+            f.trkCOLOR_BALANCE_B.Value = b
+            scroll.Invoke(f, {f.trkCOLOR_BALANCE_B, EventArgs.Empty})
+            Assert.Equal(Color.FromArgb(150, 100, 50).ToArgb, f.PreviewImage.GetPixel(10, 10).ToArgb)
         End Using
     End Sub
 
