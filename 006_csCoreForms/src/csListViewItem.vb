@@ -37,4 +37,22 @@ Public Class csListViewItem
         DimIndex = -1
     End Sub
 
+    ''' <summary>
+    ''' A copy of the same type, as the callers cast it back (Mono's ListViewItem.Clone makes a plain ListViewItem).
+    ''' </summary>
+    Public Overrides Function Clone() As Object
+        Dim item As New csListViewItem
+        item.Text = Me.Text
+        item.ImageIndex = Me.ImageIndex
+        item.ImageKey = Me.ImageKey
+        item.Tag = Me.Tag
+        item.Name = Me.Name
+        item.Group = Me.Group
+        item.DimIndex = Me.DimIndex
+        For i As Integer = 1 To Me.SubItems.Count - 1
+            item.SubItems.Add(Me.SubItems(i).Text)
+        Next
+        Return item
+    End Function
+
 End Class

@@ -265,8 +265,8 @@ Partial Public Class XB
 
         Me.Enabled = False
 
-        ' Takes the text after the last backslash, so "C:\Pics\Trip" gives "Trip". With no
-        ' backslash the whole path is used, and with a trailing backslash the name is empty.
+        ' Takes the text after the last separator, so "C:\Pics\Trip" gives "Trip". With no
+        ' separator the whole path is used, and with a trailing separator the name is empty.
         Dim AlbumName As String = Mid(FolderPath, InStrRev(FolderPath, IO.Path.DirectorySeparatorChar) + 1)
         frmSplash = New csCore.SplashForm
         frmSplash.prgValue = 0

@@ -314,7 +314,7 @@ Partial Public Class XB
 
             Dim NewFilePath As String
 
-            ' Only the name after the last backslash is kept for the destination.
+            ' Only the name after the last separator is kept for the destination.
             If Strings.InStr(FilePath, IO.Path.DirectorySeparatorChar) > 0 Then
                 NewFilePath = NewFolderPath & "/" & Strings.Mid(FilePath, Strings.InStrRev(FilePath, IO.Path.DirectorySeparatorChar) + 1)
             Else

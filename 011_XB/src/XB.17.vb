@@ -452,7 +452,7 @@ Partial Public Class XB
                 For Each t As Xml.XmlNode In f.ChildNodes
                     Select Case t.Name
                         Case "file"
-                            ' The path must match exactly the string built as FolderPath & "\" &
+                            ' The path must match exactly the string built as FolderPath & "/" &
                             ' FileName, compared under Option Compare.
                             If t.Attributes.GetNamedItem("Path").Value = fi.FolderPath & "/" & fi.FileName Then
                                 fileAddFlag = True

@@ -267,7 +267,7 @@ Partial Public Class XB
 		If Not Directory.Exists(UnknownAlbum) Then Directory.CreateDirectory(UnknownAlbum)
 
 		For Each FileName As String In Directory.GetFiles(FolderPath)
-			' The file keeps its own name, the text after the last backslash.
+			' The file keeps its own name, the text after the last separator.
 			File.Move(FileName, UnknownAlbum & "/" & Mid(FileName, InStrRev(FileName, IO.Path.DirectorySeparatorChar) + 1))
 		Next
 

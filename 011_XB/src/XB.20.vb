@@ -130,7 +130,7 @@ Partial Public Class XB
                                             Dim selName As String = Me.dsCurrentBmp(TargetIndex).FolderPath
 
                                             ' This keeps the last path segment, so
-                                            ' "C:\Photos\Trip" becomes "Trip". With no backslash,
+                                            ' "C:\Photos\Trip" becomes "Trip". With no separator,
                                             ' InStrRev returns 0 and the whole string is kept.
                                             selName = Mid(selName, InStrRev(selName, IO.Path.DirectorySeparatorChar) + 1)
 

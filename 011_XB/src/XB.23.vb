@@ -109,9 +109,9 @@ Partial Public Class XB
         CurrentProjectName = ReadConfig(ProjectPath, "Project Name")
         SetFormText("")
 
-        ' The project folder is the path up to its last backslash, e.g.
+        ' The project folder is the path up to its last separator, e.g.
         ' "C:\Photos\MyProj\project.ini" gives "C:\Photos\MyProj". ProjectPath must contain a
-        ' backslash: with none, InStrRev returns 0 and Mid is given a length of -1, which it
+        ' separator: with none, InStrRev returns 0 and Mid is given a length of -1, which it
         ' rejects.
         CurrentProjectFolder = Mid(ProjectPath, 1, InStrRev(ProjectPath, IO.Path.DirectorySeparatorChar) - 1)
         CurrentProjectDataFolder = CurrentProjectFolder & "/data"
@@ -252,7 +252,7 @@ Partial Public Class XB
         CurrentTagClickerFileName = ReadConfig(CurrentProjectPath, "Current TagClicker FileName")
 
         ' If no file name is saved, the path passed here is the bare folder followed by a
-        ' backslash.
+        ' separator.
         TagKeyMapLoad(CurrentProjectTagKeymapFolder & "/" & CurrentTagKeymapFileName)
         TagClickerLoad(CurrentProjectTagClickerFolder & "/" & CurrentTagClickerFileName)
 

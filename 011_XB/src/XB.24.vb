@@ -25,17 +25,17 @@ Partial Public Class XB
         Theme = ReadConfig(CurrentProjectPath, "theme")
         ' Only these four config values are folded onto a folder name. Any other non-empty value
         ' is used unchanged as the folder name under the theme path.
-        If Theme = "icons-def-blue" Then Theme = "blue"
-        If Theme = "icons-blue" Then Theme = "blue"
-        If Theme = "icons-red" Then Theme = "red"
-        If Theme = "icons-def-red" Then Theme = "red"
+        If Theme = "icons-def-blue" Then Theme = "青"
+        If Theme = "icons-blue" Then Theme = "青"
+        If Theme = "icons-red" Then Theme = "赤"
+        If Theme = "icons-def-red" Then Theme = "赤"
         ' Len treats Nothing as zero, so both an empty and a missing setting land here. The
-        ' default is written back so the next load reads "blue" directly.
+        ' default is written back so the next load reads "青" directly.
         If Len(Theme) = 0 Then
-            Theme = "blue"
+            Theme = "青"
             WriteConfig(CurrentProjectPath, "theme", Theme)
         End If
-        ' For example, with the theme "red" icons are read from SystemThemePath & "\red\", and
+        ' For example, with the theme "赤" icons are read from SystemThemePath & "/赤/", and
         ' every file name below is relative to that folder.
         NowPath = NowPath & Theme & "/"
         'テーマ指定

@@ -469,7 +469,7 @@ Partial Public Class XB
             fii.Images.Add(di.Name, PlatformWinModules.GetFolderIcon(di.Name))
             NewNode = New csTreeNode
             ' VolumeLabel throws on a drive that is not ready, so such drives show their root path
-            ' instead. Mid removes the trailing backslash. Example: "C:\" labelled "System" shows
+            ' instead. Mid removes the trailing separator. Example: "C:\" labelled "System" shows
             ' as "System(C:)"; an unready "D:\" shows as "D:\(D:)".
             If di.IsReady Then
                 NewNode.Text = di.VolumeLabel & "(" & Mid(di.Name, 1, Len(di.Name) - 1) & ")"

@@ -669,7 +669,7 @@ Partial Public Class XB
                         FileSelect(index, True)
 
                         If Me.UseViewMode_Win_Detail OrElse Me.UseViewMode_Win_Tile Then
-                            ' In the list views, items are keyed by FolderPath plus "\" plus
+                            ' In the list views, items are keyed by FolderPath plus "/" plus
                             ' FileName, and their Selected state mirrors the picture's Checked
                             ' flag.
                             lsvMAIN.Items(Me.dsCurrentBmp(index).FolderPath + "/" + Me.dsCurrentBmp(index).FileName).Selected = Me.dsCurrentBmp(index).Checked

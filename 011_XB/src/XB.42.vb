@@ -711,7 +711,7 @@ Partial Public Class XB
     ' below.
     If DisplayType = xbFindType.AlbumFile Then
       Dim j As Integer
-      Dim aId As Integer = dsCurrentBmp(Index).FileInfo.AlbumId
+      Dim aId As String = dsCurrentBmp(Index).FileInfo.AlbumId
       j = GetAlbumIndex(AlbumList, aId)
 
       PictureView.ViewMode = AlbumList(j).ImageViewOption.ViewMode

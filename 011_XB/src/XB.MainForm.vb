@@ -246,8 +246,8 @@ Partial Public Class XB
                                     Me.imlEXPLORER.Images.Add(iconName, b1)
                                 End If
 
-                                ' Takes the text after the last backslash, e.g. "C:\a\b" gives
-                                ' "b"; with no backslash InStrRev returns 0 and the whole path
+                                ' Takes the text after the last separator, e.g. "C:\a\b" gives
+                                ' "b"; with no separator InStrRev returns 0 and the whole path
                                 ' is kept.
                                 dsCurrentBmp(i).Text = Mid(f.FolderPath, InStrRev(f.FolderPath, IO.Path.DirectorySeparatorChar) + 1)
                             Case csCore.csFileInfoType.WinFile

@@ -1,0 +1,187 @@
+Imports System.Reflection
+Imports csCore
+
+' The main window XB as a new user meets it: the start, a project made in a new folder, a folder
+' of three pictures imported as an album, the album and a picture opened, the project closed and
+' opened again. Every step goes through the menu items and methods the window itself uses.
+Public Class MainWindowTests
+
+    Private Shared Function NewFolder() As String
+        Dim p = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(p)
+        Return p
+    End Function
+
+    Private Shared Function Field(Of T)(xb As Global.XB.XB, name As String) As T
+        Return CType(GetType(Global.XB.XB).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(xb), T)
+    End Function
+
+    Private Shared Function CallPrivate(xb As Global.XB.XB, name As String, ParamArray args() As Object) As Object
+        Return GetType(Global.XB.XB).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing,
+                                         args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(xb, args)
+    End Function
+
+    ' Runs an action that opens modal windows: a dialog of the type answer takes is handed to it,
+    ' any other one (message boxes, reports) is closed. Returns the texts of the message boxes.
+    Private Shared Function Answering(Of TDialog As Form)(action As Action, answer As Action(Of TDialog)) As List(Of String)
+        Dim messages As New List(Of String)
+        Dim seen As New HashSet(Of Form)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                           f.Close()
+                                       ElseIf TypeOf f Is TDialog AndAlso seen.Add(f) Then
+                                           Dim dialog = DirectCast(f, TDialog)
+                                           f.BeginInvoke(Sub() answer(dialog))
+                                       ElseIf f.Modal AndAlso Not TypeOf f Is TDialog Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return messages
+    End Function
+
+    ' The program reads SystemSetting.cfg, system/ and themes/ from its own folder.
+    Private Shared Function StartXB() As Global.XB.XB
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim xb As New Global.XB.XB()
+        xb.Show()
+        Return xb
+    End Function
+
+    Private Shared Function CreateProjectByMenu(xb As Global.XB.XB, folder As String, name As String) As String
+        Answering(Sub() xb.mnuCRTPROJECT.PerformClick(),
+                  Sub(c As csCore.Forms.CreateProject)
+                      c.rdoCRT_FOLDER_OPT_2.Checked = True
+                      c.txtCRT_FOLDER.Text = folder
+                      c.txtProjectName.Text = name
+                      c.cmdCREATE.PerformClick()
+                  End Sub)
+        Return Path.Combine(folder, name, "ProjectSetting.xpf")
+    End Function
+
+    Private Shared Function ThreePictures() As String
+        Dim pics = NewFolder()
+        For Each c In {Color.Red, Color.Green, Color.Blue}
+            Using b As New Bitmap(64, 48)
+                Using g = Graphics.FromImage(b)
+                    g.Clear(c)
+                End Using
+                b.Save(Path.Combine(pics, c.Name & ".jpg"), Imaging.ImageFormat.Jpeg)
+            End Using
+        Next
+        Return pics
+    End Function
+
+    Private Shared Function ImportByMenu(xb As Global.XB.XB, folder As String) As List(Of String)
+        Return Answering(Sub() xb.mnuTOOL_IMPORT.PerformClick(),
+                  Sub(i As Global.XB.ImportForm)
+                      i.txtPATH.Text = folder
+                      i.cmdEXEC.PerformClick()
+                  End Sub)
+    End Function
+
+    <Fact>
+    Public Sub StartsWithNoProjectOpen()
+        Using xb = StartXB()
+            Assert.True(xb.Visible)
+            Assert.False(xb.mnuCLOSEPROJECT.Enabled)
+            Assert.Equal(New Size(150, 60), xb.Size)
+            Assert.NotNull(Field(Of Hashtable)(xb, "hasDispState"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CreatesProjectInNewFolderAndImportsFolderAsAlbum()
+        Dim folder = NewFolder()
+        Using xb = StartXB()
+            Dim xpf = CreateProjectByMenu(xb, folder, "Family")
+            Assert.True(File.Exists(xpf))
+            Assert.True(xb.Visible)
+            Assert.True(xb.mnuCLOSEPROJECT.Enabled)
+
+            ImportByMenu(xb, ThreePictures())
+            Dim albums = Field(Of List(Of AlbumInfo))(xb, "AlbumList")
+            Assert.Single(albums)
+            Dim id = albums(0).DirectoryName
+            Dim project = Path.GetDirectoryName(xpf)
+            Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "library", id), "*.jpg").Length)
+            Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "thumb", id), "*.jpg").Length)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal(xbFindType.Album, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.Single(board)
+            Assert.NotNull(board(0).SourceBmp)
+        End Using
+    End Sub
+
+    ' A folder whose subfolder holds another folder is refused as a whole: nothing is imported.
+    <Fact>
+    Public Sub RefusesFolderNestedThreeDeep()
+        Using xb = StartXB()
+            Dim xpf = CreateProjectByMenu(xb, NewFolder(), "Family")
+            Dim pics = ThreePictures()
+            Directory.CreateDirectory(Path.Combine(pics, "a", "b"))
+            Assert.Single(ImportByMenu(xb, pics))
+            Assert.Empty(Field(Of List(Of AlbumInfo))(xb, "AlbumList"))
+            Assert.Empty(Directory.GetDirectories(Path.Combine(Path.GetDirectoryName(xpf), "library")))
+        End Using
+    End Sub
+
+    Private Shared Sub PressKey(xb As Global.XB.XB, target As Integer, key As Keys)
+        xb.TargetIndex = target
+        xb.Form_KeyDown(xb, New KeyEventArgs(key))
+    End Sub
+
+    ' Return on the album tile opens the album, Return on a picture opens it in the viewer;
+    ' Escape closes the viewer and the Back button returns to the album list.
+    <Fact>
+    Public Sub OpensAlbumAndPictureInViewerAndGoesBack()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            PressKey(xb, 0, Keys.Return)
+            Assert.Equal(xbFindType.AlbumFile, Field(Of xbFindType)(xb, "DisplayType"))
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal({"Blue.jpg", "Green.jpg", "Red.jpg"}, board.Select(Function(b) b.FileName).OrderBy(Function(n) n))
+            PressKey(xb, 1, Keys.Return)
+            Assert.True(xb.PictureView.Visible)
+            Assert.Equal(board(1).FileName, Path.GetFileName(xb.PictureView.ContainerDim(xb.PictureView.Index)))
+
+            PressKey(xb, 1, Keys.Escape)
+            Assert.False(xb.PictureView.Visible)
+            xb.tsbLOCATIONMOVE_PARENT.PerformClick()
+            Assert.Equal(xbFindType.Album, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.Single(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
+        End Using
+    End Sub
+
+    ' The album and the layout chosen for the file information pane (under the tool bar) are
+    ' saved when the project closes and are there again when it is opened.
+    <Fact>
+    Public Sub ClosedProjectOpensAgainWithItsAlbumAndLayout()
+        Using xb = StartXB()
+            Dim xpf = CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            xb.tsbDETAILDISP_2.PerformClick()
+            xb.mnuCLOSEPROJECT.PerformClick()
+            Assert.False(xb.mnuCLOSEPROJECT.Enabled)
+            Assert.Null(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp").FirstOrDefault())
+
+            ' What the Open menu does with the file its dialog returns.
+            GetType(Global.XB.XB).GetField("CurrentProjectPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, xpf)
+            Answering(Sub() CallPrivate(xb, "LoadProject", xpf), Sub(f As Global.XB.UpgradeReportForm) f.Close())
+            Dim albums = Field(Of List(Of AlbumInfo))(xb, "AlbumList")
+            Assert.Single(albums)
+            Assert.Equal(3, albums(0).Count)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal(albums(0).DirectoryName, board.Single().FileInfo.AlbumId)
+            Assert.Equal(xbFileInfoViewVisibleType.Show_2, Field(Of xbFileInfoViewVisibleType)(xb, "FileInfoViewVisibleType"))
+        End Using
+    End Sub
+
+End Class
