@@ -858,6 +858,13 @@ Partial Public Class clsViewBoardControl
                             ' then in the fore color on top, which gives a drop shadow. The
                             ' labels below use the same two-draw shadow.
                             If IsNothing(CurrentBmp(C).SourceBmp) Then
+                                ' The placeholder takes its cell as a picture does below.
+                                Select Case ViewBoardPaintCourseOption
+                                    Case pvViewCource.LeftToRight
+                                        X = X + PCLPadding
+                                    Case pvViewCource.RightToLeft
+                                        X = X - (PCLSize + (PCLPadding * 2))
+                                End Select
                                 paintarea = New Rectangle(X, Y, PCLSize, PCLSize)
                                 If Me.PCLBorderColorOption = "2" Then
                                     'Drawing Border

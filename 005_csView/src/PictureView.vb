@@ -1476,6 +1476,10 @@ Public Class PictureView
             Dim FrameWidth As Integer = pnlVIEW.Width
             If ViewStyle = csCore.pvViewStyle.Double Then FrameWidth = CInt((pnlVIEW.Width - ViewMargin) / 2)
             Dim FrameHeight As Integer = pnlVIEW.Height
+            ' A fit touches its frame on one side; one made before the panel was laid out anew is
+            ' made again for the new frame.
+            If Not IsNothing(CurrentCi1) AndAlso CurrentCi1.Width <> FrameWidth AndAlso CurrentCi1.Height <> FrameHeight Then Call csCore.ImageModules.ImageClose(CurrentCi1)
+            If Not IsNothing(CurrentCi2) AndAlso CurrentCi2.Width <> FrameWidth AndAlso CurrentCi2.Height <> FrameHeight Then Call csCore.ImageModules.ImageClose(CurrentCi2)
             If IsNothing(CurrentCi1) Then CurrentCi1 = CreateFitBitmap(CurrentBm1, FrameWidth, FrameHeight)
             If IsNothing(CurrentCi2) AndAlso Not IsNothing(CurrentBm2) Then CurrentCi2 = CreateFitBitmap(CurrentBm2, FrameWidth, FrameHeight)
             e.Graphics.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic

@@ -17,9 +17,9 @@ Partial Public Class ProjectOptionForm
         If chkOPEN_APP_2.Checked Then
             If Len(txtOPEN_APP_2_PATH.Text) = 0 Then
                 MsgBox("外部プログラムの場所を指定してください")
-                ' Tab index 3 holds the open-app path box. Selecting the tab first makes the box
+                ' Tab index 4 (外部プログラム) holds the open-app path box. Selecting the tab first makes the box
                 ' visible before it takes focus.
-                tabOPTION.SelectedIndex = 3
+                tabOPTION.SelectedIndex = 4
                 txtOPEN_APP_2_PATH.Select()
                 Return
             Else
@@ -29,7 +29,7 @@ Partial Public Class ProjectOptionForm
                 If InStr(txtOPEN_APP_2_PATH.Text, IO.Path.DirectorySeparatorChar) > 0 Then
                     If File.Exists(txtOPEN_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
-                        tabOPTION.SelectedIndex = 3
+                        tabOPTION.SelectedIndex = 4
                         txtOPEN_APP_2_PATH.Select()
                         Return
                     End If
@@ -38,7 +38,7 @@ Partial Public Class ProjectOptionForm
                     ' with the name appended after a path separator.
                     If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "/" & txtOPEN_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
-                        tabOPTION.SelectedIndex = 3
+                        tabOPTION.SelectedIndex = 4
                         txtOPEN_APP_2_PATH.Select()
                         Return
                     End If
@@ -47,12 +47,12 @@ Partial Public Class ProjectOptionForm
         End If
 
         ' The editor check runs after the open-app check, so when both are invalid the user is
-        ' taken to tab 3 first.
+        ' taken to the open-app box first.
         If rdoEDITER_APP_2.Checked Then
             If Len(txtEDITER_APP_2_PATH.Text) = 0 Then
                 MsgBox("外部プログラムの場所を指定してください")
-                ' Tab index 2 holds the editor path box.
-                tabOPTION.SelectedIndex = 2
+                ' Tab index 4 holds the editor path box too.
+                tabOPTION.SelectedIndex = 4
                 txtEDITER_APP_2_PATH.Select()
                 Return
             Else
@@ -61,14 +61,14 @@ Partial Public Class ProjectOptionForm
                 If InStr(txtEDITER_APP_2_PATH.Text, IO.Path.DirectorySeparatorChar) > 0 Then
                     If File.Exists(txtEDITER_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
-                        tabOPTION.SelectedIndex = 2
+                        tabOPTION.SelectedIndex = 4
                         txtEDITER_APP_2_PATH.Select()
                         Return
                     End If
                 Else
                     If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.System) & "/" & txtEDITER_APP_2_PATH.Text) = False Then
                         MsgBox("外部プログラムが存在しません")
-                        tabOPTION.SelectedIndex = 2
+                        tabOPTION.SelectedIndex = 4
                         txtEDITER_APP_2_PATH.Select()
                         Return
                     End If

@@ -6,8 +6,9 @@
 ' Start:   mono BoardServer.exe <folder> <port>      (ends on Enter, or with the process)
 ' Point XB at it: run XB with http_proxy=http://127.0.0.1:<port> (Mono's WebRequest takes it): every
 '   request then reaches this server, which answers by path whatever the host, so the default rows of
-'   <project>\net\netlists.xaf (danbooru, ...) reach it unchanged. A row's Url may also be set to
-'   http://127.0.0.1:<port> (no "/" at the end).
+'   <project>\net\netlists.xaf (danbooru, and with UseNetLists anime-pictures and konachan) reach it
+'   unchanged. Not yande.re's row (https: it cannot pass a plain-HTTP stand-in), and XB writes the
+'   default rows anew each time a project opens, so a Url edited by hand does not last.
 '
 ' The folder: each *.jpg, *.jpeg, *.jpe, *.png, *.gif, *.bmp at its top level is one post.
 '   Tags of a picture: a text file beside it, named like the picture plus ".txt" (a.jpg -> a.jpg.txt),
@@ -129,7 +130,9 @@ Public Class BoardServer
             raw = raw.Substring(0, raw.IndexOf("?"c))
         End If
         Dim q = HttpUtility.ParseQueryString(query, Encoding.UTF8)
-        Dim p As String = Uri.UnescapeDataString(raw)
+        ' Repeated slashes count as one, as on a web server: a Url ending in "/" (konachan's
+        ' default row) asks for "//post/".
+        Dim p As String = RegularExpressions.Regex.Replace(Uri.UnescapeDataString(raw), "/{2,}", "/")
         Dim posts As List(Of Post) = LoadPosts()
 
         If p = "/posts" Then

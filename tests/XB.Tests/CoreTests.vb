@@ -168,4 +168,19 @@ Public Class CoreTests
         Assert.Equal(10 + 110 + 10, pi.FullArea.Height)
     End Sub
 
+    <Fact>
+    Public Sub BoardPaintsPicturesNotYetLoadedEachInItsCell()
+        ' Before their images load, pictures are drawn as placeholders; right to left the first
+        ' takes the rightmost of the 4 cells and each next one the cell to its left.
+        Dim vc = Board(pvViewCource.RightToLeft, pvViewScrollDirection.Vertical, 3)
+        vc.CurrentBmp.ForEach(Sub(bi) bi.FileInfo = New csFileInfo)
+        vc.isThumbBitmapMemory = xbThumbnailBitmapMemory.yes
+        Using bmp As New Bitmap(500, 300), g = Graphics.FromImage(bmp)
+            vc.e = New PaintEventArgs(g, New Rectangle(0, 0, 500, 300))
+            Assert.True(vc.Paint())
+        End Using
+        Dim cellX = vc.hasBmpRect.Keys.Cast(Of Rectangle).OrderBy(Function(r) CInt(vc.hasBmpRect(r))).Select(Function(r) r.X)
+        Assert.Equal({340, 230, 120}, cellX)
+    End Sub
+
 End Class

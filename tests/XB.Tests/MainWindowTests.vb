@@ -132,6 +132,23 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' An lzh or 7z archive is taken by its row of the shipped system/archiver.xaf (LoadType dll)
+    ' and imported through its archiver DLL as one album named after the archive.
+    <Theory>
+    <InlineData("jlha", "aq album.lzh Red.jpg Green.jpg Blue.jpg", "album.lzh")>
+    <InlineData("7z", "a -bd album.7z Red.jpg Green.jpg Blue.jpg", "album.7z")>
+    Public Sub ImportsArchiveAsAlbumThroughItsArchiverDll(tool As String, args As String, archive As String)
+        Using xb = StartXB()
+            Dim project = Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family"))
+            Dim pics = ThreePictures()
+            Run(tool, args, pics)
+            Assert.Empty(ImportByMenu(xb, Path.Combine(pics, archive)))
+            Dim album = Assert.Single(Field(Of List(Of AlbumInfo))(xb, "AlbumList"))
+            Assert.Equal("album", album.AlbumName)
+            Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "library", album.DirectoryName), "*.jpg").Length)
+        End Using
+    End Sub
+
     Private Shared Sub PressKey(xb As Global.XB.XB, target As Integer, key As Keys)
         xb.TargetIndex = target
         xb.Form_KeyDown(xb, New KeyEventArgs(key))

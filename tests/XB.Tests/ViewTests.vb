@@ -83,6 +83,22 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub PictureViewFitsPictureToPanelLaidOutAfterItWasDrawn()
+        ' OpenPictureView (XB.42.vb) draws while the viewer still has the board's size, then
+        ' enlarges it while Suspend keeps Form_Resize from redrawing.
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Assert.Equal(Color.Red.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        pv.Suspend = True
+        pv.Size = New Size(pv.Width * 2, pv.Height * 2)
+        pv.Suspend = False
+        Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+        Assert.Equal(Color.Red.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        Dim r = pv.hasBmpRect.Keys.Cast(Of Rectangle)().Single()
+        Assert.True(r.Width = pnl.Width OrElse r.Height = pnl.Height, r.ToString() & " in " & pnl.Size.ToString())
+    End Sub
+
+    <Fact>
     Public Sub PictureViewCloseButtonRaisesViewClose()
         ' XB handles PictureView.ViewClose (XB.30.vb PictureView_ViewClose -> ClosePictureView).
         Dim tool As PictureViewTool = Nothing
