@@ -250,6 +250,20 @@ Partial Public Class XB
     ''' Start of a session: no project is open, and the form is a plain window.
     ''' </summary>
     Private Sub XB_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The licence check: Full only with a valid License.xlf, else the licence dialog decides.
+        Dim objLicense As New LicenseLib("SystemSetting.cfg")
+        objLicense.GetLicense()
+        LicenseMode = objLicense.LicenseMode
+        If LicenseMode <> xbLicenseMode.Full Then
+            Dim frmLicense As New LicenseInputForm("SystemSetting.cfg")
+            frmLicense.ShowDialog()
+            LicenseMode = frmLicense.LicenseMode
+            ' 閉じる: the program ends without saving (Form_FormClosing's None branch).
+            If LicenseMode = xbLicenseMode.None Then
+                Me.Close()
+                Exit Sub
+            End If
+        End If
         InitForm()
         SetWindowMode(xbWindowMode.Window)
     End Sub

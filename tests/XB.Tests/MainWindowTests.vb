@@ -46,13 +46,19 @@ Public Class MainWindowTests
         Return messages
     End Function
 
-    ' The program reads SystemSetting.cfg, system/ and themes/ from its own folder.
+    ' The program reads SystemSetting.cfg, system/ and themes/ from its own folder. The licence
+    ' dialog that the start shows is answered as a user would: 評価モードで実行.
     Private Shared Function StartXB() As Global.XB.XB
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         Dim xb As New Global.XB.XB()
-        xb.Show()
+        Answering(Sub() xb.Show(), Sub(l As csCore.Forms.LicenseInputForm) l.cmdRUN_EVALUATION_MODE.PerformClick())
         Return xb
     End Function
+
+    ' For a job behind the licence gate: the state a valid License.xlf gives.
+    Private Shared Sub Licensed(xb As Global.XB.XB)
+        GetType(Global.XB.XB).GetField("LicenseMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, xbLicenseMode.Full)
+    End Sub
 
     Private Shared Function CreateProjectByMenu(xb As Global.XB.XB, folder As String, name As String) As String
         Answering(Sub() xb.mnuCRTPROJECT.PerformClick(),
@@ -90,9 +96,35 @@ Public Class MainWindowTests
     Public Sub StartsWithNoProjectOpen()
         Using xb = StartXB()
             Assert.True(xb.Visible)
+            Assert.Contains("【評価モード】", xb.Text)
             Assert.False(xb.mnuCLOSEPROJECT.Enabled)
             Assert.Equal(New Size(150, 60), xb.Size)
             Assert.NotNull(Field(Of Hashtable)(xb, "hasDispState"))
+        End Using
+    End Sub
+
+    ' 閉じる in the licence dialog ends the program, and nothing is saved on the way out.
+    <Fact>
+    Public Sub ClosingTheLicenceDialogEndsTheProgram()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim count = ReadConfig("SystemSetting.cfg", "Execute Count")
+        Using xb As New Global.XB.XB()
+            Dim messages = Answering(Sub() xb.Show(), Sub(l As csCore.Forms.LicenseInputForm) l.cmdCLOSE.PerformClick())
+            Assert.Empty(messages)
+            Assert.False(xb.Visible)
+        End Using
+        Assert.Equal(count, ReadConfig("SystemSetting.cfg", "Execute Count"))
+    End Sub
+
+    ' Evaluation mode refuses an archive import with its message and imports nothing.
+    <Fact>
+    Public Sub EvaluationModeRefusesArchiveImport()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            Dim pics = ThreePictures()
+            Run("7z", "a -bd album.7z Red.jpg", pics)
+            Assert.Single(ImportByMenu(xb, Path.Combine(pics, "album.7z")))
+            Assert.Empty(Field(Of List(Of AlbumInfo))(xb, "AlbumList"))
         End Using
     End Sub
 
@@ -139,6 +171,7 @@ Public Class MainWindowTests
     <InlineData("7z", "a -bd album.7z Red.jpg Green.jpg Blue.jpg", "album.7z")>
     Public Sub ImportsArchiveAsAlbumThroughItsArchiverDll(tool As String, args As String, archive As String)
         Using xb = StartXB()
+            Licensed(xb)
             Dim project = Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family"))
             Dim pics = ThreePictures()
             Run(tool, args, pics)
