@@ -209,7 +209,7 @@ Public Class CreateProject : Inherits csDialogBaseForm
         'サムネイル背景色オプション背景色
         WriteConfig(c_ProjectPath, "PCL BackColor Option 2 BackColor", "FFFFFF")
         '透過処理
-        WriteConfig(c_ProjectPath, "PCL BackColor Option 2 Opacity", False)
+        WriteConfig(c_ProjectPath, "PCL BackColor Option 2 Opacity", "false")
         '透過処理
         WriteConfig(c_ProjectPath, "PCL BackColor Option 2 Opacity Value", 100)
         'サムネイル枠線色
@@ -261,7 +261,7 @@ Public Class CreateProject : Inherits csDialogBaseForm
         '全体画像ビュワーの背景色オプション[背景色]
         WriteConfig(c_ProjectPath, "IMV BackColor Option 2 BackColor", "FFFFFF")
         '透過処理
-        WriteConfig(c_ProjectPath, "IMV BackColor Option 2 Opacity", False)
+        WriteConfig(c_ProjectPath, "IMV BackColor Option 2 Opacity", "false")
         '透過処理
         WriteConfig(c_ProjectPath, "IMV BackColor Option 2 Opacity Value", 100)
         'イメージビューサムネイルサイズ

@@ -258,4 +258,20 @@ Public Class LibraryInfo
 
     End Sub
 
+    Private Sub cmdALBUMRELOAD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdALBUMRELOAD.Click
+        'Desc : 認識されていないアルバムをアルバム一覧に登録する(ライブラリ再構築の一工程)
+
+        Dim lstAlbum As List(Of csCore.AlbumInfo)
+        Dim f As New LibraryReBuild
+        f.ProjectLibraryFolder = Me.c_ProjectLibraryFolder
+
+        csCore.ProjectEdit.LoadAlbumInfo(Me.c_ProjectDataFolder, lstAlbum)
+        f.RegisterUnknownAlbums(lstAlbum)
+        csCore.ProjectEdit.WriteAlbumInfo(Me.c_ProjectDataFolder, lstAlbum)
+
+        ' album.xif has changed, so the main window reloads the project as after a rebuild.
+        Me.c_Rebuilded = True
+
+    End Sub
+
 End Class

@@ -223,7 +223,6 @@ Public Class LibraryReBuild
         Dim strTemp2 As String
         Dim strTemp3 As String
         Dim strTemp4 As String
-        Dim blnExist As Boolean
         Dim ffind As Boolean
         Dim tntTemp As Integer
         Dim intKW_Count As Integer
@@ -539,47 +538,7 @@ Public Class LibraryReBuild
                     Me.lblMSG.Refresh()
                     ' Every library folder without a matching DirectoryName gets an album entry.
                     ' Step 12 can then look up every folder.
-                    If System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder).Count <> 0 Then
-                        Me.prgSTATUS.Value = 0
-                        Me.prgSTATUS.Maximum = System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder).Count
-                        Me.prgSTATUS.Refresh()
-                        For Each strTemp In System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder)
-                            Application.DoEvents()
-                            strTemp2 = System.IO.Path.GetFileName(strTemp)
-                            blnExist = False
-                            If lstAlbum.Count = 0 Then
-                            Else
-                                For intTemp = 0 To lstAlbum.Count - 1
-                                    If lstAlbum(intTemp).DirectoryName = strTemp2 Then
-                                        blnExist = True
-                                        Exit For
-                                    End If
-                                Next
-                            End If
-                            If blnExist = False Then
-                                ' A new entry uses the folder name as both album name and
-                                ' directory name, with no group ("none"), visible everywhere,
-                                ' single-image view, and thumbnails and bookmarks hidden.
-                                Dim aiTemp As New AlbumInfo
-                                aiTemp.AlbumName = strTemp2
-                                aiTemp.DirectoryName = strTemp2
-                                aiTemp.SourceFolder = ""
-                                aiTemp.GroupID = "none"
-                                aiTemp.KeyPicture = ""
-                                aiTemp.LibraryVisible = True
-                                aiTemp.ListVisible = True
-                                aiTemp.ImageViewOption.ViewStyle = csCore.pvViewStyle.Single
-                                aiTemp.ImageViewOption.ViewScrollMode = csCore.pvViewScrollMode.Page
-                                aiTemp.ImageViewOption.ViewCource = csCore.pvViewCource.LeftToRight
-                                aiTemp.ImageViewOption.ViewThumbnailDisp = False
-                                aiTemp.ImageViewOption.ViewThumbnailPosition = csCore.pvThumbnailPosition.Bottom
-                                aiTemp.ImageViewOption.ViewBookmarkDisp = False
-                                lstAlbum.Add(aiTemp)
-                            End If
-                            Me.prgSTATUS.PerformStep()
-                            Me.prgSTATUS.Refresh()
-                        Next
-                    End If
+                    Me.RegisterUnknownAlbums(lstAlbum)
                 Catch ex As Exception
                     Return False
                 End Try
@@ -1250,6 +1209,57 @@ Public Class LibraryReBuild
         End Try
 
     End Function
+    ''' <summary>
+    ''' Step 8 of Rebuild, also run alone by LibraryInfo's 認識していないアルバムの読込: every library
+    ''' folder that lstAlbum does not list gets an album entry there.
+    ''' </summary>
+    Friend Sub RegisterUnknownAlbums(ByVal lstAlbum As List(Of AlbumInfo))
+        Dim strTemp2 As String
+        Dim blnExist As Boolean
+        Dim intTemp As Integer
+
+        If System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder).Count <> 0 Then
+            Me.prgSTATUS.Value = 0
+            Me.prgSTATUS.Maximum = System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder).Count
+            Me.prgSTATUS.Refresh()
+            For Each strTemp In System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder)
+                Application.DoEvents()
+                strTemp2 = System.IO.Path.GetFileName(strTemp)
+                blnExist = False
+                If lstAlbum.Count = 0 Then
+                Else
+                    For intTemp = 0 To lstAlbum.Count - 1
+                        If lstAlbum(intTemp).DirectoryName = strTemp2 Then
+                            blnExist = True
+                            Exit For
+                        End If
+                    Next
+                End If
+                If blnExist = False Then
+                    ' A new entry uses the folder name as both album name and
+                    ' directory name, with no group ("none"), visible everywhere,
+                    ' single-image view, and thumbnails and bookmarks hidden.
+                    Dim aiTemp As New AlbumInfo
+                    aiTemp.AlbumName = strTemp2
+                    aiTemp.DirectoryName = strTemp2
+                    aiTemp.SourceFolder = ""
+                    aiTemp.GroupID = "none"
+                    aiTemp.KeyPicture = ""
+                    aiTemp.LibraryVisible = True
+                    aiTemp.ListVisible = True
+                    aiTemp.ImageViewOption.ViewStyle = csCore.pvViewStyle.Single
+                    aiTemp.ImageViewOption.ViewScrollMode = csCore.pvViewScrollMode.Page
+                    aiTemp.ImageViewOption.ViewCource = csCore.pvViewCource.LeftToRight
+                    aiTemp.ImageViewOption.ViewThumbnailDisp = False
+                    aiTemp.ImageViewOption.ViewThumbnailPosition = csCore.pvThumbnailPosition.Bottom
+                    aiTemp.ImageViewOption.ViewBookmarkDisp = False
+                    lstAlbum.Add(aiTemp)
+                End If
+                Me.prgSTATUS.PerformStep()
+                Me.prgSTATUS.Refresh()
+            Next
+        End If
+    End Sub
     ''' <summary>
     ''' Deletes empty album and thumbnail folders, then drops album entries whose folder no longer
     ''' exists. Sets isRebuilded only when an entry was dropped.

@@ -85,7 +85,7 @@ Partial Public Class XB
         ' Tiles are twice as wide as tall, leaving room for text beside the image.
         Me.lsvMAIN.TileSize = New Size(Me.TileSize * 2, Me.TileSize)
 
-        If DisplayMode = xbDisplayMode.Library Then
+        If DisplayMode = xbDisplayMode.Library OrElse DisplayMode = xbDisplayMode.Viewer Then
             Select Case DisplayType
                 Case xbFindType.Album
                     Me.lsvMAIN.Columns.Add("アルバム名", 500, HorizontalAlignment.Left)
@@ -147,7 +147,7 @@ Partial Public Class XB
             dsCurrentBmp.Add(bi)
 
             Select Case DisplayMode
-                Case xbDisplayMode.Library, xbDisplayMode.PictureFolderMode
+                Case xbDisplayMode.Library, xbDisplayMode.PictureFolderMode, xbDisplayMode.Viewer
                     If FindType <> xbFindType.Explorer Then
                         If bi.FileInfo.InfoType <> csCore.csFileInfoType.WinFile Then
                             If Async AndAlso isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then

@@ -57,7 +57,7 @@ Public Class DialogTests
         Dim editor = Path.Combine(folder, "editor")
         WriteFile(editor, "")
         WriteConfig(xpf, "Editer App 2 Path", editor)
-        Dim saved = {"theme", "Thumbnail Size", "Thumbnail Bitmap Memory", "Folder Catalog Hide Option", "Editer App 2 Path", "PCL Size"}.ToDictionary(Function(k) k, Function(k) ReadConfig(xpf, k))
+        Dim saved = {"theme", "Thumbnail Size", "Thumbnail Bitmap Memory", "Folder Catalog Hide Option", "Editer App 2 Path", "PCL Size", "PCL BackColor Option 2 Opacity", "IMV BackColor Option 2 Opacity"}.ToDictionary(Function(k) k, Function(k) ReadConfig(xpf, k))
         Using f As New ProjectOptionForm With {.SystemThemePath = themes, .ProjectConfigPath = xpf}
             f.Show()
             Assert.Equal(saved("theme"), f.cobICONTHEME.Text)

@@ -201,4 +201,50 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A picture click on the board after モード › ビューワ opened the album (as the viewer's album
+    ' list does) and モード › ライブラリ came back selects the picture in the board and the list.
+    <Fact>
+    Public Sub PictureClickAfterTheViewerOpenedTheAlbumSelectsIt()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            xb.mnuMODE_VIEWER.PerformClick()
+            xb.DispAlbumFile(Field(Of List(Of AlbumInfo))(xb, "AlbumList")(0).DirectoryName, False)
+            xb.mnuMODE_LIBRARY.PerformClick()
+            xb.pnlVIEWBOARD.Refresh()
+            Dim rect = Field(Of Hashtable)(xb, "hasBmpRect").Keys.Cast(Of Rectangle).First()
+            CallPrivate(xb, "pnlVIEWBOARD_MouseClick", xb.pnlVIEWBOARD, New MouseEventArgs(MouseButtons.Left, 1, rect.X + 2, rect.Y + 2, 0))
+            Assert.Equal(1, xb.lsvMAIN.SelectedItems.Count)
+        End Using
+    End Sub
+
+    ' An album folder that album.xif does not list makes ライブラリの管理 › 情報 warn; its
+    ' 認識していないアルバムの読込 lists the folder, the info fetched again is right, and the main
+    ' window reloads the project with both albums.
+    <Fact>
+    Public Sub LibraryInfoRegistersAnUnlistedAlbumFolder()
+        Using xb = StartXB()
+            Dim library = Path.Combine(Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family")), "library")
+            ImportByMenu(xb, ThreePictures())
+            Dim album = Directory.GetDirectories(library).Single()
+            Directory.CreateDirectory(album & "copy")
+            For Each f In Directory.GetFiles(album)
+                File.Copy(f, Path.Combine(album & "copy", Path.GetFileName(f)))
+            Next
+            Dim warned, fixedUp As Boolean
+            Answering(Sub() xb.mnuTOOL_LIBRARY_INFO.PerformClick(),
+                      Sub(i As Global.XB.LibraryInfo)
+                          i.cmdGETINFO.PerformClick()
+                          warned = i.cmdALBUMRELOAD.Visible
+                          i.cmdALBUMRELOAD.PerformClick()
+                          i.cmdGETINFO.PerformClick()
+                          fixedUp = Not i.cmdALBUMRELOAD.Visible
+                          i.Close()
+                      End Sub)
+            Assert.True(warned)
+            Assert.True(fixedUp)
+            Assert.Equal(2, Field(Of List(Of AlbumInfo))(xb, "AlbumList").Count)
+        End Using
+    End Sub
+
 End Class
