@@ -473,6 +473,7 @@ CANCEL_SET_TAG:
 
         Dim wrkAlbum As New AlbumInfo
         With wrkAlbum
+            .Type = AlbumTypeInfo.Album
             .AlbumName = AlbumName
             .DirectoryName = AlbumID
             .SourceFolder = ""

@@ -54,7 +54,7 @@ Partial Public Class XB
                 DeleteState(xbFindType.Album)
                 DisplayType = xbFindType.None
                 ' Drops the saved folder state and replays a left click on the matching library
-                ' root. Root indexes are 0 album, 1 tagged, 2 queue, 3 keyword and 4 mini album,
+                ' root. Root indexes are 0 album, 1 tagged, 2 queue and 3 keyword,
                 ' and they must stay in step with the tree's node order.
                 trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(0), Windows.Forms.MouseButtons.Left, 1, 0, 0))
 
@@ -92,14 +92,6 @@ Partial Public Class XB
             Case xbFindType.KeywordFile
                 Dim d As DispState = GetState(xbFindType.KeywordFile)
                 DispKeywordFile(d.cr(0).Value, LoadAsync)
-
-            Case xbFindType.MiniAlbum
-                DeleteState(xbFindType.MiniAlbum)
-                DisplayType = xbFindType.None
-                trvLIBRARY_NodeMouseClick(trvLIBRARY, New System.Windows.Forms.TreeNodeMouseClickEventArgs(trvLIBRARY.Nodes.Item(4), Windows.Forms.MouseButtons.Left, 1, 0, 0))
-
-            Case xbFindType.MiniAlbumFile
-                Dim d As DispState = GetState(xbFindType.MiniAlbumFile)
 
             Case Else
                 ' A VB Case with an empty body does nothing. Tab 2 does not fall through to tab 3,

@@ -298,7 +298,7 @@ Partial Public Class XB
 
                     lblFileInfo = dsCurrentBmp.Item(lblItem).FileInfo
                     Select Case lblFileInfo.InfoType
-                        Case csFileInfoType.Tag
+                        Case csFileInfoType.Tag, csFileInfoType.XBFile
                             Dim xmlMaster As Xml.XmlElement
                             Dim xmlAlbumID As Xml.XmlAttribute
                             Dim xmlFileName As Xml.XmlAttribute

@@ -108,6 +108,7 @@ Public Class MainWindowTests
             ImportByMenu(xb, ThreePictures())
             Dim albums = Field(Of List(Of AlbumInfo))(xb, "AlbumList")
             Assert.Single(albums)
+            Assert.Equal(AlbumTypeInfo.Album, albums(0).Type)
             Dim id = albums(0).DirectoryName
             Dim project = Path.GetDirectoryName(xpf)
             Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "library", id), "*.jpg").Length)
@@ -198,6 +199,48 @@ Public Class MainWindowTests
             Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
             Assert.Equal(albums(0).DirectoryName, board.Single().FileInfo.AlbumId)
             Assert.Equal(xbFileInfoViewVisibleType.Show_2, Field(Of xbFileInfoViewVisibleType)(xb, "FileInfoViewVisibleType"))
+        End Using
+    End Sub
+
+    ' A picture selected on the board goes into a new queue made from its picture menu.
+    <Fact>
+    Public Sub AddsSelectedPictureToNewQueue()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            PressKey(xb, 0, Keys.Return)
+            CallPrivate(xb, "FileSelect", 1, True)
+            Answering(Sub() xb.tsmPICTURE_QUEUE_CREATE.PerformClick(),
+                      Sub(q As csCore.Forms.CreateQueue)
+                          q.txtQueueName.Text = "Later"
+                          q.cmdCREATE.PerformClick()
+                      End Sub)
+            Assert.Equal(1, Assert.Single(Field(Of List(Of QueueInfo))(xb, "QueueList")).Count)
+        End Using
+    End Sub
+
+    ' A mini album made in its dialog (the pictures of one album) is shown by the 表示 button.
+    <Fact>
+    Public Sub ShowsMiniAlbumPicturesByDisplayButton()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            Dim album = Field(Of List(Of AlbumInfo))(xb, "AlbumList")(0).AlbumName
+            xb.mnuDISP_MINIALBUM.PerformClick()
+            xb.cmdMACONFIG.PerformClick()
+            xb.trvMINIALBUM.SelectedNode = xb.trvMINIALBUM.Nodes(0)
+            Answering(Sub() xb.cmdMAMINIALBUMCRT.PerformClick(),
+                      Sub(f As Global.EVVORIA.MiniAlbumConfigForm)
+                          f.txtName.Text = "Trip"
+                          f.cobTypeName0.SelectedItem = "アルバム名"
+                          f.cobValue0.Text = album
+                          f.cobMark0.SelectedItem = "に等しい"
+                          f.cmdCREATE.PerformClick()
+                      End Sub)
+            xb.trvMINIALBUM.SelectedNode = xb.trvMINIALBUM.Nodes(0).Nodes(0)
+            xb.cmdEXEC.PerformClick()
+            Assert.Equal(xbFindType.MiniAlbumFile, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.Equal(3, Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp").Count)
         End Using
     End Sub
 
