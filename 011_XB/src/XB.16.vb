@@ -599,12 +599,13 @@ Partial Public Class XB
 
     ''' <summary>
     ''' Same as above, but the count starts at 0 and the tag goes into the caller's list instead of
-    ''' TagList.
+    ''' TagList, with its index in IndexFolder (the current project's when left out).
     ''' </summary>
-    Private Sub TagAdd(ByVal TagName As String, ByRef TagLists As List(Of TagInfo))
+    Private Sub TagAdd(ByVal TagName As String, ByRef TagLists As List(Of TagInfo), Optional ByVal IndexFolder As String = "")
+        If Len(IndexFolder) = 0 Then IndexFolder = Me.CurrentProjectIndexFolder
 
-        If System.IO.Directory.Exists(Me.CurrentProjectIndexFolder & "/tag") = False Then
-            System.IO.Directory.CreateDirectory(Me.CurrentProjectIndexFolder & "/tag")
+        If System.IO.Directory.Exists(IndexFolder & "/tag") = False Then
+            System.IO.Directory.CreateDirectory(IndexFolder & "/tag")
         End If
 
         Dim stcTagInfo As New TagInfo
@@ -614,10 +615,10 @@ Partial Public Class XB
         stcTagInfo.LibraryVisible = True
         stcTagInfo.ListVisible = True
         stcTagInfo.LinkTag = New List(Of TagInfo)
-        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(Me.CurrentProjectIndexFolder & "/tag")
+        stcTagInfo.TagID = csCore.ProjectEdit.GetNewTagID(IndexFolder & "/tag")
 
         TagLists.Add(stcTagInfo)
-        Dim xifCatalog As New CatalogEdit(Me.CurrentProjectIndexFolder & "/tag", stcTagInfo.TagID, ".xif")
+        Dim xifCatalog As New CatalogEdit(IndexFolder & "/tag", stcTagInfo.TagID, ".xif")
         xifCatalog.Create()
 
     End Sub

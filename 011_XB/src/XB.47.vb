@@ -670,11 +670,104 @@ Partial Public Class XB
             frmData.ExportObjectName = QueueName
 
             If frmData.ShowDialog = Windows.Forms.DialogResult.OK Then
-                MsgBox("")
+                Call ExportQueueToProject(GetQueueFileInfo(QueueID), QueueName, frmData.AiteProjectPath, frmData.ExportAlbumInherit, frmData.ExportTagInherit)
+                MsgBox("キュー【" & QueueName & "】をエクスポートしました")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' キューのエクスポート(フォルダ)
+    ''' </summary>
+    Private Sub tsmQUEUE_EXPORT_FOLDER_Click(
+    ByVal sender As System.Object,
+    ByVal e As System.EventArgs) _
+    Handles tsmQUEUE_EXPORT_FOLDER.Click
+
+        ' The queue's pictures go to the export dialog as the shown pictures do.
+        Dim frmExport As New ExportForm
+        frmExport.ContainerBmp = Array.ConvertAll(GetQueueFileInfo(dsCurrentBmp(CInt(Me.ctmQUEUE.Tag)).FileInfo.AlbumID), Function(fi) New BitmapInfo With {.FileInfo = fi})
+        frmExport.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' キューの画像(空のキューは空の配列)
+    ''' </summary>
+    Private Function GetQueueFileInfo(ByVal QueueID As String) As csFileInfo()
+        Dim cr(0) As dsMACriteria
+        cr(0).TypeName = "queue"
+        cr(0).Value = QueueID
+        cr(0).Mark = "="
+        Return If(GetSearchFileInfo(xbFindType.QueueFile, cr, True), New csFileInfo() {})
+    End Function
+
+    ''' <summary>
+    ''' 別プロジェクトのライブラリへ画像を複製し、カタログ・サムネイル・集計(アルバム、タグ、拡張子、サイズ)と
+    ''' タグインデックスを書き込む。アルバム情報を継承しない場合はキュー名のアルバム一つに、タグ情報を継承しない場合は
+    ''' タグ無しで登録する。
+    ''' </summary>
+    Private Sub ExportQueueToProject(ByVal Files() As csFileInfo, ByVal QueueName As String, ByVal ProjectPath As String, ByVal AlbumInherit As Boolean, ByVal TagInherit As Boolean)
+        Dim ProjectFolder As String = IO.Path.GetDirectoryName(ProjectPath)
+        Dim DataFolder As String = ProjectFolder & "/data"
+        Dim aAlbumList As List(Of AlbumInfo) = Nothing
+        Dim aTagList As List(Of TagInfo) = Nothing
+        Dim aExtList As List(Of ExtInfo) = Nothing
+        Dim aSizeList As List(Of SizeInfo) = Nothing
+        ProjectEdit.LoadAlbumInfo(DataFolder, aAlbumList)
+        ProjectEdit.LoadTagInfo(DataFolder, aTagList)
+        ProjectEdit.LoadExtInfo(DataFolder, aExtList)
+        ProjectEdit.LoadSizeInfo(DataFolder, aSizeList)
+        ' Inherited albums keep their IDs, so pictures of one album here share one album there.
+        Dim QueueAlbumID As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
+
+        For Each fi As csFileInfo In Files
+            Dim AlbumID As String = If(AlbumInherit, fi.AlbumId, QueueAlbumID)
+            Dim AlbumFolder As String = ProjectFolder & "/library/" & AlbumID
+            Dim AlbumIndex As Integer = ProjectEdit.GetAlbumIndex(aAlbumList, AlbumID)
+            If AlbumIndex = -1 Then
+                ' The counts so far are written first, so the list reloaded with the new album keeps
+                ' them.
+                ProjectEdit.WriteAlbumInfo(DataFolder, aAlbumList)
+                ProjectEdit.AddAlbumInfo(DataFolder, If(AlbumInherit, fi.AlbumName, QueueName), AlbumID)
+                IO.Directory.CreateDirectory(AlbumFolder)
+                IO.Directory.CreateDirectory(ProjectFolder & "/thumb/" & AlbumID)
+                ProjectEdit.LoadAlbumInfo(DataFolder, aAlbumList)
+                AlbumIndex = ProjectEdit.GetAlbumIndex(aAlbumList, AlbumID)
+            End If
+            Dim wAlbum As AlbumInfo = aAlbumList(AlbumIndex)
+            wAlbum.Count += 1
+            aAlbumList(AlbumIndex) = wAlbum
+
+            FileCopy(fi.FolderPath & "/" & fi.FileName, AlbumFolder & "/" & fi.FileName)
+            FileCopy(CurrentProjectThumbFolder & "/" & fi.AlbumId & "/" & fi.FileName, ProjectFolder & "/thumb/" & AlbumID & "/" & fi.FileName)
+            ProjectEdit.ExtInfoInc(aExtList, fi.Ext)
+            ProjectEdit.SizeInfoInc(aSizeList, fi.Width, fi.Height)
+
+            If Not TagInherit Then fi.Tag = New List(Of TagInfo) From {New TagInfo With {.TagName = "{無し}"}}
+            For Each wTag As TagInfo In fi.Tag
+                If GetTagInfoIndex(wTag.TagName, aTagList) = -1 Then TagAdd(wTag.TagName, aTagList, ProjectFolder & "/index")
+                Dim TagIndex As Integer = GetTagInfoIndex(wTag.TagName, aTagList)
+                Dim wTagInfo As TagInfo = aTagList(TagIndex)
+                wTagInfo.Count += 1
+                aTagList(TagIndex) = wTagInfo
+                ' {無し} has no index file, so nothing is written for it.
+                CoreModules.TagIndexCatalogAdd(ProjectFolder & "/index", aTagList, wTag.TagName, AlbumID, fi.FileName)
+            Next
+
+            Dim CatalogPath As String = AlbumFolder & "/catalog.xif"
+            CreateNullCatalog(CatalogPath)
+            Dim Catalog As New XmlDocument
+            Catalog.Load(CatalogPath)
+            ProjectEdit.WriteFileInfoForCsFileInfo(Catalog, fi)
+            Catalog.Save(CatalogPath)
+        Next
+
+        ProjectEdit.WriteAlbumInfo(DataFolder, aAlbumList)
+        ProjectEdit.WriteTagInfo(DataFolder, aTagList)
+        ProjectEdit.WriteExtInfo(DataFolder, aExtList)
+        ProjectEdit.WriteSizeInfo(DataFolder, aSizeList)
     End Sub
 
 #End Region

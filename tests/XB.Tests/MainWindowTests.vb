@@ -201,4 +201,38 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A queue of two tagged pictures, exported by キュー › エクスポート › 別プロジェクト, is there
+    ' when the other project is opened: in an album named as its album here, found by its tag.
+    <Fact>
+    Public Sub ExportsQueueToAnotherProject()
+        Dim folder = NewFolder()
+        Using xb = StartXB()
+            Dim other = CreateProjectByMenu(xb, folder, "Other")
+            CreateProjectByMenu(xb, folder, "Family")
+            Dim pics = ThreePictures()
+            xb.ImportFilesMethod("Trip", {"Red.jpg", "Green.jpg"}.Select(Function(n) New TagSetFileInfo With {
+                .FilePath = Path.Combine(pics, n), .Tag = New List(Of TagInfo) From {New TagInfo With {.TagName = "sea"}}}).ToList(), False)
+            Dim id = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single().DirectoryName
+            Dim queue = CStr(CallPrivate(xb, "QueueAdd", "Best"))
+            xb.AddQueueForFileList(queue, {"Red.jpg", "Green.jpg"}.Select(Function(n) New csFileInfo With {
+                .InfoType = csFileInfoType.Tag, .AlbumId = id, .FileName = n}).ToList())
+            xb.DispQueue()
+            xb.ctmQUEUE.Tag = 0
+            Assert.Single(Answering(Sub() xb.tsmQUEUE_EXPORT_PROJECT.PerformClick(),
+                                    Sub(f As Global.XB.QueueExportForm)
+                                        f.txtPROJECT_PATH.Text = other
+                                        f.cmdEXEC.PerformClick()
+                                    End Sub))
+
+            GetType(Global.XB.XB).GetField("CurrentProjectPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, other)
+            Answering(Sub() CallPrivate(xb, "LoadProject", other), Sub(f As Global.XB.UpgradeReportForm) f.Close())
+            Dim album = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single()
+            Assert.Equal("Trip", album.AlbumName)
+            Assert.Equal(2, album.Count)
+            Assert.Equal(2, Directory.GetFiles(Path.Combine(Path.GetDirectoryName(other), "thumb", album.DirectoryName)).Length)
+            Dim found = CType(CallPrivate(xb, "GetSearchFileInfo", xbFindType.TagFile, New dsMACriteria() {New dsMACriteria With {.TypeName = "tag", .Value = "sea", .Mark = "="}}, False), csFileInfo())
+            Assert.Equal({"Green.jpg", "Red.jpg"}, found.Select(Function(f) f.FileName).OrderBy(Function(n) n))
+        End Using
+    End Sub
+
 End Class
