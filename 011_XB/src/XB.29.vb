@@ -1076,8 +1076,11 @@ Partial Public Class XB
             ByVal e As System.Windows.Forms.MouseEventArgs _
             ) Handles pnlVIEWBOARD.MouseClick
 
-        ' Clicks, presses and moves on the board are all passed to the shared PCL handlers. Only a
-        ' move also closes the preview.
+        ' Clicks, presses and moves on the board are passed to the shared PCL handlers. Only a
+        ' move also closes the preview. A right click is left to the menu its press set up:
+        ' Windows raises no click under the menu, Mono does, and the click would toggle off the
+        ' picture SetContext has just selected.
+        If e.Button = Windows.Forms.MouseButtons.Right Then Exit Sub
         PCL_MouseClick(sender, e)
     End Sub
 
@@ -1101,10 +1104,11 @@ Partial Public Class XB
         SplitPanelDispose()
 
         'ビュワー使用中ならミニスライドを破棄
-        If MiniSlideViewUse = True Then
-            ' Any mouse movement closes the mini slide preview. Only the album and tag list views
-            ' restart the hold timer. mt records the start as Environment.TickCount, which counts
-            ' milliseconds.
+        If MiniSlideViewUse = True AndAlso (IsNothing(nl) OrElse Not nl.Bounds.Contains(e.Location)) Then
+            ' A move off the mini slide preview closes it; a move over it belongs to the preview
+            ' (Mono also sends one to the board when the preview appears under the pointer). Only
+            ' the album and tag list views restart the hold timer. mt records the start as
+            ' Environment.TickCount, which counts milliseconds.
             MiniSlideViewDispose()
 
             'アルバムもしくはタグならば、一定時間まずラフな表示を行う
@@ -1127,7 +1131,7 @@ Partial Public Class XB
 #Region "ミニスライド処理"
     ''' <summary>
     ''' Stops the hold timer first, even when no preview exists, so a pending hold cannot fire after
-    ''' the preview is gone. Every mouse move calls this, so when nl is already Nothing it only
+    ''' the preview is gone. Each move off it calls this, so when nl is already Nothing it only
     ''' stops the timer. The control is removed from pnlVIEWBOARD before it is disposed, and nl is
     ''' set to Nothing so the next call skips this block. sa.DisposeSettings is called only while nl
     ''' exists.

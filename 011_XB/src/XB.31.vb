@@ -457,6 +457,9 @@ Partial Public Class XB
     Private Sub cobDISPFILETAG_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cobDISPFILETAG.KeyDown
         If e.KeyCode = Keys.Enter Then
             SetTag(cobDISPFILETAG.Text)
+            ' Handled keeps Mono from passing the key to the form's KeyDown a second time, after
+            ' SetTag has emptied the box (the form would then open the target).
+            e.Handled = True
         End If
     End Sub
 

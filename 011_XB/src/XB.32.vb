@@ -220,6 +220,8 @@ Partial Public Class XB
             ' The handler does not read its event arguments, so Nothing is passed.
             cmdDISPFILEEXEC_Click(cmdDISPFILEEXEC, Nothing)
         End If
+        ' As in cobDISPFILETAG_KeyDown: no second form KeyDown under Mono.
+        e.Handled = True
     End Sub
 
     Private Sub cmdDISPFILEEXEC_Click(sender As Object, e As EventArgs) Handles cmdDISPFILEEXEC.Click

@@ -299,8 +299,9 @@ Partial Public Class XB
                 Me.ShowInTaskbar = True
                 Me.NotifyIcon1.Visible = False
             Case xbWindowMode.Notify
+                ' A hidden window is out of the task bar already. ShowInTaskbar is left alone: a
+                ' change recreates the window, which under Mono lays out the hidden form and fails.
                 Me.Visible = False
-                Me.ShowInTaskbar = False
                 ' NotifyIcon.Text accepts at most 63 characters in .NET Framework and throws
                 ' ArgumentException above that, which bounds the form name used here.
                 Me.NotifyIcon1.Text = Me.Name
