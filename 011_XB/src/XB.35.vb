@@ -694,9 +694,10 @@ Partial Public Class XB
     End Sub
     Private Sub MiddleButtonClickProc(ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Middle Then
-            ' Only "minimize" acts. "tasktray", "none" and unknown values do nothing.
+            ' "tasktray" does what ウィンドウ › タスクトレイに格納 does; "none" and unknown values do nothing.
             Select Case Me.MiddleButtonClickActionFlg
                 Case "tasktray"
+                    SetWindowMode(xbWindowMode.Notify)
                 Case "minimize"
                     Me.WindowState = FormWindowState.Minimized
                 Case "none"

@@ -78,7 +78,7 @@ Partial Public Class MainWindowTests
     End Sub
 
     ' タスクトレイに格納 hides the window and shows the tray icon; ウィンドウ復元 brings the window
-    ' back with its project.
+    ' back with its project; the middle button hides it again.
     <Fact>
     Public Sub TrayModeHidesAndRestoresTheWindow()
         Using xb = StartXB()
@@ -91,6 +91,11 @@ Partial Public Class MainWindowTests
             Application.DoEvents()
             Assert.True(xb.Visible)
             Assert.True(xb.mnuCLOSEPROJECT.Enabled)
+            ' The middle button set to タスクトレイ (system options) takes the same path.
+            GetType(Global.XB.XB).GetField("MiddleButtonClickActionFlg", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(xb, "tasktray")
+            CallPrivate(xb, "trvLIBRARY_MouseDown", xb.trvLIBRARY, New MouseEventArgs(MouseButtons.Middle, 1, 5, 5, 0))
+            Application.DoEvents()
+            Assert.False(xb.IsDisposed OrElse xb.Visible)
         End Using
     End Sub
 
