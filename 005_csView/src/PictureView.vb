@@ -1057,13 +1057,13 @@ Public Class PictureView
             End Select
         Else
             Dim p2 As Point, px, py As Integer
-            p2 = pnlVIEW.PointToClient(e.Location)
+            p2 = e.Location
             'ポインターの新規位置を書き込む
             px = p2.X
             ' px and py are compared against the overlay button rectangles DrawRectOrgSize,
             ' DrawRectPlus and DrawRectMinus. Those rectangles are set when the view is drawn, so
             ' the hit tests use the positions from the last paint.
-            py = p2.Y + 70  'タイトルバーの範囲だけ調整して改行に達したかを判断
+            py = p2.Y
             Dim PrevZoomRatio As Single
             PrevZoomRatio = ZoomRatio
             '-------------------------------------------------------------------------------------------------
@@ -1239,10 +1239,10 @@ Public Class PictureView
             Me.pnlVIEW.Refresh()
         Else
             Dim p2 As Point, px, py As Integer
-            p2 = pnlVIEW.PointToClient(e.Location)
+            p2 = e.Location
             'ポインターの新規位置を書き込む
             px = p2.X
-            py = p2.Y + 70  'タイトルバーの範囲だけ調整して改行に達したかを判断
+            py = p2.Y
             '-------------------------------------------------------------------------------------------------
             If DrawRectOrgSize.X <= px AndAlso DrawRectOrgSize.X + DrawRectOrgSize.Width >= px AndAlso _
             DrawRectOrgSize.Y <= py AndAlso DrawRectOrgSize.Y + DrawRectOrgSize.Height >= py Then

@@ -300,10 +300,9 @@ Public Class xbZIPLib
                             ImageDim(c_ImageCount).Start = .FileNameStart + .FileNameLength + .NamePadding
                             ImageDim(c_ImageCount).Length = (.Start + .Length) - ImageDim(c_ImageCount).Start
                         Else
-                            ' For Deflate entries the start skips only the file name, not the
-                            ' NamePadding bytes. SaveImage's retry tries shifts of 1 to 256 bytes
-                            ' past this start.
-                            ImageDim(c_ImageCount).Start = .FileNameStart + .FileNameLength
+                            ' Deflate data, like stored data, begins after the name and extra
+                            ' field.
+                            ImageDim(c_ImageCount).Start = .FileNameStart + .FileNameLength + .NamePadding
                             ImageDim(c_ImageCount).Length = (.Start + .Length) - ImageDim(c_ImageCount).Start
                         End If
                         c_ImageCount = c_ImageCount + 1

@@ -641,7 +641,7 @@ Partial Public Class XB
         DeleteState(xbFindType.TrushFile)
 
         'ゴミ箱表示中の場合
-        If DisplayType = xbFindType.Trush Then
+        If DisplayType = xbFindType.Trush OrElse DisplayType = xbFindType.TrushSub OrElse DisplayType = xbFindType.TrushFile Then
             ClearDisp()
         End If
 
@@ -671,10 +671,15 @@ Partial Public Class XB
     Private Sub mnuMODE_VIEWER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMODE_VIEWER.Click
 
         If DisplayMode = xbDisplayMode.Library Then
-            ' Widths are captured only while the library layout is showing. Moving between the
-            ' other modes therefore keeps the last library widths.
-            LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(LeftContainerIndex).Width)
-            RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(RightContainerIndex).Width)
+            ' Widths are captured only while the library layout is showing, and only for panels
+            ' that are not hidden. Moving between the other modes therefore keeps the last
+            ' library widths.
+            If LibraryViewVisibleType <> xbLibraryViewVisibleType.Hidden Then
+                LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(LeftContainerIndex).Width)
+            End If
+            If FileInfoViewVisibleType <> xbFileInfoViewVisibleType.Hidden Then
+                RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(RightContainerIndex).Width)
+            End If
         End If
         ChangeDisplayMode(xbDisplayMode.Viewer)
 
@@ -683,8 +688,12 @@ Partial Public Class XB
     Private Sub mnuMODE_DANBOORU_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMODE_DANBOORU.Click
 
         If DisplayMode = xbDisplayMode.Library Then
-            LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(LeftContainerIndex).Width)
-            RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(RightContainerIndex).Width)
+            If LibraryViewVisibleType <> xbLibraryViewVisibleType.Hidden Then
+                LeftContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(LeftContainerIndex).Width)
+            End If
+            If FileInfoViewVisibleType <> xbFileInfoViewVisibleType.Hidden Then
+                RightContainerWidth = CInt(Me.TableLayoutPanel3.ColumnStyles(RightContainerIndex).Width)
+            End If
         End If
         ChangeDisplayMode(xbDisplayMode.Danbooru)
 

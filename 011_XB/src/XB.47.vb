@@ -740,8 +740,16 @@ Partial Public Class XB
             wAlbum.Count += 1
             aAlbumList(AlbumIndex) = wAlbum
 
-            FileCopy(fi.FolderPath & "/" & fi.FileName, AlbumFolder & "/" & fi.FileName)
-            FileCopy(CurrentProjectThumbFolder & "/" & fi.AlbumId & "/" & fi.FileName, ProjectFolder & "/thumb/" & AlbumID & "/" & fi.FileName)
+            ' A taken name gets a number before the extension, built from the source name:
+            ' "a.jpg" lands as "a(2).jpg". The catalog, thumbnail and tag index take that name.
+            Dim SrcName As String = fi.FileName
+            Dim k As Integer = 2
+            Do While IO.File.Exists(AlbumFolder & "/" & fi.FileName)
+                fi.FileName = Mid(SrcName, 1, InStrRev(SrcName, ".") - 1) & "(" & CStr(k) & ")" & Mid(SrcName, InStrRev(SrcName, "."))
+                k = k + 1
+            Loop
+            FileCopy(fi.FolderPath & "/" & SrcName, AlbumFolder & "/" & fi.FileName)
+            FileCopy(CurrentProjectThumbFolder & "/" & fi.AlbumId & "/" & SrcName, ProjectFolder & "/thumb/" & AlbumID & "/" & fi.FileName)
             ProjectEdit.ExtInfoInc(aExtList, fi.Ext)
             ProjectEdit.SizeInfoInc(aSizeList, fi.Width, fi.Height)
 
