@@ -133,13 +133,14 @@ Public Class LibsTests
     End Sub
 
     ' The built-in ZIP reader (ImportZIP) lists the pictures of a ZIP, stored or deflated, with
-    ' their first folder, and extracts each, whole, into the save folder.
+    ' their first folder, and extracts each, whole, into the save folder. zip writes an extra
+    ' field into each local header, which comes before the data.
     <Fact>
     Public Sub XbZipListsAndExtractsThePictures()
         Dim folder = NewFolder(), src = Path.Combine(folder, "pics")
         WritePictures(src)
-        Run("zip", "-q -r -X album.zip pics", folder)
-        Run("zip", "-q -0 -X album.zip pics/a.jpg", folder)
+        Run("zip", "-q -r album.zip pics", folder)
+        Run("zip", "-q -0 album.zip pics/a.jpg", folder)
         Dim zip As New xbZIPLib(Path.Combine(folder, "album.zip"))
         Assert.True(zip.LoadZIP())
         Assert.True(zip.GetFileHeader())

@@ -22,8 +22,9 @@ Public Class MainWindowTests
     End Function
 
     ' Runs an action that opens modal windows: a dialog of the type answer takes is handed to it,
-    ' any other one (message boxes, reports) is closed. Returns the texts of the message boxes.
-    Private Shared Function Answering(Of TDialog As Form)(action As Action, answer As Action(Of TDialog)) As List(Of String)
+    ' any other one (reports) is closed, and message boxes are closed or, with confirm, answered
+    ' OK. Returns the texts of the message boxes.
+    Private Shared Function Answering(Of TDialog As Form)(action As Action, answer As Action(Of TDialog), Optional confirm As Boolean = False) As List(Of String)
         Dim messages As New List(Of String)
         Dim seen As New HashSet(Of Form)
         Using t As New Timer With {.Interval = 50}
@@ -31,7 +32,7 @@ Public Class MainWindowTests
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                        If f.GetType().Name = "MessageBoxForm" Then
                                            messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                           f.Close()
+                                           If confirm Then f.DialogResult = DialogResult.OK Else f.Close()
                                        ElseIf TypeOf f Is TDialog AndAlso seen.Add(f) Then
                                            Dim dialog = DirectCast(f, TDialog)
                                            f.BeginInvoke(Sub() answer(dialog))
@@ -354,6 +355,92 @@ Public Class MainWindowTests
             Assert.Equal(2, Directory.GetFiles(Path.Combine(Path.GetDirectoryName(other), "thumb", album.DirectoryName)).Length)
             Dim found = CType(CallPrivate(xb, "GetSearchFileInfo", xbFindType.TagFile, New dsMACriteria() {New dsMACriteria With {.TypeName = "tag", .Value = "sea", .Mark = "="}}, False), csFileInfo())
             Assert.Equal({"Green.jpg", "Red.jpg"}, found.Select(Function(f) f.FileName).OrderBy(Function(n) n))
+        End Using
+    End Sub
+
+
+    ' A queue holding two different pictures of one name from two albums, exported to another
+    ' project without their albums and tags, lands in one album as same.jpg and same(2).jpg.
+    <Fact>
+    Public Sub QueueExportIntoOneAlbumNumbersATakenName()
+        Dim folder = NewFolder()
+        Using xb = StartXB()
+            Dim other = CreateProjectByMenu(xb, folder, "Other")
+            CreateProjectByMenu(xb, folder, "Family")
+            Dim pics = ThreePictures(), sources As New List(Of String)
+            For Each c In {"Red", "Blue"}
+                Dim album = Path.Combine(pics, c)
+                Directory.CreateDirectory(album)
+                File.Copy(Path.Combine(pics, c & ".jpg"), Path.Combine(album, "same.jpg"))
+                sources.Add(Path.Combine(album, "same.jpg"))
+                ' Album IDs are taken from the time to the second.
+                Threading.Thread.Sleep(1100)
+                xb.ImportFilesMethod(c, New List(Of TagSetFileInfo) From {New TagSetFileInfo With {.FilePath = Path.Combine(album, "same.jpg"), .Tag = New List(Of TagInfo)}}, False)
+            Next
+            Dim queue = CStr(CallPrivate(xb, "QueueAdd", "Best"))
+            xb.AddQueueForFileList(queue, Field(Of List(Of AlbumInfo))(xb, "AlbumList").Select(Function(a) New csFileInfo With {
+                .InfoType = csFileInfoType.Tag, .AlbumId = a.DirectoryName, .FileName = "same.jpg"}).ToList())
+            xb.DispQueue()
+            xb.ctmQUEUE.Tag = 0
+            Answering(Sub() xb.tsmQUEUE_EXPORT_PROJECT.PerformClick(),
+                      Sub(f As Global.XB.QueueExportForm)
+                          f.txtPROJECT_PATH.Text = other
+                          f.chkALBUM_INHERIT.Checked = False
+                          f.chkTAG_INHERIT.Checked = False
+                          f.cmdEXEC.PerformClick()
+                      End Sub)
+
+            GetType(Global.XB.XB).GetField("CurrentProjectPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, other)
+            Answering(Sub() CallPrivate(xb, "LoadProject", other), Sub(f As Global.XB.UpgradeReportForm) f.Close())
+            Dim id = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single().DirectoryName
+            Dim library = Path.Combine(Path.GetDirectoryName(other), "library", id)
+            Dim copies = {"same.jpg", "same(2).jpg"}.Select(Function(n) File.ReadAllBytes(Path.Combine(library, n))).ToList()
+            Assert.All(copies, Sub(c) Assert.Contains(sources, Function(p) File.ReadAllBytes(p).SequenceEqual(c)))
+            Assert.False(copies(0).SequenceEqual(copies(1)))
+            xb.DispAlbumFile(id, False)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal({"same(2).jpg", "same.jpg"}, board.Select(Function(b) b.FileName).OrderBy(Function(n) n, StringComparer.Ordinal))
+            Assert.All(board, Sub(b) Assert.NotNull(b.SourceBmp))
+        End Using
+    End Sub
+
+    ' A file info pane hidden before モード › ビューワ or › danbooru comes back at its width by
+    ' 表示(通常) in モード › ライブラリ, and shows the clicked picture.
+    <Theory>
+    <InlineData("mnuMODE_VIEWER")>
+    <InlineData("mnuMODE_DANBOORU")>
+    Public Sub HiddenFileInfoPaneKeepsItsWidthThroughAModeSwitch(mode As String)
+        Using xb = StartXB()
+            OpenAlbum(xb)
+            xb.tsbDETAILDISP_1.PerformClick()
+            Dim width = xb.TableLayoutPanel3.ColumnStyles(2).Width
+            Assert.True(width > 0)
+            xb.tsbDETAILDISP_3.PerformClick()
+            CType(GetType(Global.XB.XB).GetProperty(mode, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(xb), ToolStripMenuItem).PerformClick()
+            xb.mnuMODE_LIBRARY.PerformClick()
+            xb.tsbDETAILDISP_1.PerformClick()
+            Assert.Equal(width, xb.TableLayoutPanel3.ColumnStyles(2).Width)
+            xb.pnlVIEWBOARD.Refresh()
+            CallPrivate(xb, "pnlVIEWBOARD_MouseClick", xb.pnlVIEWBOARD, OnPicture(xb, 1, MouseButtons.Left))
+            Assert.Equal(Path.GetFileNameWithoutExtension(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(1).FileName), xb.lblDISPFILENAME.Text)
+        End Using
+    End Sub
+
+    ' ゴミ箱を空にする with a deleted album open in the trash leaves the board empty.
+    <Fact>
+    Public Sub EmptyingTheTrashClearsTheOpenTrashAlbum()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            xb.ctmALBUM.Tag = 0
+            Answering(Sub() xb.tsmALBUM_DELETE.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            xb.mnuDISP_TRUSH.PerformClick()
+            xb.pnlVIEWBOARD.Refresh()
+            CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", xb.pnlVIEWBOARD, OnPicture(xb, 0, MouseButtons.Left))
+            Assert.Equal(xbFindType.TrushSub, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.NotEmpty(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
+            Answering(Sub() xb.mnuTOOL_LIBRARY_TRUSH_CLEAR.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            Assert.Empty(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
         End Using
     End Sub
 

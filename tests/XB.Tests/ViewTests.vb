@@ -137,6 +137,32 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub ZoomBarButtonsAnswerAClickInTheirMiddle()
+        ' The bar that a move near the right edge shows: 原寸 at y 55, ＋ at y 95, － at y 135 from
+        ' its top, each button 80 wide, as pnlVIEW_Paint draws them.
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+        Dim x = pnl.Width - 50, top = pnl.Height \ 2 - 80
+        Dim mouse = Sub(name As String, button As MouseButtons, y As Integer)
+                        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pnl, {New MouseEventArgs(button, 1, x, top + y, 0)})
+                    End Sub
+        Dim click = Sub(y As Integer)
+                        mouse("OnMouseDown", MouseButtons.Left, y)
+                        mouse("OnMouseUp", MouseButtons.Left, y)
+                    End Sub
+        mouse("OnMouseMove", MouseButtons.None, 95)
+        pnl.Refresh()
+        click(95)
+        Assert.Equal(1.5F, pv.ZoomRatio)
+        click(135)
+        click(135)
+        Assert.Equal(0.5F, pv.ZoomRatio)
+        click(55)
+        Assert.Equal(New Size(200, 100), pv.hasBmpRect.Keys.Cast(Of Rectangle)().Single().Size)
+    End Sub
+
+    <Fact>
     Public Sub ExplorerViewListsPicturesOfChosenFolder()
         MakePicture("a.png", Color.Red)
         MakePicture("b.png", Color.Blue)
