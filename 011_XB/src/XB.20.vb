@@ -109,7 +109,7 @@ Partial Public Class XB
                             Case xbFindType.AlbumFile,
                                     xbFindType.TagFile,
                                     xbFindType.KeywordFile,
-                                    xbFindType.Trush,
+                                    xbFindType.TrushFile,
                                     xbFindType.FindFile
 
                                 ' "1" or an absent setting uses the built-in view. "2" uses the

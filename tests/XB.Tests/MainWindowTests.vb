@@ -146,7 +146,7 @@ Public Class MainWindowTests
             Dim project = Path.GetDirectoryName(xpf)
             Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "library", id), "*.jpg").Length)
             Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "thumb", id), "*.jpg").Length)
-            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Dim board = LoadedBoard(xb)
             Assert.Equal(xbFindType.Album, Field(Of xbFindType)(xb, "DisplayType"))
             Assert.Single(board)
             Assert.NotNull(board(0).SourceBmp)
@@ -183,6 +183,18 @@ Public Class MainWindowTests
             Assert.Equal(3, Directory.GetFiles(Path.Combine(project, "library", album.DirectoryName), "*.jpg").Length)
         End Using
     End Sub
+
+    ' With Thumbnail Bitmap Memory "no_all" the board loads its thumbnails when it paints, on
+    ' loader threads, and timRefresh2 paints it again until they are in (XB.30.vb).
+    Private Shared Function LoadedBoard(xb As Global.XB.XB) As List(Of BitmapInfo)
+        Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+        Dim deadline = Date.Now.AddSeconds(10)
+        Do While board.Any(Function(b) b.SourceBmp Is Nothing) AndAlso Date.Now < deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return board
+    End Function
 
     Private Shared Sub PressKey(xb As Global.XB.XB, target As Integer, key As Keys)
         xb.TargetIndex = target
@@ -398,7 +410,7 @@ Public Class MainWindowTests
             Assert.All(copies, Sub(c) Assert.Contains(sources, Function(p) File.ReadAllBytes(p).SequenceEqual(c)))
             Assert.False(copies(0).SequenceEqual(copies(1)))
             xb.DispAlbumFile(id, False)
-            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Dim board = LoadedBoard(xb)
             Assert.Equal({"same(2).jpg", "same.jpg"}, board.Select(Function(b) b.FileName).OrderBy(Function(n) n, StringComparer.Ordinal))
             Assert.All(board, Sub(b) Assert.NotNull(b.SourceBmp))
         End Using
@@ -441,6 +453,31 @@ Public Class MainWindowTests
             Assert.NotEmpty(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
             Answering(Sub() xb.mnuTOOL_LIBRARY_TRUSH_CLEAR.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
             Assert.Empty(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
+        End Using
+    End Sub
+
+    ' Return on the trash's top level, which lists deleted batches, opens nothing; on a picture at
+    ' the trash's picture level it opens the viewer, as a double-click does.
+    <Fact>
+    Public Sub ReturnInTheTrashOpensOnlyItsPictures()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            xb.ctmALBUM.Tag = 0
+            Answering(Sub() xb.tsmALBUM_DELETE.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            xb.mnuDISP_TRUSH.PerformClick()
+            PressKey(xb, 0, Keys.Return)
+            Assert.Equal(xbFindType.Trush, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.False(xb.PictureView.Visible)
+            For Each level In {xbFindType.TrushSub, xbFindType.TrushFile}
+                xb.pnlVIEWBOARD.Refresh()
+                CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", xb.pnlVIEWBOARD, OnPicture(xb, 0, MouseButtons.Left))
+                Assert.Equal(level, Field(Of xbFindType)(xb, "DisplayType"))
+            Next
+            PressKey(xb, 0, Keys.Return)
+            Assert.True(xb.PictureView.Visible)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal(board(0).FileName, Path.GetFileName(xb.PictureView.ContainerDim(xb.PictureView.Index)))
         End Using
     End Sub
 
