@@ -438,15 +438,20 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A new project whose imported album is deleted (アルバム › 削除), with ゴミ箱 open on its top level.
+    Private Shared Sub OpenTrashWithADeletedAlbum(xb As Global.XB.XB)
+        CreateProjectByMenu(xb, NewFolder(), "Family")
+        ImportByMenu(xb, ThreePictures())
+        xb.ctmALBUM.Tag = 0
+        Answering(Sub() xb.tsmALBUM_DELETE.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+        xb.mnuDISP_TRUSH.PerformClick()
+    End Sub
+
     ' ゴミ箱を空にする with a deleted album open in the trash leaves the board empty.
     <Fact>
     Public Sub EmptyingTheTrashClearsTheOpenTrashAlbum()
         Using xb = StartXB()
-            CreateProjectByMenu(xb, NewFolder(), "Family")
-            ImportByMenu(xb, ThreePictures())
-            xb.ctmALBUM.Tag = 0
-            Answering(Sub() xb.tsmALBUM_DELETE.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
-            xb.mnuDISP_TRUSH.PerformClick()
+            OpenTrashWithADeletedAlbum(xb)
             xb.pnlVIEWBOARD.Refresh()
             CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", xb.pnlVIEWBOARD, OnPicture(xb, 0, MouseButtons.Left))
             Assert.Equal(xbFindType.TrushSub, Field(Of xbFindType)(xb, "DisplayType"))
@@ -461,11 +466,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ReturnInTheTrashOpensOnlyItsPictures()
         Using xb = StartXB()
-            CreateProjectByMenu(xb, NewFolder(), "Family")
-            ImportByMenu(xb, ThreePictures())
-            xb.ctmALBUM.Tag = 0
-            Answering(Sub() xb.tsmALBUM_DELETE.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
-            xb.mnuDISP_TRUSH.PerformClick()
+            OpenTrashWithADeletedAlbum(xb)
             PressKey(xb, 0, Keys.Return)
             Assert.Equal(xbFindType.Trush, Field(Of xbFindType)(xb, "DisplayType"))
             Assert.False(xb.PictureView.Visible)
