@@ -755,6 +755,8 @@ Public Class PictureView
     ''' </summary>
     Private Sub AllImageClose()
         For n As Integer = 0 To Images.Count - 1
+            ' A load still running draws into these bitmaps on its own thread, so it ends first.
+            If Images(n).th.IsAlive Then Images(n).th.Join()
             Call csCore.ImageModules.ImageClose(Images(n).SourceBmp)
             Call csCore.ImageModules.ImageClose(Images(n).ResizeBmp)
         Next
