@@ -127,6 +127,9 @@ Public Class ExplorerView
             ' Load is cleared first so waiters in ImageDisp and fileload keep waiting until the
             ' new scaled bitmap exists.
             Load = False
+            ' fileload and ImageDisp dispose or clone these bitmaps only under the same lock, so no
+            ' other thread touches a bitmap while this load replaces it.
+            SyncLock Me
             Try
                 Call ImageClose(SourceBmp)
                 Call ImageClose(ResizeBmp)
@@ -160,6 +163,7 @@ Public Class ExplorerView
             Catch ex As Exception
                 Exit Sub
             End Try
+            End SyncLock
         End Sub
 
     End Class
@@ -671,13 +675,17 @@ Public Class ExplorerView
             ' Beyond FastReadCount steps from the current index, bitmaps are disposed and Load is
             ' cleared. This keeps memory bounded to the images near the current one.
             If FastReadCount < Stepcnt Then
+                SyncLock Images(prev)
                 If IsNothing(Images(prev).SourceBmp) = False Then Images(prev).SourceBmp.Dispose()
                 If IsNothing(Images(prev).ResizeBmp) = False Then Images(prev).ResizeBmp.Dispose()
                 Images(prev).Load = False
+                End SyncLock
 
+                SyncLock Images(Nxt)
                 If IsNothing(Images(Nxt).SourceBmp) = False Then Images(Nxt).SourceBmp.Dispose()
                 If IsNothing(Images(Nxt).ResizeBmp) = False Then Images(Nxt).ResizeBmp.Dispose()
                 Images(Nxt).Load = False
+                End SyncLock
             Else
 
                 ' hight takes the panel width and width the panel height. They are compared with
@@ -782,8 +790,10 @@ Public Class ExplorerView
                 ' Clone gives the view its own copies, so the reader and prefetch threads may
                 ' dispose theirs. If a clone throws because a bitmap was replaced or disposed
                 ' meanwhile, the outer loop waits and tries again.
+                SyncLock Images(Index)
                 CurrentBm1 = Images(Index).SourceBmp.Clone
                 CurrentCi1 = Images(Index).ResizeBmp.Clone
+                End SyncLock
                 Complete = True
             Catch ex As Exception
                 Complete = False

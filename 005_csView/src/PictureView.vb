@@ -52,6 +52,9 @@ Public Class PictureView
         End Sub
         Private Sub FileRead()
             Load = False
+            ' AllImageClose, ImageDisp and fileload dispose or clone these bitmaps only under the
+            ' same lock, so no other thread touches a bitmap while this load replaces it.
+            SyncLock Me
             Try
                 ' The previous bitmaps are released before reloading, because each call replaces
                 ' both SourceBmp and ResizeBmp.
@@ -93,6 +96,7 @@ Public Class PictureView
                 Load = True
             Catch ex As Exception
             End Try
+            End SyncLock
         End Sub
     End Class
 
@@ -755,10 +759,10 @@ Public Class PictureView
     ''' </summary>
     Private Sub AllImageClose()
         For n As Integer = 0 To Images.Count - 1
-            ' A load still running draws into these bitmaps on its own thread, so it ends first.
-            If Images(n).th.IsAlive Then Images(n).th.Join()
+            SyncLock Images(n)
             Call csCore.ImageModules.ImageClose(Images(n).SourceBmp)
             Call csCore.ImageModules.ImageClose(Images(n).ResizeBmp)
+            End SyncLock
         Next
     End Sub
 
@@ -868,6 +872,7 @@ Public Class PictureView
             End If
             '-----------------------------------------------------------------------------------------------------
             If FastReadCount < CountNumber Then
+                SyncLock Images(BeforeImagePos)
                 If Not IsNothing(Images(BeforeImagePos).SourceBmp) Then
                     Images(BeforeImagePos).SourceBmp.Dispose()
                 End If
@@ -875,6 +880,8 @@ Public Class PictureView
                     Images(BeforeImagePos).ResizeBmp.Dispose()
                 End If
                 Images(BeforeImagePos).Load = False
+                End SyncLock
+                SyncLock Images(NextImagePos)
                 If Not IsNothing(Images(NextImagePos).SourceBmp) Then
                     Images(NextImagePos).SourceBmp.Dispose()
                 End If
@@ -882,6 +889,7 @@ Public Class PictureView
                     Images(NextImagePos).ResizeBmp.Dispose()
                 End If
                 Images(NextImagePos).Load = False
+                End SyncLock
             Else
                 ' In Double style each picture gets half of the panel width minus the gap. For
                 ' example, an 819-wide panel with margin 10 gives CInt(809 / 2) = 404, because
@@ -1322,7 +1330,9 @@ Public Class PictureView
             ' Clone can fail while a worker thread is replacing or disposing SourceBmp. The
             ' failure is treated as "not ready", and the outer loop waits and tries again.
             Try
+                SyncLock Images(Index)
                 CurrentBm1 = CType(Images(Index).SourceBmp.Clone, Bitmap)
+                End SyncLock
                 Call csCore.ImageModules.ImageClose(CurrentCi1)
                 ' Animation is used only when isAnimate is set and the path ends in ".gif"
                 ' (case-insensitive through LCase). The clone is then replaced by a bitmap opened
@@ -1352,8 +1362,10 @@ Public Class PictureView
                         End If
                     Loop
                     Try
+                        SyncLock Images(Index + 1)
                         CurrentBm2 = CType(Images(Index + 1).SourceBmp.Clone, Bitmap)
                         CurrentCi2 = CType(Images(Index + 1).ResizeBmp.Clone, Bitmap)
+                        End SyncLock
                         ImageLoaded = True
                     Catch ex As Exception
                         ImageLoaded = False
