@@ -30,6 +30,7 @@ Public Class BitmapInfo
             If IsNothing(loader) Then
             Else
                 If Not State = 2 Then
+                    RemoveHandler loader.LoadComplete, AddressOf Complete
                     loader.Abort()
                 Else
                     Exit Sub
