@@ -63,12 +63,12 @@ Public Module CatalogModules
 
 
             If Not isExist Then
-                ' The new entry is cloned from the last child, so that child must be an add
-                ' element with key and value attributes; otherwise the exception skips saving.
-                Dim newNode As XmlNode = dom("configuration")("appSettings").LastChild.Clone
+                ' A new add element is made, so an empty section or a last child that is no add
+                ' element takes the key too.
+                Dim newNode As XmlElement = dom.CreateElement("add")
 
-                newNode.Attributes.GetNamedItem("key").Value = KeyName
-                newNode.Attributes.GetNamedItem("value").Value = Value
+                newNode.SetAttribute("key", KeyName)
+                newNode.SetAttribute("value", Value)
                 dom("configuration")("appSettings").AppendChild(newNode)
             End If
 
