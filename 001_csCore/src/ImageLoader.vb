@@ -64,12 +64,12 @@ Public Class ImageLoader
     Public Sub New(ByVal path As String)
         _path = path
         Dim PathExtension As String
-        ' Under Option Compare Text this InStr ignores case. The first list entry containing the
-        ' extension wins. With no match, loading goes through GDI+ (System).
+        ' Under Option Compare Text this InStr ignores case. The first entry whose ";" list holds
+        ' the extension wins. With no match, loading goes through GDI+ (System).
         PathExtension = Mid(_path, InStrRev(_path, ".") + 1)
         LoadType = ManagedImageLoadTypeInfo.System
         For Each imageinfo As ManagedImageTypeInfo In GlobalResource.ManagedImageTypeList
-            If InStr(imageinfo.Extension, PathExtension) > 0 Then
+            If Len(PathExtension) <> 0 AndAlso InStr(";" & imageinfo.Extension & ";", ";" & PathExtension & ";") > 0 Then
                 LoadType = imageinfo.LoadType
                 Return
             End If
@@ -152,10 +152,20 @@ Public Class ImageLoader
                         _path, _
                         System.IO.FileMode.Open, _
                         System.IO.FileAccess.Read)
+                        ' GDI+ needs its stream open for the life of the image, so the file is
+                        ' copied into memory that stays with the image after the file is closed.
+                        Dim ms As New System.IO.MemoryStream()
+                        Dim buf(4095) As Byte
+                        Dim n As Integer = fs.Read(buf, 0, buf.Length)
+                        Do While n > 0
+                            ms.Write(buf, 0, n)
+                            n = fs.Read(buf, 0, buf.Length)
+                        Loop
+                        ms.Position = 0
                         If _Validate Then
-                            img = System.Drawing.Image.FromStream(fs, True, True)
+                            img = System.Drawing.Image.FromStream(ms, True, True)
                         Else
-                            img = System.Drawing.Image.FromStream(fs)
+                            img = System.Drawing.Image.FromStream(ms)
                         End If
                     End Using
                 Case ManagedImageLoadTypeInfo.SusieDLL
@@ -183,6 +193,9 @@ Public Class ImageLoader
                     ImageModules.ImageClose(img)
                     Image = thumb
                 Catch ex As Exception
+                    If img IsNot Nothing Then
+                        ImageModules.ImageClose(img)
+                    End If
                     Throw
                 End Try
             Else
