@@ -123,12 +123,13 @@ Public Class LibraryCatalogManager
             Return False
 
         Catch MyEx As Exception
-            Return False
+            Throw
         End Try
     End Function
 
     Public Function RemoveAlbumCatalog(AlbumID As String) As Boolean
         Try
+            If LastReadAlbumID = AlbumID Then LastReadAlbumID = Nothing
             Dim Index As Integer = GetAlbumCatalogIndex(AlbumID)
 
             If Index <> -1 Then
@@ -186,6 +187,11 @@ Public Class LibraryCatalogManager
                     If AlbumList(Index).UseLCM = True Then
                         AddAlbumCatalog(AlbumID)
                         Index = GetAlbumCatalogIndex(AlbumID)
+                        If Index = -1 Then
+                            LastReadAlbumID = Nothing
+                            CurrentAlbumDoc = Nothing
+                            Return False
+                        End If
                         CurrentAlbumDoc = AlbumCatalogs(Index).Document
                         Return True
                     Else
@@ -212,6 +218,7 @@ Public Class LibraryCatalogManager
             End If
 
         Catch ex As Exception
+            LastReadAlbumID = Nothing
             Throw
         End Try
     End Function
@@ -259,7 +266,7 @@ Public Class LibraryCatalogManager
 
     Public Function ResetStackAlbums() As Boolean
         Try
-            TempAlbums = New List(Of String)
+            StackAlbums = New List(Of String)
             Return True
         Catch MyEx As Exception
             Return False
