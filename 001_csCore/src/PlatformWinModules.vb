@@ -41,6 +41,9 @@ Public Module PlatformWinModules
     ByVal lpBuffer As System.Text.StringBuilder, _
     ByRef lpFilePart As IntPtr) As UInteger
 
+    Declare Function DestroyIcon Lib "user32.dll" ( _
+    ByVal hIcon As IntPtr) As Boolean
+
     ' パスを指定してフォルダのアイコンを取得する関数
     Public Function GetFolderIcon(ByVal path As String) As System.Drawing.Bitmap
         Dim hImgSmall As IntPtr '返されるシステムイメージリストへのハンドル
@@ -58,7 +61,10 @@ Public Module PlatformWinModules
         If Not hImgSmall.Equals(IntPtr.Zero) Then
             ' Icon から Bitmap 取得
             Dim folderIcon As Icon = Icon.FromHandle(shinfo.hIcon)
-            Return folderIcon.ToBitmap()
+            Dim folderBitmap As System.Drawing.Bitmap = folderIcon.ToBitmap()
+            folderIcon.Dispose()
+            DestroyIcon(shinfo.hIcon)
+            Return folderBitmap
         End If
 
         ' No icon: a blank one, since the callers add the result to an ImageList, which refuses Nothing.
