@@ -145,7 +145,7 @@ Public Class SpiLoader
     ) As Integer
     'プラグイン情報関数
     <UnmanagedFunctionPointer(CallingConvention.Winapi, CharSet:=CharSet.Ansi)> _
-    Private Delegate Function GetPluginInfoDelegate(ByVal infono As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal buf As StringBuilder, ByRef buflen As UInt32) As UInt32
+    Private Delegate Function GetPluginInfoDelegate(ByVal infono As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal buf As StringBuilder, ByVal buflen As Integer) As UInt32
     ' 読み込み可能判断関数
     <UnmanagedFunctionPointer(CallingConvention.Winapi, CharSet:=CharSet.Ansi)> _
     Private Delegate Function IsSupportedDelegate(<MarshalAs(UnmanagedType.LPStr)> ByVal filename As String, ByVal dw As UInt32) As UInt32
@@ -217,9 +217,9 @@ Public Class SpiLoader
                 '   プラグインをロード
                 Dim hmod As IntPtr = LoadLibrary(f)
                 If hmod = IntPtr.Zero Then
-                    ' The outer handler catches this exception, so one plugin that fails to load
-                    ' ends the whole search with False.
-                    Throw New Win32Exception(Marshal.GetLastWin32Error())
+                    ' A plugin that fails to load is skipped and the search goes on with the
+                    ' next one.
+                    Continue For
                 End If
 
                 Try
@@ -245,7 +245,7 @@ Public Class SpiLoader
 
                 Catch ex As Exception
 
-                    Throw
+                    ' This plugin is skipped and the next one is tried.
 
                 Finally
 
@@ -269,8 +269,8 @@ Public Class SpiLoader
         Dim procName As String = "GetPluginInfo"
         Dim pProc As IntPtr = GetProcAddress(hmod, procName)
         Dim a As UInt32
-        ' A missing export throws instead of returning False. In GetImage this reaches the outer
-        ' handler and yields False.
+        ' A missing export throws instead of returning False. In GetImage the plugin is then
+        ' skipped.
         If pProc = IntPtr.Zero Then
             Throw New ApplicationException(procName & "のアドレスを取得できませんでした。")
         End If
@@ -280,8 +280,8 @@ Public Class SpiLoader
             Dim pluginInfoFunc As GetPluginInfoDelegate = _
               Marshal.GetDelegateForFunctionPointer(pProc, _
               GetType(GetPluginInfoDelegate))
-            Dim _buf As New StringBuilder
-            a = pluginInfoFunc(0, _buf, buflen)
+            Dim _buf As New StringBuilder(Math.Max(buflen, 16))
+            a = pluginInfoFunc(infono, _buf, _buf.Capacity)
             buf = _buf.ToString
             If a = 0 Then Return False
             Return True
@@ -362,12 +362,12 @@ Public Class SpiLoader
         End If
 
 
+        Dim hBm, hBInfo As Integer
         Try
             '   GetPicture関数を実行
             Dim pictureFunc As GetPictureDelegate = _
               Marshal.GetDelegateForFunctionPointer( _
               pProc, GetType(GetPictureDelegate))
-            Dim hBm, hBInfo As Integer
             Dim result As UInt32 = pictureFunc( _
               buf, offset, flag, hBInfo, hBm, IntPtr.Zero, 0)
 
@@ -416,9 +416,8 @@ Public Class SpiLoader
               CType(bf.bfSize - bf.bfOffBits, Integer))
 
             '   Bitmapオブジェクトを生成
-            Using ms As New MemoryStream(lpBits)
-                image = New Bitmap(ms)
-            End Using
+            Dim ms As New MemoryStream(lpBits)
+            image = New Bitmap(ms)
 
             ' The blocks are released only after the Bitmap is built, since the copies above read
             ' through the locked pointers.
@@ -431,6 +430,7 @@ Public Class SpiLoader
 
         Catch ex As Exception
 
+            ReleaseDib(hBInfo, hBm)
             Return -1
 
         End Try
