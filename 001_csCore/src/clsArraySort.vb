@@ -105,8 +105,8 @@ Public Class clsArraySort
             'Member1のComp実行
             ITYPE = x.GetType.GetField(Member1).FieldType.Name
             Ret = GetCompare(x, y, ITYPE, c_Asc1, Member1)
-            ' Member2 must name a field whenever Member1 can tie.
-            If Ret = 0 Then
+            ' Member2 decides ties on Member1 only when it names a field.
+            If Ret = 0 AndAlso Not String.IsNullOrEmpty(Member2) Then
                 'Member2のComp実行
                 ITYPE = x.GetType.GetField(Member2).FieldType.Name
                 Ret = GetCompare(x, y, ITYPE, c_Asc2, Member2)
@@ -128,11 +128,11 @@ Public Class clsArraySort
                     End If
                 Case Else   '数値項目
                     If asc Then
-                        ' The sign of the difference gives the order: 3 against 5 yields -2, so 3
+                        ' The sign of the comparison gives the order: 3 against 5 yields -1, so 3
                         ' comes first.
-                        GetCompare = Convert.ToInt32(CDec(objTXT1) - CDec(objTXT2))
+                        GetCompare = Decimal.Compare(CDec(objTXT1), CDec(objTXT2))
                     Else
-                        GetCompare = Convert.ToInt32(CDec(objTXT2) - CDec(objTXT1))
+                        GetCompare = Decimal.Compare(CDec(objTXT2), CDec(objTXT1))
                     End If
 
             End Select
