@@ -701,6 +701,7 @@ FileSearchKeywordEnd:
                                 sp.PerformStep()
                                 sp.Msg = "カタログ読込中( " & Svr & " / " & AlbumCount & " ) ( ----- / " & Format(AllCount, "#,##0") & " )"
                                 If Not sp.Visible Then
+                                    owner.Enabled = True
                                     c_dsFileInfo = Nothing
                                     Return False
                                 End If
@@ -726,6 +727,7 @@ FileSearchKeywordEnd:
                             sp.PerformStep()
                             sp.Msg = "フィルタ適用中( " & Svr & " / " & AlbumCount & " ) ( " & Format(DataCount, "#,##0") & " / " & Format(AllCount, "#,##0") & " )"
                             If Not sp.Visible Then
+                                owner.Enabled = True
                                 c_dsFileInfo = Nothing
                                 Return False
                             End If
@@ -1138,7 +1140,7 @@ SearchTagEndEvent:
                     If File.Exists(temppath) Then
                     Else
                         'キャッシュを作成
-                        Dim sp As New SplashForm()
+                        Dim sp As SplashForm = Nothing
                         Try
                             Dim mcnt As Integer = 0
                             Dim allcnt As Integer = fns.Count
@@ -1306,6 +1308,7 @@ SearchTagEndEvent:
                 tmpstr = Mid(str, InStrRev(str, Path.DirectorySeparatorChar.ToString) + 1)
                 tmpstr = Mid(tmpstr, 1, 10)
                 If ht.ContainsKey(tmpstr) = False Then
+                    filestr = ""
                     For Each dir2 As String In Directory.GetDirectories(str)
                         TempStr2 = dir2
                         ' filestr holds the last file looked at, whether or not it passed
@@ -1333,7 +1336,7 @@ SearchTagEndEvent:
                     OneFileInfo.AlbumId = str
                     OneFileInfo.AlbumName = "削除日(" & str & ")"
                     tmpstr = ht(str)
-                    OneFileInfo.FolderPath = Mid(tmpstr, 1, InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) - 1)
+                    OneFileInfo.FolderPath = Mid(tmpstr, 1, Math.Max(InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) - 1, 0))
                     OneFileInfo.FileName = Mid(tmpstr, InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) + 1)
                     OneFileInfo.Tag = New List(Of TagInfo)
                     OneFileInfo.Exif = New List(Of ExifInfo)
@@ -1409,7 +1412,7 @@ SearchTagEndEvent:
                 ' its arguments.
                 OneFileInfo.Option = TrushDay
                 tmpstr = ht(str)
-                OneFileInfo.FolderPath = Mid(tmpstr, 1, InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) - 1)
+                OneFileInfo.FolderPath = Mid(tmpstr, 1, Math.Max(InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) - 1, 0))
                 OneFileInfo.FileName = Mid(tmpstr, InStrRev(tmpstr, Path.DirectorySeparatorChar.ToString) + 1)
                 OneFileInfo.Tag = New List(Of TagInfo)
                 OneFileInfo.Exif = New List(Of ExifInfo)
