@@ -10,11 +10,11 @@ Public Module csCoreModulesFile
         Dim Extension As String
         Dim imageinfo As ManagedImageTypeInfo
         ' Takes the text after the last dot, lowercased. With no dot, InStrRev returns 0 and the
-        ' whole path is used. InStr is a binary substring match here, so the list extensions must
-        ' be lowercase.
+        ' whole path is used. It must equal one item of the ";" list, in a binary match, so the list
+        ' extensions must be lowercase.
         Extension = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1))
         For Each imageinfo In GlobalResource.ManagedImageTypeList
-            If InStr(imageinfo.Extension, Extension) > 0 Then
+            If Len(Extension) <> 0 AndAlso InStr(";" & imageinfo.Extension & ";", ";" & Extension & ";") > 0 Then
                 If FileAttributesCheck = True Then
                     ' The attributes must equal exactly Normal or Archive. Any extra flag, such as
                     ' ReadOnly or Hidden, rejects the file. A missing file makes GetAttributes
@@ -46,9 +46,13 @@ Public Module csCoreModulesFile
                 System.IO.FileAccess.Read, _
                 System.IO.FileShare.Read)
             Dim md5 As New System.Security.Cryptography.MD5CryptoServiceProvider()
-            Dim hash As Byte() = md5.ComputeHash(fs)
-            md5.Clear()
-            fs.Close()
+            Dim hash As Byte()
+            Try
+                hash = md5.ComputeHash(fs)
+            Finally
+                md5.Clear()
+                fs.Close()
+            End Try
             ' BitConverter gives "AB-CD-..."; lowercasing and removing dashes leaves a
             ' 32-character hex MD5 string.
             Dim result As String = System.BitConverter.ToString(hash).ToLower()
