@@ -34,7 +34,7 @@ Public Enum enExif
     WhitePoint = &H13E '318
     PrimaryChromaticities = &H13F '319
     JPEGInterchangeFormat = &H201
-    JPEGInterchangeFormatLength = &H201
+    JPEGInterchangeFormatLength = &H202
     YCbCrCoefficients = &H211
     YCbCrSubSampling = &H212
     ReferenceBlackWhite = &H214
