@@ -531,9 +531,9 @@ Public Module SortModules
         End Try
 
         ' Flips the file's flags rather than overriding them, so a criterion stored as descending
-        ' becomes ascending. With no sort elements, SortParam is left unset and UBound throws
-        ' here.
-        If Asc = False Then
+        ' becomes ascending. With no sort elements, SortParam is left unset and nothing is
+        ' flipped.
+        If Asc = False AndAlso result.SortParam IsNot Nothing Then
             For i As Integer = 0 To UBound(result.SortParam)
                 result.SortParam(i).Asc = Not (result.SortParam(i).Asc)
             Next
