@@ -501,12 +501,12 @@ Public Class AnimateClassSwipe
                                      CurrentImage.Height, _
                                      GraphicsUnit.Pixel, _
                                      ia)
-            ' Y is Container.Height * (1 - Frame), so at Frame 0 the image reaches the bottom edge
-            ' with zero size.
+            ' Y runs from pt.Y at Frame 1 to Container.Height at Frame 0, so at Frame 0 the image
+            ' reaches the bottom edge with zero size.
             Case 3
                 e.Graphics.DrawImage(CurrentImage, _
                                      New Rectangle(pt.X * Frame, _
-                                                   Container.Height * (1 - Frame), _
+                                                   pt.Y + (Container.Height - pt.Y) * (1 - Frame), _
                                                    CurrentImage.Width * Frame, _
                                                    CurrentImage.Height * Frame), _
                                      0, _
@@ -586,7 +586,7 @@ Public Class AnimateClassSwipe
             Case 9
                 e.Graphics.DrawImage(CurrentImage, _
                                     New Rectangle(pt.X + (Container.Width - pt.X) * (1 - TmpFrame), _
-                                                  pt.Y + (CurrentImage.Height - pt.Y) * (1 - TmpFrame), _
+                                                  pt.Y + (Container.Height - pt.Y) * (1 - TmpFrame), _
                                                   CurrentImage.Width * TmpFrame, _
                                                   CurrentImage.Height * TmpFrame), _
                                     0, _
