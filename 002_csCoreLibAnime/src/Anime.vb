@@ -48,6 +48,7 @@ Public Class AnimateBaseClass
             NextPos = GetPos(Me.NextImage)
         End If
 
+        If ia IsNot Nothing Then ia.Dispose()
         cm = New Drawing.Imaging.ColorMatrix()
         ia = New Imaging.ImageAttributes()
 
@@ -55,6 +56,7 @@ Public Class AnimateBaseClass
     End Sub
 
     Public Overridable Sub Dispose()
+        If ia IsNot Nothing Then ia.Dispose()
 
     End Sub
 
@@ -138,15 +140,17 @@ Public Class AnimateClassClipEllipse
                                                 CInt(Me.NextImage.Height * (1.0F - frm)))
 
 
-        gp.AddEllipse(New Rectangle(rec.X - (rec.Width - rec.X) * 2,
-                                   CInt(rec.Y - (rec.Height - rec.Y) / 2),
+        gp.AddEllipse(New Rectangle(rec.X - (rec.Width - rec.X),
+                                   rec.Y - (rec.Height - rec.Y),
                                   rec.Width + (rec.Width - rec.X) * 2,
                                   rec.Height + (rec.Height - rec.Y) * 2))
 
         Dim rg As New Region(gp)
+        gp.Dispose()
 
         ' The clip stays on e.Graphics for the rest of this paint call.
         e.Graphics.Clip = rg
+        rg.Dispose()
 
         e.Graphics.DrawImage(Me.NextImage,
                                   New Rectangle(pos.X, pos.Y, Me.NextImage.Width, Me.NextImage.Height),
@@ -268,8 +272,10 @@ Public Class AnimateClassClipEllipseBug
         End Select
 
         Dim rg As New Region(gp)
+        gp.Dispose()
 
         e.Graphics.Clip = rg
+        rg.Dispose()
 
         e.Graphics.DrawImage(Me.NextImage,
                                   New Rectangle(pos.X, pos.Y, Me.NextImage.Width, Me.NextImage.Height),
@@ -336,8 +342,10 @@ Public Class AnimateClassClipRect
                                                 CInt(Me.NextImage.Height * (1.0F - frm))))
 
         Dim rg As New Region(gp)
+        gp.Dispose()
 
         e.Graphics.Clip = rg
+        rg.Dispose()
 
         e.Graphics.DrawImage(Me.NextImage,
                                   New Rectangle(pos.X, pos.Y, Me.NextImage.Width, Me.NextImage.Height),
@@ -501,7 +509,7 @@ Public Class AnimateClassMozaic
 
         ' Bitmaps in Images belong to this object and are disposed here.
         For Each bmp As Bitmap In Images
-            bmp.Dispose()
+            If bmp IsNot Nothing Then bmp.Dispose()
         Next
     End Sub
 
@@ -640,6 +648,7 @@ Public Class th
 
                 Next
             End Using
+            SrcImage.Dispose()
         End SyncLock
 
         ' Complete is set only after drawing has ended and the Graphics has been disposed. Callers
