@@ -115,6 +115,8 @@ Public Class ScreenAnimate
         ContainerForm.WindowState = FormWindowState.Maximized
         ContainerForm.TopLevel = True
         ContainerForm.TopMost = True
+        Container = ContainerForm
+        AddHandler Container.Paint, AddressOf Container_Paint
     End Sub
 
     Public Sub New(c As Control)
@@ -152,6 +154,21 @@ Public Class ScreenAnimate
     ''' its owner.
     ''' </summary>
     Public Sub DisposeSettings()
+        isStarted = False
+        If RefreshTimer IsNot Nothing Then
+            RefreshTimer.Enabled = False
+            RefreshTimer.Dispose()
+        End If
+        If IsNothing(ac) = False Then
+            ac.Dispose()
+            ac = Nothing
+        End If
+        If Images IsNot Nothing Then
+            For Each b In Images
+                b.Dispose()
+            Next
+            Images.Clear()
+        End If
         If isContainerSet = False Then
             ContainerForm.Close()
             ContainerForm.Dispose()
@@ -192,31 +209,32 @@ Public Class ScreenAnimate
     Private Sub Load()
         If IO.File.Exists(PrPath) = True Then
             Dim bmb As Bitmap
-            Dim stream As New IO.FileStream(PrPath, IO.FileMode.Open, IO.FileAccess.Read)
+            Using stream As New IO.FileStream(PrPath, IO.FileMode.Open, IO.FileAccess.Read)
 
-            bmb = Image.FromStream(stream)
-            stream.Close()
+                bmb = Image.FromStream(stream)
+                Try
+                    Dim bmr As Bitmap
+                    Dim grr As Graphics
+                    ' Container must already be set. Its Width bounds both sides, so pictures fit a
+                    ' Width-by-Width square. With a width of 1000, a 2000x1500 picture becomes 1000x750
+                    ' and an 800x1600 picture becomes 500x1000.
+                    Dim Resize = GetResize(Container.Width, bmb.Size, False)
+                    Dim rw As Integer = Resize.Width
+                    Dim rh As Integer = Resize.Height
 
-            Dim bmr As Bitmap
-            Dim grr As Graphics
-            ' Container must already be set. Its Width bounds both sides, so pictures fit a
-            ' Width-by-Width square. With a width of 1000, a 2000x1500 picture becomes 1000x750
-            ' and an 800x1600 picture becomes 500x1000.
-            Dim Resize = GetResize(Container.Width, bmb.Size, False)
-            Dim rw As Integer = Resize.Width
-            Dim rh As Integer = Resize.Height
+                    bmr = New Bitmap(rw, rh)
+                    grr = Graphics.FromImage(bmr)
+                    grr.InterpolationMode = Drawing2D.InterpolationMode.Default
+                    grr.DrawImage(bmb, 0, 0, rw, rh)
 
-            bmr = New Bitmap(rw, rh)
-            grr = Graphics.FromImage(bmr)
-            grr.InterpolationMode = Drawing2D.InterpolationMode.Default
-            grr.DrawImage(bmb, 0, 0, rw, rh)
+                    grr.Dispose()
+                    grr = Nothing
 
-            grr.Dispose()
-            grr = Nothing
-
-            bmb.Dispose()
-
-            Images.Add(bmr)
+                    Images.Add(bmr)
+                Finally
+                    bmb.Dispose()
+                End Try
+            End Using
         End If
     End Sub
     Public Function GetResize(value As Integer, sz As Size, zoom As Boolean) As Size 'PIC 에 Resizing
