@@ -74,7 +74,7 @@ Public Class NetDanbooruCreateAlbum
 
     Private Sub Form_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Enter Then ''エンターで次へ
-            Me.SelectNextControl(CType(sender, Control), True, True, True, True)
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
     End Sub
     Private Sub cmdCREATE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCREATE.Click
@@ -161,6 +161,7 @@ Public Class NetDanbooruCreateAlbum
         frmTagConv.TagList = CType(Application.OpenForms(0), csCore.Forms.csXBForm).CurrentTagList
         If frmTagConv.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
         End If
+        frmTagConv.Dispose()
 
     End Sub
 
@@ -171,5 +172,6 @@ Public Class NetDanbooruCreateAlbum
         frmTagRem.TagList = CType(Application.OpenForms(0), csCore.Forms.csXBForm).CurrentTagList
         If frmTagRem.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
         End If
+        frmTagRem.Dispose()
     End Sub
 End Class
