@@ -49,7 +49,8 @@ Public Class NetDanbooruTagConvertForm
 
         Dim iSub As Integer = li.SubItems.IndexOf(lsi)
 
-        With New csCore.Forms.TagSelectForm
+        Using frm As New csCore.Forms.TagSelectForm
+        With frm
             .TagList = Me.TagList
             .ListVisibleOnly = False
             .isInput = True
@@ -78,6 +79,7 @@ Public Class NetDanbooruTagConvertForm
             End If
 
         End With
+        End Using
 
 
     End Sub
