@@ -89,9 +89,9 @@ Partial Public Class NetDanbooruView
             TmpFilePath = NetFolderPath & "/" & NetID & "/temp.html"
 
             If PageNo = 0 Then
-                SearchUrl = BaseURL & "/posts?utf8=%E2%9C%93&tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2
+                SearchUrl = BaseURL & "/posts?utf8=%E2%9C%93&tags=" & Uri.EscapeDataString(SearchWord) & " " & OptionWord1 & " " & OptionWord2
             Else
-                SearchUrl = BaseURL & "/posts?utf8=%E2%9C%93&tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2 & "&page=" & PageNo
+                SearchUrl = BaseURL & "/posts?utf8=%E2%9C%93&tags=" & Uri.EscapeDataString(SearchWord) & " " & OptionWord1 & " " & OptionWord2 & "&page=" & PageNo
             End If
 
 
@@ -170,6 +170,10 @@ Partial Public Class NetDanbooruView
                         Encord = LCase(TmpString)
                     End If
                 Else
+                    fs = New System.IO.StreamReader(TmpFilePath, ReadEncoding)
+                    srcCode = fs.ReadToEnd()
+                    fs.Close()
+                    srcCode = Replace(srcCode, vbCrLf, "")
                     Encord = Encoding
                 End If
 
@@ -217,7 +221,7 @@ Partial Public Class NetDanbooruView
                 Dim pageItems As New List(Of ListViewItem)
                 ' The page list is always 1 to 999, whatever the number of results.
                 For i = 1 To 999
-                    pageItems.Add(New ListViewItem(CStr(i)))
+                    pageItems.Add(New ListViewItem(CStr(i)) With {.Name = CStr(i)})
                 Next
                 lsvPAGE.Items.Clear()
                 lsvPAGE.Items.AddRange((pageItems).ToArray)
@@ -328,10 +332,13 @@ Partial Public Class NetDanbooruView
                         If IsLoaded = False Then
                             Try
                                 Dim Request = System.Net.HttpWebRequest.Create(CurrentBmp(cntIndex).FileInfo.FileName)
-                                Dim Responce = Request.GetResponse()
-                                Dim ioStream = Responce.GetResponseStream()
-                                CurrentBmp(cntIndex).SourceBmp = Image.FromStream(ioStream, False, False)
-                                Responce.Close()
+                                Using Responce = Request.GetResponse()
+                                    Dim ioStream = Responce.GetResponseStream()
+                                    Dim memStream As New MemoryStream()
+                                    ioStream.CopyTo(memStream)
+                                    memStream.Position = 0
+                                    CurrentBmp(cntIndex).SourceBmp = Image.FromStream(memStream, False, False)
+                                End Using
 
                             Catch ex As Exception
                                 CurrentBmp(cntIndex).StatusFlg = StatusFlgInfo.Error
