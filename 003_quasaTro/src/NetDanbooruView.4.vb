@@ -64,9 +64,9 @@ Partial Public Class NetDanbooruView
             Dim TempHTML As String = NetFolderPath & "/" & NetID & "/" & "temp.html"
             Dim SearchURL As String
             If PageNo = 0 Then
-                SearchURL = BaseURL & "/pictures/view_posts/0?search_tag=" & SearchWord & "&lang=jp"
+                SearchURL = BaseURL & "/pictures/view_posts/0?search_tag=" & System.Web.HttpUtility.UrlEncode(SearchWord) & "&lang=jp"
             Else
-                SearchURL = BaseURL & "/pictures/view_posts/" & PageNo & "?search_tag=" & SearchWord & "&lang=jp"
+                SearchURL = BaseURL & "/pictures/view_posts/" & PageNo & "?search_tag=" & System.Web.HttpUtility.UrlEncode(SearchWord) & "&lang=jp"
             End If
 
             If PageNo <> 0 Then
@@ -173,6 +173,13 @@ Partial Public Class NetDanbooruView
                     End If
                 Else
                     TempEncodeing = Encoding
+                    Dim sr2 As New StreamReader(TempHTML, System.Text.Encoding.GetEncoding(TempEncodeing))
+                    PageBuff = sr2.ReadToEnd()
+                    sr2.Close()
+                    PageBuff = Replace(PageBuff, vbCrLf, "")
+                    PageBuff = Replace(PageBuff, vbCr, "")
+                    PageBuff = Replace(PageBuff, vbLf, "")
+                    PageBuff = Replace(PageBuff, vbTab, "")
                 End If
 
                 'ページをキャッシュに保存
@@ -207,7 +214,9 @@ Partial Public Class NetDanbooruView
                 ' The page list always shows the fixed numbers 0 to 999, whatever the search
                 ' returns.
                 For i As Integer = 0 To 999
-                    items.Add(New ListViewItem(CStr(i)))
+                    Dim pageItem As New ListViewItem(CStr(i))
+                    pageItem.Name = CStr(i)
+                    items.Add(pageItem)
                 Next i
                 lsvPAGE.Items.Clear()
                 lsvPAGE.Items.AddRange(items.ToArray())
@@ -235,7 +244,7 @@ Partial Public Class NetDanbooruView
                 Dim TempBuff As String
                 Dim TempUrl As String
                 Dim TempText As String
-                TempBuff = Mid(PageBuff, InStr(PageBuff, StartBuff, CompareMethod.Binary) + Len(StartBuff))
+                TempBuff = Mid(PageBuff, InStr(PageBuff, StartBuff, CompareMethod.Binary))
                 Do While InStr(TempBuff, StartBuff, CompareMethod.Binary) > 0
                     StartBuff = "<a href=""/pictures/view_post/"
                     TempBuff = Mid(TempBuff, InStr(TempBuff, StartBuff, CompareMethod.Binary) + Len(StartBuff))
@@ -366,10 +375,16 @@ Partial Public Class NetDanbooruView
                                 '画像情報取得
                                 Dim imgReq As WebRequest = WebRequest.Create(CurrentBmp(i).FileInfo.FileName)
                                 Dim imgRes As WebResponse = imgReq.GetResponse()
-                                Dim st As Stream = imgRes.GetResponseStream()
+                                Try
+                                    Dim st As Stream = imgRes.GetResponseStream()
 
-                                CurrentBmp(i).SourceBmp = System.Drawing.Image.FromStream(st, False, False)
-                                imgRes.Close()
+                                    Dim ms As New MemoryStream()
+                                    st.CopyTo(ms)
+                                    ms.Position = 0
+                                    CurrentBmp(i).SourceBmp = System.Drawing.Image.FromStream(ms, False, False)
+                                Finally
+                                    imgRes.Close()
+                                End Try
 
                             Catch ex As Exception
                                 '取得に失敗した場合
@@ -404,6 +419,7 @@ Partial Public Class NetDanbooruView
 
             Cursor.Current = Cursors.Default
             Me.FindForm.Activate()
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
