@@ -73,9 +73,9 @@ Partial Public Class NetDanbooruView
             lpFname = NetFolderPath & "/" & NetID & "/" & "temp" & ".html"
 
             If PageNo = 0 Then
-                stSearchURL = BaseURL & "/post/?tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2
+                stSearchURL = BaseURL & "/post/?tags=" & System.Web.HttpUtility.UrlEncode(SearchWord) & " " & OptionWord1 & " " & OptionWord2
             Else
-                stSearchURL = BaseURL & "/post/?tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2 & "&page=" & PageNo & ""
+                stSearchURL = BaseURL & "/post/?tags=" & System.Web.HttpUtility.UrlEncode(SearchWord) & " " & OptionWord1 & " " & OptionWord2 & "&page=" & PageNo & ""
             End If
 
             If PageNo <> 0 Then
@@ -203,6 +203,15 @@ Partial Public Class NetDanbooruView
 
                     encodingName = Me.Encoding
 
+                    sr = New StreamReader(lpFname, System.Text.Encoding.GetEncoding(encodingName))
+                    innerHTML = sr.ReadToEnd()
+                    sr.Close()
+
+                    innerHTML = Replace(innerHTML, vbCrLf, "")
+                    innerHTML = Replace(innerHTML, vbCr, "")
+                    innerHTML = Replace(innerHTML, vbLf, "")
+                    innerHTML = Replace(innerHTML, vbTab, "")
+
                 End If
 
                 lpPage = New PageInfo
@@ -278,7 +287,7 @@ Partial Public Class NetDanbooruView
                 ' The page list is always 1 to 999, whatever the search actually returns.
                 Pi = 1
                 Do
-                    lpItems.Add(New ListViewItem(CStr(Pi)))
+                    lpItems.Add(New ListViewItem(CStr(Pi)) With {.Name = CStr(Pi)})
                     Pi = Pi + 1
                 Loop While Pi <= 999
 
@@ -470,10 +479,16 @@ Partial Public Class NetDanbooruView
 
                                 req = WebRequest.Create(CurrentBmp(i).FileInfo.FileName)
                                 res = req.GetResponse()
-                                st = res.GetResponseStream()
+                                Try
+                                    st = res.GetResponseStream()
 
-                                CurrentBmp(i).SourceBmp = Bitmap.FromStream(st, False, False)
-                                res.Close()
+                                    Dim ms As New MemoryStream()
+                                    st.CopyTo(ms)
+                                    ms.Position = 0
+                                    CurrentBmp(i).SourceBmp = Bitmap.FromStream(ms, False, False)
+                                Finally
+                                    res.Close()
+                                End Try
 
                             Catch ex As Exception
                                 ' -1 marks a failed download and keeps it out of the cache.
@@ -524,6 +539,8 @@ Partial Public Class NetDanbooruView
             Me.Cursor = Cursors.Default
 
             Me.FindForm.Activate()
+
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
