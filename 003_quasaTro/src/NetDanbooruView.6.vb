@@ -71,10 +71,10 @@ Partial Public Class NetDanbooruView
             Dim URL As String
             If (PageNo = 0) Then
                 URL = BaseURL _
-                & "/post/?tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2
+                & "/post/?tags=" & HttpUtility.UrlEncode(SearchWord) & " " & OptionWord1 & " " & OptionWord2
             Else
                 URL = BaseURL _
-                & "/post/?tags=" & SearchWord & " " & OptionWord1 & " " & OptionWord2 _
+                & "/post/?tags=" & HttpUtility.UrlEncode(SearchWord) & " " & OptionWord1 & " " & OptionWord2 _
                 & "&page=" & PageNo & ""
             End If
 
@@ -113,9 +113,9 @@ Partial Public Class NetDanbooruView
                 ' only added to the history after a successful download.
                 Do
                     Try
-                        Dim web As New Net.WebClient
-                        web.DownloadFile(URL, TempPath)
-                        web.Dispose()
+                        Using web As New Net.WebClient
+                            web.DownloadFile(URL, TempPath)
+                        End Using
                         AddSearchWord(SearchWord)
                         tReturn = True
                     Catch ex As Exception
@@ -170,6 +170,12 @@ Partial Public Class NetDanbooruView
                     End If
                 Else
                     EncodeName = Encoding
+                    Using SR As New IO.StreamReader(TempPath, System.Text.Encoding.GetEncoding(EncodeName))
+                        Page = SR.ReadToEnd
+                    End Using
+                    Page = Replace(Page, vbCr, "")
+                    Page = Replace(Page, vbLf, "")
+                    Page = Replace(Page, vbTab, "")
                 End If
 
                 Dim PageInfo As PageInfo
@@ -220,7 +226,7 @@ Partial Public Class NetDanbooruView
                 ' The page list always holds pages 1 to 999, whatever the result count is. It is
                 ' only rebuilt on a new search.
                 For i As Integer = 1 To 999
-                    PageInfoList.Add(New ListViewItem(CStr(i)))
+                    PageInfoList.Add(New ListViewItem(CStr(i)) With {.Name = CStr(i)})
                 Next
                 lsvPAGE.Items.Clear()
                 lsvPAGE.Items.AddRange(PageInfoList.ToArray)
@@ -352,10 +358,11 @@ Partial Public Class NetDanbooruView
                         If tReturn = False Then
                             Try
                                 Dim req As System.Net.WebRequest = System.Net.WebRequest.Create(CurrentBmp.Item(i).FileInfo.FileName)
-                                Dim res As System.Net.WebResponse = req.GetResponse()
-                                Dim st As System.IO.Stream = res.GetResponseStream()
-                                CurrentBmp.Item(i).SourceBmp = System.Drawing.Image.FromStream(st, False, False)
-                                res.Close()
+                                Using res As System.Net.WebResponse = req.GetResponse()
+                                    Dim st As System.IO.Stream = res.GetResponseStream()
+                                    CurrentBmp.Item(i).SourceBmp = System.Drawing.Image.FromStream(st, False, False)
+                                    res.Close()
+                                End Using
                             Catch ex As Exception
                                 CurrentBmp.Item(i).StatusFlg = StatusFlgInfo.Error
                             End Try
@@ -486,9 +493,9 @@ Partial Public Class NetDanbooruView
 
                 'タグ情報の取得
                 Try
-                    Dim web As New Net.WebClient
-                    web.DownloadFile(BaseURL, SaveFile)
-                    web.Dispose()
+                    Using web As New Net.WebClient
+                        web.DownloadFile(BaseURL, SaveFile)
+                    End Using
                     CacheName = SaveFile
                 Catch ex As Exception
                     Return ""
