@@ -64,6 +64,7 @@ Partial Public Class NetDanbooruView
             ' The dialog receives the same list instance that is downloaded below.
             frm.BmpList = TempBmpList
             If frm.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                frm.Dispose()
                 Exit Sub
             End If
 
@@ -76,6 +77,7 @@ Partial Public Class NetDanbooruView
 
             TagImportOption = frm.TagImportOption
             TagConvertOption = frm.TagConvertOption
+            frm.Dispose()
             frm = Nothing
 
             '保存実行・・・・
@@ -203,9 +205,9 @@ Partial Public Class NetDanbooruView
                         Try
                             '通信対応(ここから)
                             If Len(DownloadURL) <> 0 Then
-                                Dim Client As New System.Net.WebClient()
-                                Client.DownloadFile(DownloadURL, HTMLFilePath)
-                                Client.Dispose()
+                                Using Client As New System.Net.WebClient()
+                                    Client.DownloadFile(DownloadURL, HTMLFilePath)
+                                End Using
                                 Me.WriteHistoryList(BmpName)
                                 TagSetFileInfo = New csCore.TagSetFileInfo
                                 TagSetFileInfo.FilePath = HTMLFilePath
@@ -313,9 +315,9 @@ Partial Public Class NetDanbooruView
                                 DownloadURL = Replace(DownloadURL, ".jpg", ".png")
                                 HTMLFilePath = Me.CurrentTemporaryPath & "/" & BmpName & System.IO.Path.GetExtension(DownloadURL)
                                 Try
-                                    Dim Client As New System.Net.WebClient()
-                                    Client.DownloadFile(DownloadURL, HTMLFilePath)
-                                    Client.Dispose()
+                                    Using Client As New System.Net.WebClient()
+                                        Client.DownloadFile(DownloadURL, HTMLFilePath)
+                                    End Using
                                     Me.WriteHistoryList(BmpName)
                                     TagSetFileInfo = New csCore.TagSetFileInfo
                                     TagSetFileInfo.FilePath = HTMLFilePath
