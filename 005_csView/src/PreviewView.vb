@@ -63,7 +63,9 @@ Public Class PreviewView
             Call ImageClose(CurrentCi1)
             If Len(value) <> 0 Then
                 Dim fs As New FileStream(value, FileMode.Open, FileAccess.Read)
-                CurrentBm1 = Image.FromStream(fs)
+                Dim img As Image = Image.FromStream(fs)
+                CurrentBm1 = New Bitmap(img)
+                img.Dispose()
                 fs.Close()
             End If
         End Set
@@ -164,7 +166,7 @@ Public Class PreviewView
 
         ' The panel is filled black before the Nothing check, so an empty preview still paints
         ' over old content.
-        e.Graphics.FillRectangle(New SolidBrush(Color.Black), e.ClipRectangle)
+        e.Graphics.FillRectangle(Brushes.Black, e.ClipRectangle)
         Width = pnlVIEW.Width       '表示幅
         Height = pnlVIEW.Height    '表示高さ
         Dim v_IMGWIDTH As Integer
@@ -221,6 +223,7 @@ Public Class PreviewView
         End If
 
         Call PanelReSize()
+        Call ImageClose(CurrentCi1)
 
         ImageDisp()
 
