@@ -77,7 +77,7 @@ Public Class CreateAlbum
         'もしエンター処理ならば、フォーカスのある位置に応じてTabキーを押した事にする
         If e.KeyCode = Windows.Forms.Keys.Enter Then
             '次のコントロールのフォーカス
-            Me.SelectNextControl(sender, True, True, True, True)
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
     End Sub
 
