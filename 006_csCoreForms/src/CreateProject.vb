@@ -47,7 +47,7 @@ Public Class CreateProject : Inherits csDialogBaseForm
     Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on in the designer, so the form sees Enter before the focused control and
         ' turns it into a focus move.
-        If e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, True, True, True, True)
+        If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
     End Sub
 
     Private Sub cmdCREATE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCREATE.Click
