@@ -105,11 +105,15 @@ Public Class ListViewSorting
         Dim subItemText As String
 
         For Each item In myListView.Items
-            subItemText = item.SubItems(column).Text
+            If column < item.SubItems.Count Then
+                subItemText = item.SubItems(column).Text
+            Else
+                subItemText = String.Empty
+            End If
 
             ' Column 0 is grouped by its first character only, the same key CreateGroupsTable
             ' built. For example, "Apple" goes into group "A".
-            If (column = 0) Then
+            If (column = 0) AndAlso subItemText.Length > 0 Then
                 subItemText = subItemText.Substring(0, 1)
             End If
 
@@ -126,9 +130,13 @@ Public Class ListViewSorting
         Dim subItemText As String
 
         For Each item In myListView.Items
-            subItemText = item.SubItems(column).Text
+            If column < item.SubItems.Count Then
+                subItemText = item.SubItems(column).Text
+            Else
+                subItemText = String.Empty
+            End If
 
-            If (column = 0) Then
+            If (column = 0) AndAlso subItemText.Length > 0 Then
                 subItemText = subItemText.Substring(0, 1)
             End If
 
