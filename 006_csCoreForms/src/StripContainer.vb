@@ -17,7 +17,7 @@ Public Class StripContainer
     Private c_Text As String
 
     <Browsable(True)> _
-    <DefaultValue(GetType(Integer), "255,255,255")> _
+    <DefaultValue(GetType(Color), "")> _
     Public Property HeaderBorderColor() As Color
         Get
             Return c_HeaderBorderColor
@@ -29,7 +29,7 @@ Public Class StripContainer
     End Property
 
     <Browsable(True)> _
-    <DefaultValue(GetType(Integer), "255,255,255")> _
+    <DefaultValue(GetType(Color), "")> _
     Public Property HeaderBackColor() As Color
         Get
             Return c_HeaderBackColor
@@ -41,7 +41,7 @@ Public Class StripContainer
     End Property
 
     <Browsable(True)> _
-    <DefaultValue(GetType(Color), "30")> _
+    <DefaultValue(GetType(Integer), "30")> _
     Public Property HeaderHeight() As Integer
         Get
             Return c_HeaderHeight
@@ -57,7 +57,7 @@ Public Class StripContainer
 
     Private c_DetailHeight As Integer
     <Browsable(True)> _
-    <DefaultValue(GetType(Color), "30")> _
+    <DefaultValue(GetType(Integer), "30")> _
     Public Property DetailHeight() As Integer
         Get
             Return c_DetailHeight
@@ -123,8 +123,12 @@ Public Class StripContainer
             End If
 
             ' The grandparent is adjusted by the gap between the lowest moved child and the
-            ' parent's new height.
-            ResizeControl(target.Parent, maxh - target.Parent.Height)
+            ' parent's new height, or by rsheight when no child moved.
+            If maxh = 0 Then
+                ResizeControl(target.Parent, rsheight)
+            Else
+                ResizeControl(target.Parent, maxh - target.Parent.Height)
+            End If
         End If
     End Sub
 
@@ -142,6 +146,7 @@ Public Class StripContainer
 
         Set(ByVal value As String)
             c_Text = value
+            Me.Refresh()
         End Set
     End Property
 
@@ -182,24 +187,34 @@ Public Class StripContainer
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), e.ClipRectangle)
+        Using backBrush As New SolidBrush(Me.BackColor)
+            e.Graphics.FillRectangle(backBrush, e.ClipRectangle)
+        End Using
 
-        e.Graphics.FillRectangle(New SolidBrush(Me.HeaderBackColor), _
-                                 New Rectangle(0, 0, Me.Width, Me.HeaderHeight)) 'ヘッダ部
+        Using headerBrush As New SolidBrush(Me.HeaderBackColor)
+            e.Graphics.FillRectangle(headerBrush, _
+                                     New Rectangle(0, 0, Me.Width, Me.HeaderHeight)) 'ヘッダ部
+        End Using
 
         If Me.ShowDetail Then
         End If
 
         '枠
-        e.Graphics.DrawRectangle(New Pen(Me.HeaderBorderColor, 1.0F), 0, 0, Me.Width - 1, Me.Height - 1) 'ヘッダ部
+        Using borderPen As New Pen(Me.HeaderBorderColor, 1.0F)
+            e.Graphics.DrawRectangle(borderPen, 0, 0, Me.Width - 1, Me.Height - 1) 'ヘッダ部
+        End Using
 
         'Title
-        e.Graphics.DrawString(c_Text, Me.Font, New SolidBrush(Me.ForeColor), 2, 4)
+        Using titleBrush As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(c_Text, Me.Font, titleBrush, 2, 4)
+        End Using
 
         '上下スイッチ　イメージ
         Dim bit As New Bitmap(HeaderHeight, HeaderHeight)
         Dim gr As Graphics = Graphics.FromImage(bit)
-        gr.DrawString("▼", New Font(Me.Font.Name, 8.0F), New SolidBrush(Me.ForeColor), 0, 0)
+        Using arrowBrush As New SolidBrush(Me.ForeColor)
+            gr.DrawString("▼", New Font(Me.Font.Name, 8.0F), arrowBrush, 0, 0)
+        End Using
         gr.Dispose()
         '上下スイッチ貼り付け
         If Me.ShowDetail Then
