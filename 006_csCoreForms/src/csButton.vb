@@ -38,7 +38,9 @@ Public Class csButton
     Protected Overrides Sub OnPaint(ByVal pevent As System.Windows.Forms.PaintEventArgs)
         'ボタンの背景画像を描画する
 
-        pevent.Graphics().FillRectangle(New SolidBrush(BackColor), pevent.ClipRectangle)
+        Using bgBrush As New SolidBrush(BackColor)
+            pevent.Graphics().FillRectangle(bgBrush, pevent.ClipRectangle)
+        End Using
 
         ' When an image is set, the text is never drawn and the image covers the whole client
         ' area.
@@ -67,27 +69,41 @@ Public Class csButton
                 ''ImageAttributesを使用して描画
                 pevent.Graphics.DrawImage(Image, New Rectangle(0, 0, Width, Height), 0, 0, _
                                            Image.Width, Image.Height, GraphicsUnit.Pixel, ia)
+                ia.Dispose()
             End If
 
 
             ' At -1,-1 with size Width x Height, only the right and bottom edges land inside the
             ' control. The next rectangle at 0,0 shows only the top and left.
-            pevent.Graphics.DrawRectangle(New Pen(Color.FromKnownColor(KnownColor.ControlDark), 1), -1, -1, Width, Height)
+            Using imgDarkPen As New Pen(Color.FromKnownColor(KnownColor.ControlDark), 1)
+                pevent.Graphics.DrawRectangle(imgDarkPen, -1, -1, Width, Height)
+            End Using
             ''外枠を描く
-            pevent.Graphics.DrawRectangle(New Pen(BackColor, 1), 0, 0, Width, Height)
+            Using imgBackPen As New Pen(BackColor, 1)
+                pevent.Graphics.DrawRectangle(imgBackPen, 0, 0, Width, Height)
+            End Using
         Else
             ' Dark right and bottom edges with light top and left edges give a raised border.
-            pevent.Graphics.DrawRectangle(New Pen(Color.FromKnownColor(KnownColor.ControlDark), 1), -1, -1, Width, Height)
-            pevent.Graphics.DrawRectangle(New Pen(Color.FromKnownColor(KnownColor.ControlLightLight), 1), 0, 0, Width, Height)
+            Using darkPen As New Pen(Color.FromKnownColor(KnownColor.ControlDark), 1)
+                pevent.Graphics.DrawRectangle(darkPen, -1, -1, Width, Height)
+            End Using
+            Using lightPen As New Pen(Color.FromKnownColor(KnownColor.ControlLightLight), 1)
+                pevent.Graphics.DrawRectangle(lightPen, 0, 0, Width, Height)
+            End Using
 
             Dim sf As System.Drawing.StringFormat = New StringFormat()
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
             If Not Enabled Then
-                pevent.Graphics.DrawString(Text, Font, New SolidBrush(Color.FromKnownColor(KnownColor.ControlDark)), pevent.ClipRectangle, sf)
+                Using disabledBrush As New SolidBrush(Color.FromKnownColor(KnownColor.ControlDark))
+                    pevent.Graphics.DrawString(Text, Font, disabledBrush, ClientRectangle, sf)
+                End Using
             Else
-                pevent.Graphics.DrawString(Text, Font, New SolidBrush(ForeColor), pevent.ClipRectangle, sf)
+                Using textBrush As New SolidBrush(ForeColor)
+                    pevent.Graphics.DrawString(Text, Font, textBrush, ClientRectangle, sf)
+                End Using
             End If
+            sf.Dispose()
 
 
         End If
