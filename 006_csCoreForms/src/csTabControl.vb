@@ -85,18 +85,19 @@ Public Class csTabControl
 
         ' No property changes the unselected text colour.
         UnSelectedTabForeBrush = New SolidBrush(Color.Gray)
+        If Not IsNothing(UnSelectedTabBackBrush) Then UnSelectedTabBackBrush.Dispose()
         UnSelectedTabBackBrush = New SolidBrush(ControlColor)
     End Sub
 #End Region
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
-        Dim UnSelectedTab As New SolidBrush(Me.ControlColor)
+        Dim UnSelectedTab As SolidBrush = Me.UnSelectedTabBackBrush
 
         Dim x As Integer = Me.ClientRectangle.X
         Dim y As Integer = Me.ClientRectangle.Y
         g.FillRectangle(UnSelectedTab, New Rectangle(x, y, Me.ClientRectangle.Width - 2, Me.ClientRectangle.Height - 2))
 
-        e.Graphics.DrawRectangle(New Pen(Color.White), New Rectangle(Me.ClientRectangle.X, Me.ClientRectangle.Y, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1))
+        e.Graphics.DrawRectangle(Pens.White, New Rectangle(Me.ClientRectangle.X, Me.ClientRectangle.Y, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1))
 
         ' With no pages there is nothing more to draw, and TabPages.Item(0) below needs at least
         ' one page.
@@ -108,7 +109,7 @@ Public Class csTabControl
         ' it 2 px left and up and 3 px right and down: bounds (4,24,200,100) give (2,22,205,105).
         Dim CurrentTab As TabPage = Me.TabPages.Item(0)
         Dim BorderRect As New Rectangle(CurrentTab.Bounds.X - 2, CurrentTab.Bounds.Y - 2, CurrentTab.Bounds.Width + 5, CurrentTab.Bounds.Height + 5)
-        e.Graphics.FillRectangle(New SolidBrush(Me.ControlColor), BorderRect)
+        e.Graphics.FillRectangle(UnSelectedTab, BorderRect)
 
         ' Unselected tabs are drawn first so that the larger selected tab, drawn in the second
         ' loop, overlaps them.
@@ -162,7 +163,7 @@ Public Class csTabControl
             ' Starting the fill at (2,2) leaves a transparent two-pixel strip on the top and left,
             ' separating adjacent tabs.
             g1.FillRectangle(Me.UnSelectedTabBackBrush, New Rectangle(2, 2, TabImage.Width - 2, TabImage.Height - 2))
-            g1.DrawString(CurrentTab.Text, CurrentTab.Font, UnSelectedTabForeBrush, New Rectangle(0, 0, TabImage.Width, TabImage.Height), sf)
+            g1.DrawString(Text, CurrentTab.Font, UnSelectedTabForeBrush, New Rectangle(0, 0, TabImage.Width, TabImage.Height), sf)
 
             g1.Dispose()
 
@@ -229,10 +230,12 @@ Public Class csTabControl
             sf.LineAlignment = StringAlignment.Center
 
             g1.FillRectangle(Me.SelectedTabBackBrush, New Rectangle(1, 1, TabImage.Width - 2, TabImage.Height - 1))
-            g1.DrawString(CurrentTab.Text, New Font(CurrentTab.Font.Name, CurrentTab.Font.Size, FontStyle.Bold), SelectedTabForeBrush, New Rectangle(0, 0, TabImage.Width, TabImage.Height), sf)
+            Using BoldFont As New Font(CurrentTab.Font.Name, CurrentTab.Font.Size, FontStyle.Bold)
+                g1.DrawString(Text, BoldFont, SelectedTabForeBrush, New Rectangle(0, 0, TabImage.Width, TabImage.Height), sf)
+            End Using
             ' The outline is one pixel taller than the bitmap, so its bottom edge is clipped and
             ' the tab stays open toward the page.
-            g1.DrawRectangle(New Pen(Color.White), New Rectangle(0, 0, TabImage.Width - 1, TabImage.Height))
+            g1.DrawRectangle(Pens.White, New Rectangle(0, 0, TabImage.Width - 1, TabImage.Height))
 
             g1.Dispose()
 
@@ -251,7 +254,7 @@ Public Class csTabControl
             ' set. The icon side is r.Height minus 5, so a 25 px tab gives a 20 px icon.
             If CurrentTab.ImageIndex >= 0 Then
                 e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-                e.Graphics.DrawImage(Me.ImageList.Images(CurrentTab.ImageIndex), 5, 5, TabIconSize - 5, TabIconSize - 5)
+                e.Graphics.DrawImage(Me.ImageList.Images(CurrentTab.ImageIndex), r.X + 5, r.Y + 5, TabIconSize - 5, TabIconSize - 5)
             End If
 
             TabImage.Dispose()
