@@ -155,6 +155,8 @@ Public Class ColorBalanceConvertForm
 
         End If
 
+        Me.trkCOLOR_BALANCE_Scroll(Me.trkCOLOR_BALANCE_R, System.EventArgs.Empty)
+
     End Sub
 
     ''' <summary>
