@@ -96,6 +96,7 @@ Public Class ProcessBaseForm
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawImage(bmp, 0, 0, Psize.Width, Psize.Height)
             g.Dispose()
+            csCore.ImageClose(Me.c_OriginalPreviewImage)
             Me.c_OriginalPreviewImage = CType(bmp_resize.Clone, Bitmap)
             bmp_resize.Dispose()
 
@@ -105,6 +106,7 @@ Public Class ProcessBaseForm
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawImage(bmp, 0, 0, Psize.Width, Psize.Height)
             g.Dispose()
+            csCore.ImageClose(Me.c_PreviewImage)
             Me.c_PreviewImage = CType(bmp_resize.Clone, Bitmap)
             bmp_resize.Dispose()
             Return True
