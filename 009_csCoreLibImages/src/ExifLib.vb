@@ -272,11 +272,11 @@ Public Class ExifLib
                 tmpExif.Value = keyNM
                 Exit Select
               Case 282  '/// 重解像度 【 0x011A 】
-                keyNM = CStr(ByteAt(propItem.Value, 2))
+                keyNM = CStr(CLng(ByteAt(propItem.Value, 0)) + CLng(ByteAt(propItem.Value, 1)) * 256L + CLng(ByteAt(propItem.Value, 2)) * 65536L + CLng(ByteAt(propItem.Value, 3)) * 16777216L)
                 tmpExif.Value = keyNM
                 Exit Select
               Case 283  '/// 重解像度 【 0x011B 】
-                keyNM = CStr(ByteAt(propItem.Value, 2))
+                keyNM = CStr(CLng(ByteAt(propItem.Value, 0)) + CLng(ByteAt(propItem.Value, 1)) * 256L + CLng(ByteAt(propItem.Value, 2)) * 65536L + CLng(ByteAt(propItem.Value, 3)) * 16777216L)
                 tmpExif.Value = keyNM
                 Exit Select
               Case 296  '/// 重解像度単位 【 0x0128 】
@@ -516,9 +516,9 @@ Public Class ExifLib
       '/// ByteBuffer
       Dim newMs As New MemoryStream()
       bmp.Save(newMs, Imaging.ImageFormat.Jpeg)
-      ' GetBuffer returns the whole internal array, whose length is the stream capacity and can
-      ' run past the written JPEG with zero bytes. RTrimZero below cuts that tail off.
-      buf = newMs.GetBuffer
+      ' ToArray returns exactly the bytes written to the stream, so the array holds the whole
+      ' JPEG and nothing past it.
+      buf = newMs.ToArray
       ms.Close()
       ms = Nothing
 
@@ -528,8 +528,8 @@ Public Class ExifLib
       '/// Imageの閉じる
       ImageClose(bmp)
 
-      ' len is the original file length, which selects the trimming rule in RTrimZero.
-      RTrimZero(buf, len)
+      ' Passing the array's own length selects the rule in RTrimZero that only drops trailing zeros.
+      RTrimZero(buf, buf.Length)
 
       '/// ファイル作成
       fs = New FileStream(FilePath, FileMode.Create, FileAccess.Write)
@@ -809,6 +809,7 @@ Public Class ExifLib
     Dim blkSize As Integer  '/// ヘッダーサイズ
 
     ptr = 0
+    c_ByteOrder = 0
 
     '/// File Type
     Dim FileType As String = LCase(Mid(FilePath, InStrRev(FilePath, ".") + 1))
@@ -881,7 +882,7 @@ Public Class ExifLib
             End If
 
             ' The header search tries offsets 1 through 99 from the marker. That is why at least
-            ' 100 bytes must remain, and giving up leaves c_ByteOrder unchanged.
+            ' 100 bytes must remain, and giving up leaves c_ByteOrder at 0.
             Dim localPosition As Integer = ptr
             Dim blkCnt As Integer = 1
             While True
