@@ -324,7 +324,7 @@ Public Module ExifModules
 
             d = New iExifInfo
             d.ID = &HA500
-            d.Type = 3
+            d.Type = 5
             d.Name = "再生ガンマ"
             d.NameforIFD = "Gamma"
 
