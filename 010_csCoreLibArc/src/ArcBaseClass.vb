@@ -110,6 +110,7 @@ Public Class ArcBaseClass
             Password = dlg.Password
             ShowPasswordForm = True
         End If
+        dlg.Dispose()
     End Function
 
     ''' <summary>パスからディレクトリと拡張子を除いた名前をFileNameに設定する</summary>
@@ -124,7 +125,7 @@ Public Class ArcBaseClass
 
         If InStr(FileName, ".") > 0 Then
             FileName = Microsoft.VisualBasic.Mid(FileName, 1, _
-                    InStr(FileName, ".") - 1)
+                    InStrRev(FileName, ".") - 1)
         End If
     End Sub
 
