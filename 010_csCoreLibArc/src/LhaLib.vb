@@ -213,6 +213,7 @@ Public Class LHALib
 
         Console.WriteLine(szOutput.ToString())
 
+        ret = True
         ExtractArchive = ret
     End Function
 
