@@ -238,6 +238,7 @@ Public Class RARLib
             Throw New ApplicationException("書庫の展開に失敗しました。")
         End If
         Console.WriteLine(cmdLine.ToString)
+        retbool = True
 
         Return retbool
     End Function
