@@ -210,6 +210,7 @@ Public Class SevenZipLib
             Throw New ApplicationException("書庫の展開に失敗しました。")
         End If
 
+        ret = True
         Console.WriteLine(szOutput.ToString())
 
         ExtractArchive = ret
