@@ -237,6 +237,7 @@ Public Class ZIPLib
         End If
         System.Console.WriteLine(output.ToString()) 'とりあえず、標準出力に表示する
 
+        IsFinished = True
         Return IsFinished
 
     End Function
