@@ -77,7 +77,7 @@ Public Class AlbumGroupManagerForm
             Next
         End If
 
-        cobALBUMGROUP.SelectedIndex = 0
+        If cobALBUMGROUP.Items.Count <> 0 Then cobALBUMGROUP.SelectedIndex = 0
     End Sub
 
     ''' <summary>
@@ -136,6 +136,7 @@ Public Class AlbumGroupManagerForm
             ' setting Text selects the first item with that name.
             cobALBUMGROUP.Text = Wk.Name
             cmdCANCEL.Enabled = False
+            c_Update = True
         End If
     End Sub
     ''' <summary>
@@ -171,6 +172,7 @@ Public Class AlbumGroupManagerForm
         ' The change is already in the caller's list object, so Cancel is disabled once anything
         ' changes.
         cmdCANCEL.Enabled = False
+        c_Update = True
     End Sub
     ''' <summary>
     ''' アルバムグループ名前の変更ボタンクリック時に呼び出されるメソッド
@@ -209,6 +211,7 @@ Public Class AlbumGroupManagerForm
             Next
             cobALBUMGROUP.Text = Info.Name
             cmdCANCEL.Enabled = False
+            c_Update = True
         End If
     End Sub
 End Class
