@@ -374,10 +374,9 @@ Public Class AlbumManagerForm
                 '選択アイテムの 選択アルバム情報 EditBox に表示
                 '----------------------------------------------
                 txtSEL_ALBUMID.Text = AlbumInfo.DirectoryName
-                ' This is the row's current position in the list view, not the AlbumList position.
-                ' cmdSETTING_UPD_Click and picPreview_Paint read the row back by this number and
-                ' then follow its Tag.
-                txtSEL_ALBUMIDX.Text = CStr(lvi.Index)
+                ' This is the AlbumList position held in the row's Tag, so it survives sorting.
+                ' cmdSETTING_UPD_Click and picPreview_Paint find the row back by this number.
+                txtSEL_ALBUMIDX.Text = CStr(lvi.Tag)
 
                 '-----------------------------------------------------------
                 'アルバムグループの表示設定
@@ -418,7 +417,7 @@ Public Class AlbumManagerForm
         End If
 
         ' The button is only enabled after a row click has set this index.
-        Dim lvi As ListViewItem = lsvAlbum.Items(CInt(txtSEL_ALBUMIDX.Text))
+        Dim lvi As ListViewItem = lsvAlbum.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(it) CInt(it.Tag) = CInt(txtSEL_ALBUMIDX.Text))
         If IsNothing(lvi) = False Then
 
             '----------------------------------------------
@@ -648,13 +647,13 @@ Public Class AlbumManagerForm
         If Len(txtSEL_ALBUMIDX.Text) <= 0 Then Exit Sub
 
         '描画領域を決定
-        Dim RectDisp As New Rectangle(0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+        Dim RectDisp As New Rectangle(0, 0, Me.picPreview.ClientSize.Width - 1, Me.picPreview.ClientSize.Height - 1)
 
         ' Any failure, such as a bad index or an unreadable image, is swallowed and leaves the box
         ' blank.
         Try
             '選択アイテムを取得.
-            Dim lvi As ListViewItem = lsvAlbum.Items(CInt(txtSEL_ALBUMIDX.Text))
+            Dim lvi As ListViewItem = lsvAlbum.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(it) CInt(it.Tag) = CInt(txtSEL_ALBUMIDX.Text))
             Dim AlbumInfo As AlbumInfo = AlbumList(lvi.Tag)
             'サムネイル画像の存在パスを取得
             Dim ImamgeFilePath As String = LibraryPath & "/" & AlbumInfo.DirectoryName & "/" & AlbumInfo.KeyPicture
