@@ -145,7 +145,7 @@ Public Class AlbumOptionForm
         ' Cleared first so a hidden or missing thumbnail leaves a blank box.
         e.Graphics.Clear(BackColor)
         If chkNoPreview.Checked = True Then Exit Sub
-        Dim cRect As New Rectangle(0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+        Dim cRect As New Rectangle(0, 0, picPreview.ClientSize.Width - 1, picPreview.ClientSize.Height - 1)
         ' Any failure while loading or drawing leaves the preview blank.
         Try
             For Each al_info As AlbumInfo In AlbumList
