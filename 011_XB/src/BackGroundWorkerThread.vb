@@ -137,8 +137,8 @@ Public Class BackGroundWorkerThread
             '存在チェック
             If IO.Directory.Exists(Path) = False Then Return
 
-            ' GetDirectories throws on folders the account cannot read, and that exception is
-            ' rethrown up to CatalogFileUpdate.
+            ' GetDirectories throws on folders the account cannot read; such a folder is skipped
+            ' and the walk continues with the next one.
             For Each Item As String In IO.Directory.GetDirectories(Path)
                 ' A 100 ms pause per folder throttles disk use; 10,000 folders take at least 1,000
                 ' seconds of sleep alone.
@@ -150,6 +150,8 @@ Public Class BackGroundWorkerThread
                 Call CatalogUpdate(Item)
             Next
 
+        Catch ex As UnauthorizedAccessException
+            Return
         Catch ex As Exception
             ' Throw without an argument keeps the original stack trace.
             Throw
@@ -183,6 +185,8 @@ Public Class BackGroundWorkerThread
 
             If Cnt = 0 Then Return
 
+        Catch ex As UnauthorizedAccessException
+            Return
         Catch ex As Exception
             Throw
         End Try
