@@ -81,7 +81,12 @@ Public Class ExportForm
                                     ' When the name is taken, a counter goes before the last dot,
                                     ' starting at 2: "a.jpg" becomes "a(2).jpg", then "a(3).jpg",
                                     ' until the name is free.
-                                    Work_New_File_Name = Mid(NEW_FILE_NAME, 1, InStrRev(NEW_FILE_NAME, ".") - 1) & "(" & doubeCounter & ")" & Mid(NEW_FILE_NAME, InStrRev(NEW_FILE_NAME, "."))
+                                    ' A name without a dot gets the counter at its end.
+                                    If InStrRev(NEW_FILE_NAME, ".") = 0 Then
+                                        Work_New_File_Name = NEW_FILE_NAME & "(" & doubeCounter & ")"
+                                    Else
+                                        Work_New_File_Name = Mid(NEW_FILE_NAME, 1, InStrRev(NEW_FILE_NAME, ".") - 1) & "(" & doubeCounter & ")" & Mid(NEW_FILE_NAME, InStrRev(NEW_FILE_NAME, "."))
+                                    End If
                                     doubeCounter += 1
                                 Loop
 
