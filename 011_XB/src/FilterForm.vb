@@ -153,10 +153,12 @@ Public Class FilterForm
     '実行
     Private Sub cmdEXEC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEXEC.Click
         'ファイルに書き込む
-        WriteFilterCatalog()
+        If WriteFilterCatalog() = False Then
+            MsgBox("フィルタ情報を保存できませんでした。", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
 
-        ' The result of WriteFilterCatalog is ignored. The dialog returns OK even when the file
-        ' could not be written.
+        ' The dialog returns OK only when the file was written. Otherwise it stays open.
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -1146,7 +1148,7 @@ Public Class FilterForm
             xml.Save(path)
             Return True
         Catch ex As Exception
-            ' The caller cmdEXEC_Click ignores this value.
+            ' The caller cmdEXEC_Click then keeps the dialog open.
             Return False
         End Try
     End Function
