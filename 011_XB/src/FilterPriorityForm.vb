@@ -90,8 +90,8 @@ Public Class FilterPriorityForm
                 Next
             End If
         End If
-        ' Sorts as strings, so priorities 2, 10 and 1 list as "1", "10", "2".
-        _List.Sort() '整列
+        ' Sorts by numeric value, so priorities 2, 10 and 1 list as "1", "2", "10".
+        _List.Sort(Function(a, b) CInt(a).CompareTo(CInt(b))) '整列
         cobPRIORITY.Items.AddRange(_List.ToArray)
         ' With no items the text stays blank, and OK then asks for a priority.
         If cobPRIORITY.Items.Count > 0 Then cobPRIORITY.SelectedIndex = 0
