@@ -141,9 +141,9 @@ Public Class FindSimilarFileOption
 				ByVal e As System.Windows.Forms.KeyEventArgs _
 			) Handles MyBase.KeyDown
 		If e.KeyCode = Keys.Enter Then
-			' KeyPreview sends keys to the form first, so sender is the form and Enter moves focus
-			' to the next tab stop.
-			Me.SelectNextControl(CType(sender, Control), True, True, True, True)
+			' KeyPreview sends keys to the form first, so sender is the form; Enter moves focus
+			' from the active control to the next tab stop.
+			Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 		End If
 	End Sub
 
