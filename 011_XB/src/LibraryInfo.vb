@@ -255,6 +255,7 @@ Public Class LibraryInfo
 
         ' Callers read Rebuilded after this dialog closes to learn whether a rebuild took place.
         Me.c_Rebuilded = f.Rebuilded
+        f.Dispose()
 
     End Sub
 
