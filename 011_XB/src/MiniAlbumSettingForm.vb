@@ -102,7 +102,8 @@ Public Class MiniAlbumSettingForm
 
   Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
-    CurrentMiniAlbumFileName = MAList(cobMINIALBUM.SelectedIndex).FileName
+    c_Update = Not cmdCANCEL.Enabled
+    If cobMINIALBUM.SelectedIndex <> -1 Then CurrentMiniAlbumFileName = MAList(cobMINIALBUM.SelectedIndex).FileName
     Me.DialogResult = Windows.Forms.DialogResult.OK
     Me.Close()
 
@@ -240,7 +241,7 @@ Public Class MiniAlbumSettingForm
     MA = Nothing
 
     cobMINIALBUM.Items.RemoveAt(currentMAIndex)
-    cobMINIALBUM.SelectedIndex = 0
+    If cobMINIALBUM.Items.Count > 0 Then cobMINIALBUM.SelectedIndex = 0
     cmdCANCEL.Enabled = False
 
   End Sub
