@@ -63,11 +63,20 @@ Public Class PicturePicker
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CurrentViewBoardBitmap = New Bitmap(Me.pnlVIEWBOARD.Width, Me.pnlVIEWBOARD.Height)
         Dim g As Graphics = Graphics.FromImage(Me.CurrentViewBoardBitmap)
-        g.FillRectangle(New SolidBrush(SystemColors.Control), 0, 0, Me.pnlVIEWBOARD.Width, Me.pnlVIEWBOARD.Height)
+        Using br As New SolidBrush(SystemColors.Control)
+            g.FillRectangle(br, 0, 0, Me.pnlVIEWBOARD.Width, Me.pnlVIEWBOARD.Height)
+        End Using
         g.Dispose()
         Me.SelectedItemCount = 0
+        Me.cmdSELECT.Enabled = False
         ' CurrentBmp must be set before the form loads, or the scroll bar is never set up.
         SetScrollBar()
+    End Sub
+    Private Sub Form_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If Not IsNothing(Me.CurrentViewBoardBitmap) Then Me.CurrentViewBoardBitmap.Dispose()
+        Me.CurrentViewBoardBitmap = Nothing
+        If Not IsNothing(Me.CurrentBackGroundBitmap) Then Me.CurrentBackGroundBitmap.Dispose()
+        Me.CurrentBackGroundBitmap = Nothing
     End Sub
     Private Sub SetScrollBar(Optional ByVal count As Integer = 0)
         Dim PaintInfo As csCore.PaintInfo
