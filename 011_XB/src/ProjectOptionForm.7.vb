@@ -367,6 +367,7 @@ Partial Public Class ProjectOptionForm
         ' ShowDialog is modal, so the figures below are read only after the rebuild dialog closes.
         ' They therefore show the rebuilt thumbnails.
         w_rebuild.ShowDialog()
+        w_rebuild.Dispose()
 
         GetThumbnailInfo()
     End Sub
@@ -498,6 +499,8 @@ Partial Public Class ProjectOptionForm
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            fr.Dispose()
         End Try
     End Sub
 #End Region
