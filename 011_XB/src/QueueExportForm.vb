@@ -101,7 +101,7 @@ Public Class QueueExportForm
     '''	<summary>[参照]クリック処理</summary>
     ''************************************************************************************************
     Private Sub cmdREF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdREF.Click
-        Dim OPF As New OpenFileDialog
+        Using OPF As New OpenFileDialog
         ' Appends ".xpf" when the user types a name without an extension.
         OPF.AddExtension = True
         OPF.DefaultExt = "xpf"
@@ -111,5 +111,6 @@ Public Class QueueExportForm
             '設定反映
             Me.txtPROJECT_PATH.Text = OPF.FileName
         End If
+        End Using
     End Sub
 End Class
