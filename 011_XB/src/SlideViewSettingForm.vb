@@ -159,11 +159,11 @@ Public Class SlideViewSettingForm
             ' ShowDialog blocks until the slide form closes, which isKeyClosing lets the Esc key
             ' do, so the cursor is shown again only after the show ends.
             mForm.ShowDialog()
-            Cursor.Show()
 
         Catch ex As Exception
             MsgBox("スライドショーでエラーが発生しました")
         Finally
+            Cursor.Show()
             mForm.Dispose()
             mForm = Nothing
 
