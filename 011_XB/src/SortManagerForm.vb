@@ -49,7 +49,7 @@ Public Class SortManagerForm
         If lsvORDLST.Items.Count = 0 Then MsgBox("並び順を指定してください") : Exit Sub
 
         '■書き込み
-        WriteSortInfoFile()
+        If WriteSortInfoFile() = False Then Exit Sub
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -281,6 +281,7 @@ Public Class SortManagerForm
 
             Return True
         Catch ex As Exception
+            MsgBox("並び順の保存に失敗しました" & vbCrLf & ex.Message)
             Return False
         End Try
 
