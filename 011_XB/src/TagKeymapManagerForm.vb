@@ -259,6 +259,7 @@ Public Class TagKeymapManagerForm
     Private Sub cmdDEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDEL.Click
         Dim keymapInfo As TagKeymapInfo
         Dim index As Integer = cobTAGKEYMAP.SelectedIndex
+        If index < 0 Then Exit Sub
 
         ' Maps of type "system" cannot be deleted.
         If TagKeymapList(index).Type = "system" Then
@@ -360,6 +361,7 @@ Public Class TagKeymapManagerForm
             ' Writing back keeps the change even if TagKeymapInfo is a structure, whose local
             ' would then be a copy.
             TagKeymapList(cobTAGKEYMAP.SelectedIndex) = keymapInfo
+            ProjectEdit.WriteTagKeymapListInfo(TagKeymapPath, TagKeymapList)
 
             ' ListSet sorts again, so the renamed map may move; setting Text below finds it by
             ' name. The file name does not change.
@@ -389,8 +391,8 @@ Public Class TagKeymapManagerForm
             If win.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 TagText = win.TagName
             Else
-                ' Cancelling the tag dialog clears the key's tag instead of keeping the old one.
-                TagText = ""
+                ' Cancelling the tag dialog keeps the key's old tag.
+                Exit Sub
             End If
 
             'キーマップに設定
