@@ -171,6 +171,9 @@ Public Class TagManagerForm
 
         FilterName = ConvFilterValue(FilterName)
 
+        ' Row indexes change with the rebuild, so the selected tag panel is cleared first.
+        lsvTag_MouseDown(lsvTag, Nothing)
+
         ' Clear also drops the columns, so the four designer columns are replaced by these six.
         ' Handlers address sub-items by position: 0 name, 1 group, 3 library, 4 list, 5 memo.
         lsvTag.Clear()
@@ -552,7 +555,7 @@ Public Class TagManagerForm
 
         If Len(txtSEL_ALBUMIDX.Text) = 0 Then Exit Sub
 
-        Dim rc As Rectangle = New Rectangle(0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+        Dim rc As Rectangle = New Rectangle(0, 0, picPreview.ClientSize.Width - 1, picPreview.ClientSize.Height - 1)
 
         Try
 
