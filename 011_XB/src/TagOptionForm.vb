@@ -192,6 +192,7 @@ Public Class TagOptionForm
                 Call Me.lstTAGLINK.Items.Add(TagSelect.TagName)
             End If
         End If
+        TagSelect.Dispose()
     End Sub
 
     Private Sub cmdLINKTAG_DEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLINKTAG_DEL.Click
