@@ -77,6 +77,8 @@ Public Class ThumbnailReBuild
                     ' The rebuild runs on the UI thread; DoEvents keeps the window repainting
                     ' between files.
                     Application.DoEvents()
+                    Dim bmpDist As Bitmap = Nothing
+                    Dim grDist As Graphics = Nothing
                     Try
                         '出力用bitmapを作成 元となる画像ファイルの比率を維持
                         bmpImage = New Bitmap(BookInfo.FullName)
@@ -97,9 +99,9 @@ Public Class ThumbnailReBuild
                         ' 0, and a Bitmap with a zero side throws.
                         If imageWidth = 0 Then imageWidth = 1
                         If imageHeight = 0 Then imageHeight = 1
-                        Dim bmpDist As New Bitmap(imageWidth, imageHeight)
+                        bmpDist = New Bitmap(imageWidth, imageHeight)
 
-                        Dim grDist As Graphics = Graphics.FromImage(bmpDist)
+                        grDist = Graphics.FromImage(bmpDist)
                         grDist.InterpolationMode = Me.c_ThumbnailInterpolationMode
                         grDist.DrawImage(bmpImage, 0, 0, imageWidth, imageHeight)
                         '後始末
@@ -123,6 +125,8 @@ Public Class ThumbnailReBuild
                     Catch ex As Exception
                         MsgBox(BookInfo.FullName & "が不正です")
                     Finally
+                        If grDist IsNot Nothing Then grDist.Dispose()
+                        If bmpDist IsNot Nothing Then bmpDist.Dispose()
                         ImageModules.ImageClose(bmpImage)
                     End Try
                     Me.Refresh()
