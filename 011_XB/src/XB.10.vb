@@ -37,7 +37,7 @@ Partial Public Class XB
                     Case 16, 17
                         tslOBJECT.Text = "キュー"
                     Case 21, 22
-                        tslOBJECT.Text = "キュー"
+                        tslOBJECT.Text = "キーワード"
                     Case 81, 82, 83
                         tslOBJECT.Text = "ゴミ箱"
                     Case 34, 35 'タグツリー/タグボード
@@ -236,10 +236,10 @@ Partial Public Class XB
     Private Function TrimString(ByVal Value As String, ByVal Length As Integer, ByVal RightLength As Integer) As String
         ' Nothing gives a Len of 0, so it is returned unchanged.
         If Len(Value) > Length Then
-            ' Keeps the first Len - RightLength - 1 characters, then "...", then the last
-            ' RightLength. A 30-character name with Length 20 and RightLength 5 keeps characters 1
-            ' to 24, "..." and characters 26 to 30. Length only decides whether this branch runs.
-            Return Mid$(Value, 1, Len(Value) - RightLength - 1) & "..." & Strings.Right(Value, RightLength)
+            ' Keeps the first Length - RightLength - 3 characters, then "...", then the last
+            ' RightLength, so the result is Length characters. A 30-character name with Length 20
+            ' and RightLength 5 keeps characters 1 to 12, "..." and characters 26 to 30.
+            Return Mid$(Value, 1, Length - RightLength - 3) & "..." & Strings.Right(Value, RightLength)
         Else
             Return Value
         End If
@@ -466,7 +466,9 @@ Partial Public Class XB
         ' colour.
         CurrentViewBoardBitmap = New System.Drawing.Bitmap(pnlVIEWBOARD.Width, pnlVIEWBOARD.Height)
         gr = Graphics.FromImage(CurrentViewBoardBitmap)
-        gr.FillRectangle(New SolidBrush(SystemColors.Control), 0, 0, pnlVIEWBOARD.Width, pnlVIEWBOARD.Height)
+        Using br As New SolidBrush(SystemColors.Control)
+            gr.FillRectangle(br, 0, 0, pnlVIEWBOARD.Width, pnlVIEWBOARD.Height)
+        End Using
         gr.Dispose()
 
         LoadSystemSetting()
