@@ -378,8 +378,7 @@ Partial Public Class XB
 
     ''' <summary>
     ''' Imports individual files into a new album. The album name defaults to the current time with
-    ''' hyphens. The folder name uses dots and stops at seconds, so two imports started within the
-    ''' same second get the same LibFileName.
+    ''' hyphens. The folder name uses dots and goes down to milliseconds, like ImportFolder.
     ''' </summary>
     Private Function ImportFiles(ByVal FilePath() As String, Optional ByVal AlbumName As String = "", Optional DeleteOriginal As Boolean = False) As Boolean
         Dim i As Integer
@@ -412,7 +411,7 @@ Partial Public Class XB
             Return False
         End If
 
-        Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss")
+        Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
         Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "/" & LibFileName
         'アルバムを作成
         If Len(AlbumName) = 0 Then
@@ -517,7 +516,7 @@ Partial Public Class XB
             Return False
         End If
 
-        Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss")
+        Dim LibFileName As String = Format(Now, "yyyy.MM.dd.HH.mm.ss.fff")
         Dim LibFolder As String = Me.CurrentProjectLibraryFolder & "/" & LibFileName
         'アルバムを作成
         If Len(AlbumName) = 0 Then

@@ -385,8 +385,6 @@ Public Class MainWindowTests
                 Directory.CreateDirectory(album)
                 File.Copy(Path.Combine(pics, c & ".jpg"), Path.Combine(album, "same.jpg"))
                 sources.Add(Path.Combine(album, "same.jpg"))
-                ' Album IDs are taken from the time to the second.
-                Threading.Thread.Sleep(1100)
                 xb.ImportFilesMethod(c, New List(Of TagSetFileInfo) From {New TagSetFileInfo With {.FilePath = Path.Combine(album, "same.jpg"), .Tag = New List(Of TagInfo)}}, False)
             Next
             Dim queue = CStr(CallPrivate(xb, "QueueAdd", "Best"))
