@@ -90,12 +90,12 @@ Partial Public Class XB
                     frmSplash.PerformStep()
                     ' The position is 1-based: i = 0 of 12 images shows "( 1 / 12 )".
                     frmSplash.Msg = "画像ファイルを保存しています( " & CStr(i + 1) & " / " & CStr(PDF.ImageCount) & " )"
-                    ' On a successful save with nothing imported yet, the album is created. Its
+                    ' On a successful save with no album created yet, the album is created. Its
                     ' folder is named by the current time to the second, and its title is the PDF
                     ' name with every ".pdf" removed ignoring case, e.g. "Scan.PDF" gives "Scan".
                     If PDF.SaveImage(i, CurrentProjectTemporaryFolder, True) Then
                         '新しいアルバムを作る
-                        If cnt = 0 Then
+                        If XMLPath = "" Then
                             'アルバムディレクトリ名生成
                             DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                             'アルバムディレクトリパス生成
@@ -114,8 +114,7 @@ Partial Public Class XB
                             ' ImportFile errors are swallowed so one bad image does not stop the
                             ' rest. cnt counts only imported images, and the temporary copy is
                             ' deleted either way.
-                            ImportFile(NewDirPath, PDF.SavedImagePath, FileDB)
-                            cnt += 1
+                            If ImportFile(NewDirPath, PDF.SavedImagePath, FileDB) Then cnt += 1
                         Catch ex As Exception
                         End Try
                         'ファイルを消す
@@ -134,7 +133,7 @@ Partial Public Class XB
                 Exit Try
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             ' Reached after every Exit Try as well as after a caught exception.
             PDF = Nothing
@@ -275,7 +274,7 @@ Partial Public Class XB
                         ' mode here, so Option Compare decides whether ".ZIP" is removed too.
                         If ZIP.SaveImage(i, CurrentProjectTemporaryFolder) Then
                             '新しいアルバムを作る
-                            If cnt = 0 Then
+                            If XMLPath = "" Then
                                 'アルバムディレクトリ名生成
                                 DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                                 'アルバムディレクトリパス生成
@@ -297,8 +296,7 @@ Partial Public Class XB
                             End If
                             'インポート
                             Try
-                                ImportFile(NewDirPath, ZIP.SavedImagePath, FileDB)
-                                cnt += 1
+                                If ImportFile(NewDirPath, ZIP.SavedImagePath, FileDB) Then cnt += 1
                             Catch ex As Exception
                             End Try
                             'ファイルを消す
@@ -423,7 +421,7 @@ Partial Public Class XB
                             End Try
                             If ret Then
                                 '新しいアルバムを作る
-                                If cnt = 0 Then
+                                If XMLPath = "" Then
                                     'アルバムディレクトリ名生成
                                     DirName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                                     'アルバムディレクトリパス生成
@@ -439,8 +437,7 @@ Partial Public Class XB
                                 End If
                                 'インポート
                                 Try
-                                    ImportFile(NewDirPath, arc.SavedImagePath, FileDB)
-                                    cnt += 1
+                                    If ImportFile(NewDirPath, arc.SavedImagePath, FileDB) Then cnt += 1
                                 Catch ex As Exception
                                 End Try
                                 'ファイルを消す
