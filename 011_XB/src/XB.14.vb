@@ -178,7 +178,7 @@ Partial Public Class XB
                     If NETLib.SaveImage(i, TempFolder) = True Then
 
                         'アルバム作成
-                        If ImportFileCount = 0 Then
+                        If CatalogFile = "" Then
                             ' The folder name is the import time to the second, in the form
                             ' year.month.day.hour.minute.second.
                             AlbumFolder = Format(Now, "yyyy.MM.dd.HH.mm.ss")
@@ -200,13 +200,14 @@ Partial Public Class XB
                             xdmat.Load(CatalogFile)
                         End If
 
-                        ' An image whose import throws is only left uncounted. Its temporary file
+                        ' An image whose import fails is only left uncounted. Its temporary file
                         ' is still deleted, and the shortfall is reported after the loop.
                         Try
                             'イメージファルをコピー
-                            ImportFile(CatalogFolder, NETLib.SavedImagePath, xdmat)
-                            'カウントアップ
-                            ImportFileCount += 1
+                            If ImportFile(CatalogFolder, NETLib.SavedImagePath, xdmat) Then
+                                'カウントアップ
+                                ImportFileCount += 1
+                            End If
                         Catch ex As Exception
 
                         End Try
@@ -260,6 +261,18 @@ Partial Public Class XB
                         End Select
                     End If
 
+                Else
+                    Select Case WindowMode
+                        Case xbWindowMode.Window, _
+                            xbWindowMode.Window
+                            MsgBox(NETLib.ImageCount & "枚の画像情報が保存出来ませんでした。")
+                        Case xbWindowMode.Notify
+                            NotifyIcon1.BalloonTipTitle = "エラー"
+                            NotifyIcon1.BalloonTipText = NETLib.ImageCount & "枚の画像情報が保存出来ませんでした。"
+                            NotifyIcon1.ShowBalloonTip(500)
+
+                    End Select
+                    Exit Try
                 End If
 
             Else
@@ -299,9 +312,9 @@ Partial Public Class XB
             Return False
         Finally
             NETLib = Nothing
-            ' The splash form exists only when not Silent, so it is closed under the same
-            ' condition.
-            If Not Silent Then
+            ' The splash form exists only when not Silent and once it has been created, so it is
+            ' closed only then.
+            If Not Silent AndAlso frmSplash IsNot Nothing Then
                 frmSplash.Close()
                 frmSplash.Dispose()
                 frmSplash = Nothing
