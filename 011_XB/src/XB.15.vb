@@ -217,11 +217,11 @@ Partial Public Class XB
                     Info.HistoryAdd = DefHisAdd
                     Info.HistoryCheck = DefHisCheck
                     Info.isFilter = DefIsFilter
-                    Info.Filter = DefFilter
+                    Info.Filter = New List(Of csCore.HTTPImportFilterInfo)(DefFilter)
                     Info.isNameFilter = DefIsFilterName
-                    Info.NameFilter = DefFilterName
+                    Info.NameFilter = New List(Of csCore.HTTPImportFilterInfo)(DefFilterName)
                     Info.Encoding = DefEncoding
-                    Info.Extension = DefExtension
+                    Info.Extension = New List(Of String)(DefExtension)
                     Info.TagADownload = DefTagADownload
                     Info.TagImgDownload = DefTagImgDownload
                     InfoList.Add(Info)
@@ -286,11 +286,11 @@ Partial Public Class XB
                                     Info.HistoryAdd = DefHisAdd
                                     Info.HistoryCheck = DefHisCheck
                                     Info.isFilter = DefIsFilter
-                                    Info.Filter = DefFilter
+                                    Info.Filter = New List(Of csCore.HTTPImportFilterInfo)(DefFilter)
                                     Info.isNameFilter = DefIsFilterName
-                                    Info.NameFilter = DefFilterName
+                                    Info.NameFilter = New List(Of csCore.HTTPImportFilterInfo)(DefFilterName)
                                     Info.Encoding = DefEncoding
-                                    Info.Extension = DefExtension
+                                    Info.Extension = New List(Of String)(DefExtension)
                                     Info.TagADownload = DefTagADownload
                                     Info.TagImgDownload = DefTagImgDownload
                                     InfoList.Add(Info)
