@@ -607,6 +607,7 @@ Partial Public Class XB
 
             pnlVIEWBOARD.Refresh()
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MessageBox.Show(ex.Message)
         End Try
     End Sub
