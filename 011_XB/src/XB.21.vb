@@ -345,6 +345,7 @@ Partial Public Class XB
                 Dim PicNo As Integer
 
                 Dim cnt As Integer = 0
+                Dim FailCnt As Integer = 0
                 Dim MaxCnt As Integer = SelectedItemCount '(一覧に格納されているトータルの画像数)
 
                 'メッセージ専用フォームを生成してメッセージを表示する
@@ -384,8 +385,8 @@ Partial Public Class XB
                     ImageClose(dsCurrentBmp(Val(PicNo)).SourceBmp)
                     ImageClose(dsCurrentBmp(Val(PicNo)).ThumbBmp)
 
-                    ' A picture that fails to move is skipped silently and the loop continues. It
-                    ' is still counted and still removed from the display afterwards.
+                    ' A picture that fails to move is skipped and counted, and the loop continues.
+                    ' It is reported after the loop and still removed from the display afterwards.
                     Try
                         If DisplayType = xbFindType.Album Then
 
@@ -397,6 +398,7 @@ Partial Public Class XB
 
                         End If
                     Catch ex As Exception
+                        FailCnt = FailCnt + 1
                     End Try
 
                 Next
@@ -422,6 +424,10 @@ Partial Public Class XB
                 frmSplash.Close()
                 frmSplash.Dispose()
                 frmSplash = Nothing
+
+                If FailCnt > 0 Then
+                    MsgBox("移動できなかった画像があります( " & FailCnt & " 件 )")
+                End If
 
                 '削除処理
                 DeleteSelectedItemDim(False)
@@ -520,6 +526,11 @@ Partial Public Class XB
                 End If
 
             Catch ex As Exception
+                If Not IsNothing(frmSplash) Then
+                    frmSplash.Close()
+                    frmSplash.Dispose()
+                    frmSplash = Nothing
+                End If
                 MessageBox.Show(ex.Message)
             End Try
 
@@ -676,6 +687,7 @@ Partial Public Class XB
             Dim PicNo As Integer
 
             Dim cnt As Integer = 0
+            Dim FailCnt As Integer = 0
             Dim MaxCnt As Integer = SelectedItemCount '(一覧に格納されているトータルの画像数)
 
             'メッセージ専用フォームを生成してメッセージを表示する
@@ -710,7 +722,7 @@ Partial Public Class XB
                 ImageClose(dsCurrentBmp(Val(PicNo)).SourceBmp)
                 ImageClose(dsCurrentBmp(Val(PicNo)).ThumbBmp)
 
-                ' A failing picture is skipped silently, as in the new-album move.
+                ' A failing picture is skipped, counted and reported, as in the new-album move.
                 Try
                     If DisplayType = xbFindType.Album Then
 
@@ -722,6 +734,7 @@ Partial Public Class XB
 
                     End If
                 Catch ex As Exception
+                    FailCnt = FailCnt + 1
                 End Try
 
             Next
@@ -742,6 +755,10 @@ Partial Public Class XB
             frmSplash.Close()
             frmSplash.Dispose()
             frmSplash = Nothing
+
+            If FailCnt > 0 Then
+                MsgBox("移動できなかった画像があります( " & FailCnt & " 件 )")
+            End If
 
             '削除処理
             DeleteSelectedItemDim(False)
@@ -829,6 +846,11 @@ Partial Public Class XB
             End If
 
         Catch ex As Exception
+            If Not IsNothing(frmSplash) Then
+                frmSplash.Close()
+                frmSplash.Dispose()
+                frmSplash = Nothing
+            End If
             MessageBox.Show(ex.Message)
         End Try
 
