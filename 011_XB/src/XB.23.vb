@@ -589,7 +589,7 @@ Partial Public Class XB
             Me.Activate()
         End If
 
-        Return False
+        Return True
 
     End Function
 
