@@ -142,7 +142,9 @@ Partial Public Class XB
                 ProjectViewBoardBitmap = New Bitmap(pnlVIEWBOARD.Width, pnlVIEWBOARD.Height)
 
                 Dim g = Graphics.FromImage(ProjectViewBoardBitmap)
-                g.FillRectangle(New SolidBrush(BackColor), New Rectangle(0, 0, ProjectViewBoardBitmap.Width, ProjectViewBoardBitmap.Height))
+                Using br As New SolidBrush(BackColor)
+                    g.FillRectangle(br, New Rectangle(0, 0, ProjectViewBoardBitmap.Width, ProjectViewBoardBitmap.Height))
+                End Using
                 g.Dispose()
             End If
         ElseIf vbType = "3" Then
@@ -154,9 +156,11 @@ Partial Public Class XB
                     ImageClose(CurrentViewBoardBitmap)
                     ImageClose(CurrentBackGroundBitmap)
                     ImageClose(ProjectViewBoardBitmap)
-                    Dim fs As New IO.FileStream(FilePath, IO.FileMode.Open, IO.FileAccess.Read)
-                    ProjectViewBoardBitmap = DirectCast(Bitmap.FromStream(fs), Bitmap)
-                    fs.Close()
+                    Using fs As New IO.FileStream(FilePath, IO.FileMode.Open, IO.FileAccess.Read)
+                        Using img As Image = Bitmap.FromStream(fs)
+                            ProjectViewBoardBitmap = New Bitmap(img)
+                        End Using
+                    End Using
 
                 End If
             End If
@@ -583,7 +587,9 @@ Partial Public Class XB
         DispFileLimitMiniAlbum = CInt(Val(ReadConfig(CurrentProjectPath, "DispFile Limit MiniAlbum")))
         '<Thumbnail Size>
         '[Thumbnail Size]
-        CurrentProjectThumbnailSize = CInt(ReadConfig(CurrentProjectPath, "Thumbnail Size"))
+        CurrentProjectThumbnailSize = CInt(Val(ReadConfig(CurrentProjectPath, "Thumbnail Size")))
+        ' A missing size takes the 320 that a new project is given.
+        If CurrentProjectThumbnailSize = 0 Then CurrentProjectThumbnailSize = 320
         ' A zero, missing or non-numeric quality is saved as "80" before it is read back on the
         ' next line.
         If Val(ReadConfig(CurrentProjectPath, "Thumbnail Quality")) = 0 Then
