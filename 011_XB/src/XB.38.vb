@@ -120,13 +120,13 @@ Partial Public Class XB
     xmlIndexFileName = CurrentProjectIndexFolder + "/tag/" + tagID + ".xif"
     xmlIndexDoc = New XmlDocument
     xmlIndexDoc.XmlResolver = Nothing
-    xmlIndexDoc.Load(xmlIndexFileName)
     ' Each album's catalog is loaded once and kept here, so edits for all its files build up in
     ' one document and are written only at the end.
     catalogDocumentCash = New Hashtable
     catalogDocument = New XmlDocument
 
     Try
+      xmlIndexDoc.Load(xmlIndexFileName)
       Dim libAlName As String
       Dim libAlNameOld As String
       libAlNameOld = ""
@@ -160,12 +160,12 @@ Partial Public Class XB
               System.Windows.Forms.Application.DoEvents()
               frmSplash.PerformStep()
               frmSplash.Msg = "システムキーを更新しています( " + CStr(cnt) + " / " + txtMax + " )"
+              Dim fs As FileStream = Nothing
               ' If decoding or a pixel read fails, Key keeps its old value, but the file is still
               ' counted.
               Try
-                Dim fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                fs = New FileStream(fileName, FileMode.Open, FileAccess.Read)
                 bmp = CType(Bitmap.FromStream(fs, True, True), Bitmap)
-                fs.Close()
                 ' Centre pixel by truncation, e.g. 101 x 75 gives (50, 37).
                 Dim PosX As Integer = CInt(Fix(bmp.Width / 2))
                 Dim PosY As Integer = CInt(Fix(bmp.Height / 2))
@@ -184,6 +184,7 @@ Partial Public Class XB
 
               End Try
               ImageClose(bmp)
+              If fs IsNot Nothing Then fs.Close()
               ' cnt starts at 1 for the progress text, so cnt - 1 is the number of files
               ' processed.
               cnt += 1
@@ -272,11 +273,11 @@ Partial Public Class XB
     xmlIndexFileName = CurrentProjectIndexFolder + "/tag/" + tagID + ".xif"
     xmlIndexDoc = New XmlDocument
     xmlIndexDoc.XmlResolver = Nothing
-    xmlIndexDoc.Load(xmlIndexFileName)
     catalogDocumentCash = New Hashtable
     catalogDocument = New XmlDocument
 
     Try
+      xmlIndexDoc.Load(xmlIndexFileName)
       Dim libAlName As String
       Dim libAlNameOld As String
       libAlNameOld = ""
@@ -307,10 +308,10 @@ Partial Public Class XB
               System.Windows.Forms.Application.DoEvents()
               frmSplash.PerformStep()
               frmSplash.Msg = "システムキーを更新しています( " + CStr(cnt) + " / " + txtMax + " )"
+              Dim fs As FileStream = Nothing
               Try
-                Dim fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                fs = New FileStream(fileName, FileMode.Open, FileAccess.Read)
                 bmp = CType(Bitmap.FromStream(fs, True, True), Bitmap)
-                fs.Close()
                 Dim PosX As Integer = CInt(Fix(bmp.Width / 2))
                 Dim PosY As Integer = CInt(Fix(bmp.Height / 2))
 
@@ -343,6 +344,7 @@ Partial Public Class XB
 
               End Try
               ImageClose(bmp)
+              If fs IsNot Nothing Then fs.Close()
               cnt += 1
               Exit For
             End If
