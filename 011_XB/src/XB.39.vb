@@ -43,11 +43,11 @@ Partial Public Class XB
 
         Dim IndexFilePath As String = CurrentProjectIndexFolder & "/tag/" & CurrentTagName & ".xif"
         Dim xmlTAGSetting As New Xml.XmlDocument
-        xmlTAGSetting.Load(IndexFilePath)
         Dim xmlLibSetting As Xml.XmlDocument
         Dim htLibSetting As New Hashtable
         xmlLibSetting = New Xml.XmlDocument
         Try
+            xmlTAGSetting.Load(IndexFilePath)
             Dim LibSetFileName As String = ""
 
             Dim nxndTAGMain As Xml.XmlNode
@@ -92,13 +92,13 @@ Partial Public Class XB
                             frmSplash.Msg = "システムキーを更新しています( " & CStr(IndexCount) & " / " & TotalTagItemCount & " )"
 
                             Dim bmp As System.Drawing.Bitmap
+                            Dim fs As FileStream = Nothing
 
                             ' If reading or sampling one image fails, its Key is left unchanged
                             ' and the loop goes on. The item is still counted.
                             Try
-                                Dim fs As New FileStream(OpenSourceFilePath, FileMode.Open, FileAccess.Read)
+                                fs = New FileStream(OpenSourceFilePath, FileMode.Open, FileAccess.Read)
                                 bmp = System.Drawing.Image.FromStream(fs, True, True)
-                                fs.Close()
 
                                 ' These are half the width and half the height. Nine points are
                                 ' sampled: the four corners, the centre and the four quarter
@@ -151,6 +151,7 @@ Partial Public Class XB
                             Catch ex As Exception
                             End Try
                             ImageClose(bmp)
+                            If fs IsNot Nothing Then fs.Close()
                             IndexCount += 1
                             Exit For
                         End If
@@ -218,6 +219,7 @@ Partial Public Class XB
         frmTRF.OldTagName = CurrentTagVisibleName
         If frmTRF.ShowDialog() = Windows.Forms.DialogResult.OK Then
             NewTagName = frmTRF.TagName
+            frmTRF.Dispose()
             frmTRF = Nothing
             If MsgBox("タグ【" & CurrentTagVisibleName & "】を【" & NewTagName & "】に置換します" & vbNewLine & "宜しいですか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2) = MsgBoxResult.Cancel Then Exit Sub
 
@@ -314,7 +316,7 @@ Partial Public Class XB
                         ' passed as shown.
                         DeleteSelectedItemDim(False)
                     Else
-                        If NewTagIsEmpty Then
+                        If GetTagInfoIndex(NewTagName, TagList) <> -1 Then
                             Dim tidx As Integer = GetTagInfoIndex(NewTagName, TagList)
                             Dim tinfo As TagInfo = TagList.Item(tidx)
                             tinfo.LibraryVisible = True
@@ -374,6 +376,8 @@ Partial Public Class XB
             Me.Cursor = Cursors.Default
             Me.Enabled = True : Processing = False
             pnlVIEWBOARD.Refresh()
+        Else
+            frmTRF.Dispose()
         End If
     End Sub
 
