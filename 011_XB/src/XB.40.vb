@@ -417,6 +417,12 @@ Partial Public Class XB
             Return True
 
         Catch ex As Exception
+            If frmSplash IsNot Nothing Then
+                frmSplash.Close()
+                frmSplash.Dispose()
+                frmSplash = Nothing
+            End If
+            MessageBox.Show(ex.Message)
             Return False
         End Try
 
@@ -746,7 +752,19 @@ Partial Public Class XB
 
             AlbumFolder = dsCurrentBmp(CInt(b)).FileInfo.AlbumId
             Dim org As New System.IO.FileStream(dsCurrentBmp(CInt(b)).FileInfo.FolderPath & "/" & dsCurrentBmp(CInt(b)).FileInfo.FileName, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim oImage As Drawing.Bitmap = CType(Drawing.Bitmap.FromStream(org, True, True), Drawing.Bitmap)
+            Dim oImage As Drawing.Bitmap
+            Try
+                oImage = CType(Drawing.Bitmap.FromStream(org, True, True), Drawing.Bitmap)
+            Catch ex As Exception
+                org.Close()
+                Me.Cursor = System.Windows.Forms.Cursors.Default
+                frmSplash.Close()
+                frmSplash.Dispose()
+                frmSplash = Nothing
+                Me.pnlVIEWBOARD.Refresh()
+                MessageBox.Show(ex.Message)
+                Exit Sub
+            End Try
             org.Close()
 
             Dim cSize As Drawing.Size
