@@ -161,6 +161,7 @@ Partial Public Class XB
                 pnlVIEWBOARD.Refresh()
             End If
         End If
+        frmProjectOption.Dispose()
     End Sub
 
     Private Sub OpenSystemOptionForm()
@@ -172,6 +173,7 @@ Partial Public Class XB
             Call LoadSystemSetting()
             pnlVIEWBOARD.Refresh()
         End If
+        frmSystemOption.Dispose()
     End Sub
 
     ''' <summary>
@@ -210,6 +212,7 @@ Partial Public Class XB
         If frmSlide.ShowDialog = Windows.Forms.DialogResult.OK Then
             '設定を取得
         End If
+        frmSlide.Dispose()
     End Sub
 
     Private Sub OpenEditerForm()
@@ -278,6 +281,7 @@ Partial Public Class XB
             Me.Visible = False
             frmEditer.ShowDialog()
             Me.Visible = True
+            frmEditer.Dispose()
         ElseIf app1Option = "2" Then
             Me.Enabled = False
             Me.Cursor = Cursors.WaitCursor
@@ -354,6 +358,7 @@ Partial Public Class XB
         If frmPrint.ShowDialog = Windows.Forms.DialogResult.OK Then
             '設定を取得
         End If
+        frmPrint.Dispose()
     End Sub
 
     Private Sub tsmTRUSH_ORGALBUM_RECOVERY_Click(sender As System.Object, e As System.EventArgs) Handles tsmTRUSH_ORGALBUM_RECOVERY.Click
