@@ -493,6 +493,15 @@ Partial Public Class XB
             Me.Processing = False
             Me.Enabled = True
         Catch ex As Exception
+            If frmSplash IsNot Nothing Then
+                frmSplash.Visible = False
+                Me.Activate()
+                frmSplash.Close()
+                frmSplash.Dispose()
+                frmSplash = Nothing
+            End If
+            Me.Processing = False
+            Me.Enabled = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
