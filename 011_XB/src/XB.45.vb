@@ -43,7 +43,7 @@ Partial Public Class XB
         s = InputBox("ファイル名を指定して下さい", "曖昧指定検索")
         If Len(s) = 0 Then Exit Sub
         For idx = 0 To lsvMAIN.Items.Count - 1
-            lsvMAIN.Items(idx).Selected = True
+            lsvMAIN.Items(idx).Selected = False
         Next
 
         ' The form stays disabled while DoEvents runs inside the loop, so clicks cannot start a
@@ -344,6 +344,13 @@ Partial Public Class XB
                     ' The view is rebuilt so the list shows the names now stored in the catalog.
                     cmdEXEC_Click(cmdEXEC, New System.EventArgs())
                 Catch ex As Exception
+                    If Not IsNothing(frmSplash) Then
+                        frmSplash.Close()
+                        frmSplash.Dispose()
+                        frmSplash = Nothing
+                    End If
+                    Processing = False
+                    Me.Enabled = True
                     MessageBox.Show(ex.Message)
                 End Try
 
@@ -457,6 +464,13 @@ Partial Public Class XB
 
             End If
         Catch ex As Exception
+            mnuFILTER_NONE.Checked = True
+            mnuFILTER_SET1.Checked = False
+            isFiltering = False
+            Processing = False
+            Enabled = True
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -528,12 +542,17 @@ Partial Public Class XB
                 Else
                     ' The fallback path reruns the normal display with filtering switched off.
                     mnuFILTER_NONE.Checked = True
+                    mnuFILTER_SET1.Checked = False
                     mnuFILTER_SET2.Checked = False
+                    mnuFILTER_SET3.Checked = False
                     isFiltering = False
                     cmdEXEC_Click(sender, New System.EventArgs())
                 End If
             End If
         Catch ex As Exception
+            Processing = False
+            Enabled = True
+            Cursor = Cursors.Default
             MessageBox.Show(ex.Message)
         End Try
     End Sub
