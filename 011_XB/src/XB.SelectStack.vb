@@ -105,7 +105,7 @@ Partial Public Class XB
 
     Dim lst As New List(Of csFileInfo)
     Me.CurrentSelectStackFiles = lst
-    Select Case Me.SelectStackNo
+    Select Case No
       Case 1
         SelectStackFiles1 = lst
       Case 2
@@ -124,12 +124,14 @@ Partial Public Class XB
     Me.Cursor = Cursors.Default
   End Sub
   Private Sub SelectStackRename()
-    With New SelectStackRenameForm
-      .ProjectPath = CurrentProjectPath
-      If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-        SelectStackStateDisp()
-      End If
-    End With
+    Using frm As New SelectStackRenameForm
+      With frm
+        .ProjectPath = CurrentProjectPath
+        If .ShowDialog() = Windows.Forms.DialogResult.OK Then
+          SelectStackStateDisp()
+        End If
+      End With
+    End Using
   End Sub
 
 #End Region
