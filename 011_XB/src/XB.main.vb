@@ -23,7 +23,7 @@ Partial Public Class XB
 
     e.Graphics.Clear(Me.BackColor)
 
-    Dim pnlOBJECTSize As New Rectangle(0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+    Dim pnlOBJECTSize As New Rectangle(0, 0, Me.pnlOBJECT.ClientSize.Width - 1, Me.pnlOBJECT.ClientSize.Height - 1)
     ' The labels are blanked first so every early exit below leaves them empty rather than showing
     ' the previous item.
     lblOBJECTVIEW_NAME.Text = ""
@@ -237,6 +237,7 @@ Partial Public Class XB
     Me.Cursor = Cursors.WaitCursor
     Me.Enabled = False
     Processing = True
+    Try
 
     Dim fls As New List(Of csFileInfo)
 
@@ -361,9 +362,16 @@ Partial Public Class XB
       SaveState(Me.DisplayType, Nothing)
     End If
 
-    Processing = False
-    Me.Enabled = True
-    Me.Cursor = Cursors.Default
+    Finally
+      If Not IsNothing(frmSplash) Then
+        frmSplash.Close()
+        frmSplash.Dispose()
+        frmSplash = Nothing
+      End If
+      Processing = False
+      Me.Enabled = True
+      Me.Cursor = Cursors.Default
+    End Try
   End Sub
 
 #End Region
