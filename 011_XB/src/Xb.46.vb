@@ -107,6 +107,13 @@ Partial Public Class XB
             pnlVIEWBOARD.Refresh()
             pnlOBJECT.Refresh()
         Catch ex As Exception
+            If (NoRefresh) Then
+            Else
+                Processing = False
+                Enabled = True
+            End If
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub DisableFilter()
@@ -228,8 +235,12 @@ Partial Public Class XB
                 Exit Sub
             End If
             Dim aFORM As New Forms.CreateQueue()
-            If aFORM.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If aFORM.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                aFORM.Dispose()
+                Exit Sub
+            End If
             Dim aQueueName As String = aFORM.QueueName
+            aFORM.Dispose()
             aFORM = Nothing
 
             ' QueueAdd returns the ID that names the new queue file that the items are added to.
@@ -392,8 +403,12 @@ Partial Public Class XB
                 Exit Sub
             End If
             Dim aFORM As New Forms.CreateQueue()
-            If aFORM.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If aFORM.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                aFORM.Dispose()
+                Exit Sub
+            End If
             Dim aQueueName As String = aFORM.QueueName
+            aFORM.Dispose()
             aFORM = Nothing
 
             Dim aQueueID As String = QueueAdd(aQueueName)
@@ -629,6 +644,8 @@ Partial Public Class XB
             Me.Activate()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Enabled = True
+            Processing = False
         End Try
     End Sub
 
