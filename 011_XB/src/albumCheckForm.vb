@@ -101,12 +101,12 @@ Public Class AlbumCheckForm
                 If (Len(al.AlbumName) = 0) Then
                     ' 何もしない
                 Else
+                    all = all + 1
+                    itml = itml + al.Count
                     ' When the box is checked, only albums whose recorded count differs from the
                     ' counted files are listed.
                     If (chkDISP_ERR_ONLY.Checked = False) OrElse (chkDISP_ERR_ONLY.Checked = True AndAlso al.Count <> al.LibraryFileCount) Then
 
-                        all = all + 1
-                        itml = itml + al.Count
                         lvi = New ListViewItem(al.AlbumName)
                         ' Tag keeps the index into AlbumList, not the row position, because
                         ' skipped and filtered albums leave gaps between the two.
@@ -130,7 +130,7 @@ Public Class AlbumCheckForm
                 End If
             Next
         End If
-        ' File totals add up the recorded counts of the listed rows, not the counted files.
+        ' File totals add up the recorded counts of the listed rows and of all albums.
         Me.Text = "アルバムの監査　　(アルバム数: " & Format(cnt, "#,##0") & " / " & Format(all, "#,##0") & " )　　(ファイル数: " & Format(itmc, "#,##0") & " / " & Format(itml, "#,##0") & " )"
 
     End Sub
