@@ -91,6 +91,11 @@ Partial Public Class XB
             tsbTREEVISIBLE_1.Enabled = True
             tsbTREEVISIBLE_2.Enabled = True
             tsbTREEVISIBLE_3.Enabled = True
+            If ToolForm_Library.Controls.Contains(pnlMAIN) Then
+                ToolForm_Library.Controls.Remove(pnlMAIN)
+                TableLayoutPanel3.Controls.Add(pnlMAIN)
+                LibraryViewDispSet(LibraryViewVisibleType)
+            End If
             ToolForm_Library.Dispose()
 
             ToolForm_Library = Nothing
@@ -255,6 +260,7 @@ Partial Public Class XB
 
     Private Sub tsmPICTURE_FINDDUPLICATIONFILE_Click(sender As System.Object, e As System.EventArgs) Handles tsmPICTURE_FINDDUPLICATIONFILE.Click
         Dim htDuplicate As New Hashtable
+        Dim htHash As New Hashtable
 
         Dim mc(0) As dsMACriteria
 
@@ -274,6 +280,9 @@ Partial Public Class XB
                        "「ファイル情報の更新」コマンドを実行してください")
                 Exit Sub
             End If
+
+            If htHash.ContainsKey(htFFI.Hash) Then Continue For
+            htHash.Add(htFFI.Hash, Nothing)
 
             mc(0).TypeName = "hash"
             mc(0).Value = htFFI.Hash
@@ -332,6 +341,7 @@ Partial Public Class XB
         Dim ffof As New FindSimilarFileOption
         ffof.CurrentProjectDataFolder = CurrentProjectDataFolder
         If ffof.ShowDialog() = DialogResult.Cancel Then
+            ffof.Dispose()
             Exit Sub
         End If
 
@@ -355,6 +365,7 @@ Partial Public Class XB
         ' Range and error range from the dialog travel with the image criterion.
         mcc(1).nOption1 = ffof.range
         mcc(1).nOption2 = ffof.errorrange
+        ffof.Dispose()
         ffof = Nothing
 
         Dim fs As FileStream
@@ -376,12 +387,14 @@ Partial Public Class XB
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
         Finally
-            ' The image is released here even when FindFile throws; that exception is swallowed.
+            ' The image is released here even when FindFile throws.
             ImageClose(mcc(1).Image)
         End Try
 
-        If AllItemCount = 0 Then
+        If htSimilar.Count = 0 Then
             MsgBox("類似画像はありません")
             Exit Sub
         End If
