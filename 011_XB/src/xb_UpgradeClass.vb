@@ -191,8 +191,8 @@ Public Class UpgradeClass_1104
 			frmSplash.prgMaximum = Directory.GetDirectories(Me.LibraryFolderPath).Count
 			LibraryUpd()
 
-			CatalogModules.WriteConfig(Me.ProjectPath, "Project Version", "1.1.0.3")
-			CatalogModules.WriteConfig(Me.ProjectPath, "Project Readerble Version", "1.1.0.3")
+			CatalogModules.WriteConfig(Me.ProjectPath, "Project Version", "1.1.0.4")
+			CatalogModules.WriteConfig(Me.ProjectPath, "Project Readerble Version", "1.1.0.4")
 
 			c_MSG = ""
 			c_MSG &= vbCrLf
