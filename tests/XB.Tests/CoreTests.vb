@@ -78,6 +78,17 @@ Public Class CoreTests
         Assert.Empty(CoreModules.GetFilterCatalog(folder, "projectfilter.xif"))
     End Sub
 
+    ' A user sort file that SortManagerForm saved with every criterion removed reads back with
+    ' none, in either direction.
+    <Fact>
+    Public Sub EmptyUserSortReadsBackInEitherDirection()
+        Dim folder = NewFolder()
+        File.WriteAllText(Path.Combine(folder, "usersort.xaf"), "<root />")
+        For Each ascending In {True, False}
+            Assert.Null(SortModules.GetUserSortInfo(folder, "usersort.xaf", ascending).SortParam)
+        Next
+    End Sub
+
     <Fact>
     Public Sub TagIsAddedToAndRemovedFromItsIndex()
         Dim index = NewFolder()

@@ -139,6 +139,7 @@ Public Class LibsTests
     Public Sub XbZipListsAndExtractsThePictures()
         Dim folder = NewFolder(), src = Path.Combine(folder, "pics")
         WritePictures(src)
+        File.WriteAllText(Path.Combine(src, "note.jp"), "not a picture either")
         Run("zip", "-q -r album.zip pics", folder)
         Run("zip", "-q -0 album.zip pics/a.jpg", folder)
         Dim zip As New xbZIPLib(Path.Combine(folder, "album.zip"))
