@@ -127,6 +127,15 @@ Public Class LibsTests
             Assert.Equal("2020:01:02 03:04:05", exif.dsExif.First(Function(x) x.ID = enExif.DateTimeOriginal).Value)
             Assert.Equal(If(big, enExifByteOrder.BigEndian, enExifByteOrder.LittleEndian), exif.ByteOrder)
         Next
+        ' An X resolution of 72/1 dpi reads as 72.
+        Using bmp As New Bitmap(ExifJpeg(folder, False))
+            Dim item = bmp.PropertyItems(0)
+            item.Id = enExif.XResolution : item.Type = 5 : item.Value = New Byte() {72, 0, 0, 0, 1, 0, 0, 0} : item.Len = 8
+            bmp.SetPropertyItem(item)
+            Dim exif As New ExifLib()
+            Assert.True(exif.LoadExif(bmp))
+            Assert.Equal("72", exif.dsExif.First(Function(x) x.ID = enExif.XResolution).Value)
+        End Using
         Dim plain = Path.Combine(folder, "plain.jpg")
         File.WriteAllBytes(plain, Picture(Imaging.ImageFormat.Jpeg))
         Assert.False(New ExifLib().LoadExif(plain))
