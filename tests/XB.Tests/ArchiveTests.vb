@@ -46,6 +46,11 @@ Public Class ArchiveTests
         Next
         Assert.Equal("album", arc.FileName)
         Assert.True(IsPicture(Path.Combine(dest, "b.png"), 20))
+        ' Only the extension is cut from the archive's name.
+        Dim dotted = Path.Combine(folder, "my.album." & kind)
+        IO.File.Move(file, dotted)
+        Assert.True(arc.SaveImages(dotted, dest, 0))
+        Assert.Equal("my.album", arc.FileName)
     End Sub
 
     ' A password-protected ZIP asks for the password: the right one imports, a wrong one is
