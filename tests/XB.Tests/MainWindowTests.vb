@@ -480,4 +480,52 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' 全選択 with the multiple selection that the system options offer (File Select Option 2).
+    Private Shared Sub SelectAll(xb As Global.XB.XB)
+        GetType(Global.XB.XB).GetField("FileSelectOption", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, "2")
+        xb.tsbFILESELECTALL.PerformClick()
+    End Sub
+
+    ' 重複画像検索 with every picture selected shows each group of equal pictures once.
+    <Fact>
+    Public Sub DuplicateSearchShowsEachGroupOnce()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            Dim pics = ThreePictures()
+            File.Copy(Path.Combine(pics, "Red.jpg"), Path.Combine(pics, "Red2.jpg"))
+            ImportByMenu(xb, pics)
+            PressKey(xb, 0, Keys.Return)
+            SelectAll(xb)
+            Assert.Empty(Answering(Sub() CallPrivate(xb, "tsmPICTURE_FINDDUPLICATIONFILE_Click", xb, EventArgs.Empty), Sub(f As Global.XB.UpgradeReportForm) f.Close()))
+            ' A group is followed by an empty slot, a tile without a file.
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp").Where(Function(b) b.FileName IsNot Nothing)
+            Assert.Equal({"Red.jpg", "Red2.jpg"}, board.Select(Function(b) b.FileName).OrderBy(Function(n) n))
+        End Using
+    End Sub
+
+    ' The library panel floated into its own window by 分離 docks again by a second click.
+    <Fact>
+    Public Sub FloatedLibraryPanelDocksAgain()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            xb.tsbTREE_FLOAT.PerformClick()
+            xb.tsbTREE_FLOAT.PerformClick()
+            Assert.False(xb.pnlMAIN.IsDisposed)
+            Assert.Same(xb.TableLayoutPanel3, xb.pnlMAIN.Parent)
+        End Using
+    End Sub
+
+    ' Select stack 1 holds the pictures and stack 2 is in use: resetting stack 1 empties it.
+    <Fact>
+    Public Sub ResettingAnotherSelectStackEmptiesThatStack()
+        Using xb = StartXB()
+            OpenAlbum(xb)
+            CallPrivate(xb, "SelectStackChange", 1, False)
+            SelectAll(xb)
+            CallPrivate(xb, "SelectStackChange", 2, True)
+            Answering(Sub() CallPrivate(xb, "SelectStackReset", 1), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            Assert.Empty(Field(Of List(Of csFileInfo))(xb, "SelectStackFiles1"))
+        End Using
+    End Sub
+
 End Class
