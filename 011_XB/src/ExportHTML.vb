@@ -159,8 +159,12 @@ Public Class ExportHTML
                     Dim fName2 As String = bmp.FileInfo.FileName
                     '//同じファイル名が存在したら、数字付加
                     Do While IO.File.Exists(imgPath & fName2)
-                        fName2 = Mid(fName, 1, InStrRev(fName, ".") - 1)
-                        fName2 = fName2 & "(" & n & ")" & Mid(fName, InStrRev(fName, "."))
+                        If InStrRev(fName, ".") = 0 Then
+                            fName2 = fName & "(" & n & ")"
+                        Else
+                            fName2 = Mid(fName, 1, InStrRev(fName, ".") - 1)
+                            fName2 = fName2 & "(" & n & ")" & Mid(fName, InStrRev(fName, "."))
+                        End If
                         n += 1
                     Loop
 
