@@ -154,6 +154,39 @@ Public Class DialogTests
         Assert.Equal({"sea", "blue", "none"}, tags.Where(Function(t) t.TagID = "t2").Select(Function(t) {t.TagName, t.Memo, t.GroupID}).Single())
     End Sub
 
+    ' The album manager writes an edit to the album whose row was clicked, also when the list
+    ' was sorted by another column in between.
+    <Fact>
+    Public Sub AlbumManagerEditsTheClickedAlbumAfterASort()
+        Dim groups As New List(Of AlbumGroupInfo) From {New AlbumGroupInfo With {.ID = "none", .Name = "(未設定)"}}
+        Dim albums As New List(Of AlbumInfo) From {
+            New AlbumInfo With {.AlbumName = "a", .Count = 5, .GroupID = "none", .DirectoryName = "d1", .Type = AlbumTypeInfo.Album},
+            New AlbumInfo With {.AlbumName = "b", .Count = 1, .GroupID = "none", .DirectoryName = "d2", .Type = AlbumTypeInfo.Album}}
+        Const flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Using f As New AlbumManagerForm With {.AlbumList = albums, .AlbumGroupList = groups, .AlbumManagerSettingPath = Path.Combine(NewFolder(), "albummanager.xif")}
+            f.Show()
+            Dim row = f.lsvAlbum.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "b")
+            GetType(AlbumManagerForm).GetMethod("lsvAlbum_MouseClick", flags).Invoke(f, {f.lsvAlbum, New MouseEventArgs(MouseButtons.Left, 1, row.Bounds.X + 2, row.Bounds.Y + 2, 0)})
+            GetType(AlbumManagerForm).GetMethod("lsvAlbum_ColumnClick", flags).Invoke(f, {f.lsvAlbum, New ColumnClickEventArgs(2)})
+            f.txtALBUMNAME_UPD.Text = "b2"
+            f.cmdSETTING_UPD.PerformClick()
+        End Using
+        Assert.Equal({"a", "b2"}, albums.Select(Function(a) a.AlbumName))
+    End Sub
+
+    ' The mini-album settings close with OK also when the project's current mini-album is not in
+    ' the list; the current one is then kept.
+    <Fact>
+    Public Sub MiniAlbumSettingsCloseWithOkWhenTheCurrentOneIsNotListed()
+        Dim list As New List(Of MAInfo) From {New MAInfo With {.Name = "ホーム", .FileName = "home.xif", .Type = "system"}}
+        Using f As New MiniAlbumSettingForm With {.MAFolderPath = NewFolder(), .MAList = list, .CurrentMiniAlbumFileName = "old.xif"}
+            f.Show()
+            f.cmdOK.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal("old.xif", f.CurrentMiniAlbumFileName)
+        End Using
+    End Sub
+
     ' A project of version 0.8 goes through the whole upgrade chain in the order the program runs
     ' it: every step succeeds and the catalogs gain what each version added.
     <Fact>
