@@ -289,8 +289,8 @@ Partial Public Class NetDanbooruView
         For Each link As LinkInfo In TagsList
             If link.Value = lvw.Text Then
                 ' The search text is whatever follows "tags=" in the first link whose Value
-                ' matches the clicked text, e.g. "x?tags=a+b" gives "a+b".
-                url = Mid(link.URL, InStr(link.URL, "tags=") + Len("tags="))
+                ' matches the clicked text, URL-decoded, e.g. "x?tags=a+b" gives "a b".
+                url = System.Web.HttpUtility.UrlDecode(Mid(link.URL, InStr(link.URL, "tags=") + Len("tags=")))
                 Exit For
             End If
         Next
