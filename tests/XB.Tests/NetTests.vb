@@ -58,9 +58,9 @@ Public Class NetTests
     End Sub
 
     ' As XB.11 sets up the board view: the board list comes from net/netlists.xaf.
-    Private Function OpenBoard(ByVal host As HostForm) As NetDanbooruView
+    Private Function OpenBoard(ByVal host As HostForm, Optional ByVal id As String = "danbooru") As NetDanbooruView
         File.WriteAllText(Path.Combine(NetFolder, "netlists.xaf"), "<?xml version=""1.0"" encoding=""utf-8""?><root>" &
-            "<setting ID=""danbooru"" Name=""danbooru"" Url=""" & Site & """ isTagList=""true"" TagListURL="""" isOrder=""true"" OrderParam="""" isSizeParam=""true"" SizeParam="""" /></root>")
+            "<setting ID=""" & id & """ Name=""" & id & """ Url=""" & Site & """ isTagList=""true"" TagListURL="""" isOrder=""true"" OrderParam="""" isSizeParam=""true"" SizeParam="""" /></root>")
         ProjectEdit.LoadNetListInfo(NetFolder)
         Dim view As New NetDanbooruView
         host.Size = New Size(1100, 700)
@@ -139,6 +139,33 @@ Public Class NetTests
             Assert.Empty(Shown(view))
             Assert.Equal(0, view.lsvTAGS.Items.Count)
             Assert.True(view.Enabled)
+        End Using
+    End Sub
+
+    ' A tag holding "&" is found when typed, and again when clicked in the tag list.
+    <Fact>
+    Public Sub BoardSearchFindsATagWithAnAmpersandTypedOrClicked()
+        File.WriteAllText(Path.Combine(Root, "pictures", "c.jpg.txt"), "dog r&b")
+        Using host As New HostForm, t As Timer = Answering()
+            Dim view As NetDanbooruView = OpenBoard(host)
+            Search(view, "r&b")
+            Assert.Single(Shown(view))
+            Dim tag As ListViewItem = view.lsvTAGS.Items.Cast(Of ListViewItem)().First(Function(i) i.Text.StartsWith("r&"))
+            GetType(NetDanbooruView).GetMethod("lsvTAGS_MouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view,
+                {view.lsvTAGS, New MouseEventArgs(MouseButtons.Left, 1, tag.Bounds.X + 2, tag.Bounds.Y + 2, 0)})
+            Assert.Single(Shown(view))
+            Assert.Equal("r&b", view.cobSEARCH_WORD.Text)
+        End Using
+    End Sub
+
+    ' anime-pictures: a result page that holds one post shows it.
+    <Fact>
+    Public Sub AnimePicturesSearchShowsTheOnlyPostOfAPage()
+        Using host As New HostForm, t As Timer = Answering()
+            Dim view As NetDanbooruView = OpenBoard(host, "anime-pictures")
+            Search(view, "dog")
+            Assert.Empty(Boxes)
+            Assert.Single(Shown(view))
         End Using
     End Sub
 
