@@ -285,6 +285,7 @@ Public Class TagClickerManagerForm
         Dim DEL_INDEX As Integer
 
         DEL_INDEX = Me.cobTAGCLICKER.SelectedIndex
+        If DEL_INDEX < 0 Then Exit Sub
 
         ' System sets cannot be deleted. Only "user" sets get the confirmation prompt, which
         ' defaults to Cancel.
@@ -404,6 +405,7 @@ Public Class TagClickerManagerForm
         ' The changed copy is stored back so the list holds the new name even when TagClickerInfo
         ' is a value type.
         Me.TagClickerList(Me.cobTAGCLICKER.SelectedIndex) = Modify
+        ProjectEdit.WriteTagClickerListInfo(Me.TagClickerPath, Me.TagClickerList)
 
         ' ListSet sorts again, so the renamed set may move. The selection follows its unchanged
         ' file name.
@@ -449,8 +451,8 @@ Public Class TagClickerManagerForm
                 If Dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                     c_TagName = Dialog.TagName
                 Else
-                    ' Cancelling the dialog empties the slot instead of keeping its old tag.
-                    c_TagName = ""
+                    ' Cancelling the dialog keeps the slot's old tag.
+                    Exit Sub
                 End If
 
                 item.SubItems(1).Text = c_TagName
