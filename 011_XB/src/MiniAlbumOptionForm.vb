@@ -361,6 +361,7 @@ Public Class MiniAlbumOptionForm
         If Frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtVIEWBACKOPT3_1.Text = Frm.SelectedFilePath
         End If
+        Frm.Dispose()
     End Sub
 
     '表示領域(指定)の同期
