@@ -146,6 +146,9 @@ Public Class DialogTests
             f.cobTAGGROUP_UPD.SelectedIndex = 1
             f.cmdSETTING_UPD.PerformClick()
             Assert.Equal("sunset", row.Text)
+            ' A new filter rebuilds the rows; Update must not write the panel into another tag.
+            f.txtFILTER_NAME.Text = "sea"
+            f.cmdSETTING_UPD.PerformClick()
         End Using
         ProjectEdit.WriteTagInfo(data, tags)
         ProjectEdit.LoadTagInfo(data, tags)
@@ -187,6 +190,30 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' A key of the tag keymap keeps its tag, in the map file too, when the tag pick is cancelled.
+    <Fact>
+    Public Sub TagKeymapManagerKeepsAKeysTagWhenThePickIsCancelled()
+        Dim folder = NewFolder()
+        Dim map = Path.Combine(folder, "k.xif")
+        CoreModules.CreateNullCatalog(map)
+        Dim doc As New XmlDocument : doc.Load(map)
+        ModulesXAF.AddKeymapNode(doc, "sea", "user", "1", "", "", "")
+        doc.Save(map)
+        CoreModules.TagKeyMapLoad(map)
+        Using main As New Global.XB.XB(), f As New TagKeymapManagerForm With {.OwnerForm = main, .TagKeymapPath = folder, .CurrentFilePath = "k.xif", .TagKeymapList = New List(Of TagKeymapInfo), .TagList = New List(Of TagInfo)}
+            f.Show()
+            Dim row = f.lsvKEYMAP.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "sea")
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of csCore.Forms.TagSelectForm)().ToList().ForEach(Sub(d) d.Close())
+                t.Start()
+                GetType(TagKeymapManagerForm).GetMethod("lsvKEYMAP_MouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.lsvKEYMAP, New MouseEventArgs(MouseButtons.Left, 1, row.Bounds.X + 2, row.Bounds.Y + 2, 0)})
+            End Using
+            Assert.Equal("sea", row.SubItems(1).Text)
+        End Using
+        CoreModules.TagKeyMapLoad(map)
+        Assert.Equal("sea", GlobalResource.TagKeymapHashList(CInt(Keys.D1)))
+    End Sub
+
     ' A project of version 0.8 goes through the whole upgrade chain in the order the program runs
     ' it: every step succeeds and the catalogs gain what each version added.
     <Fact>
@@ -211,6 +238,7 @@ Public Class DialogTests
                 Dim upgrade As Object = Activator.CreateInstance(upgradeType, owner)
                 upgrade.ProjectPath = xpf
                 Assert.True(upgrade.UpgradeProject(), upgradeType.Name)
+                If upgradeType Is GetType(UpgradeClass_1104) Then Assert.Equal("1.1.0.4", ReadConfig(xpf, "Project Version"))
             Next
         End Using
         Dim album As New XmlDocument : album.Load(Path.Combine(project, "data", "album.xif"))
