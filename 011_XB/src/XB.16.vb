@@ -135,8 +135,8 @@ Partial Public Class XB
                                 ' One step per image plus one for post-processing.
                                 Me.frmSplash.prgMaximum = objXif.ImageCount + 1
                             End If
-                            ' intCount is reset for each page entry and counts images passed to
-                            ' ImportFile without an exception.
+                            ' intCount is reset for each page entry and counts images that
+                            ' ImportFile imported.
                             intCount = 0
                             Dim xdoCatalog As New Xml.XmlDocument
 
@@ -163,7 +163,7 @@ Partial Public Class XB
                                     ' The album folder and catalog are made only when the first
                                     ' image of this entry saves, so an entry with no savable image
                                     ' creates no album.
-                                    If intCount = 0 Then
+                                    If newXIFFileName = "" Then
                                         newFolderName = Format(Now, "yyyy.MM.dd.HH.mm.ss")
                                         newFolderPath = Me.CurrentProjectLibraryFolder & "/" & newFolderName
                                         '------------------------------------------------------------
@@ -189,8 +189,7 @@ Partial Public Class XB
                                     ' An exception from one image does not stop the rest of the
                                     ' loop.
                                     Try
-                                        Call Me.ImportFile(newFolderPath, objXif.SavedImagePath, xdoCatalog)
-                                        intCount += 1
+                                        If Me.ImportFile(newFolderPath, objXif.SavedImagePath, xdoCatalog) Then intCount += 1
                                     Catch eb As Exception
                                         '写真取込み失敗
                                     End Try
@@ -235,6 +234,17 @@ Partial Public Class XB
                                             End If
                                     End Select
                                 End If
+                            Else
+                                Select Case Me.WindowMode
+                                    Case xbWindowMode.Window, xbWindowMode.Window
+                                        Call MsgBox(objXif.ImageCount & "枚の画像情報が保存出来ませんでした。")
+                                    Case xbWindowMode.Notify
+                                        If param.MessageShow = HTTPImportMessageShowType.Silent Then
+                                            Me.NotifyIcon1.BalloonTipTitle = "エラー"
+                                            Me.NotifyIcon1.BalloonTipText = objXif.ImageCount & "枚の画像情報が保存出来ませんでした。"
+                                            Call Me.NotifyIcon1.ShowBalloonTip(500)
+                                        End If
+                                End Select
                             End If
                         Else
                             Select Case Me.WindowMode
