@@ -248,6 +248,40 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A project whose settings lack the thumbnail size opens, and pictures imported into it get
+    ' their thumbnails.
+    <Fact>
+    Public Sub ProjectWithoutThumbnailSizeOpensAndImports()
+        Using xb = StartXB()
+            Dim xpf = CreateProjectByMenu(xb, NewFolder(), "Family")
+            xb.mnuCLOSEPROJECT.PerformClick()
+            WriteConfig(xpf, "Thumbnail Size", "")
+            GetType(Global.XB.XB).GetField("CurrentProjectPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, xpf)
+            Answering(Sub() CallPrivate(xb, "LoadProject", xpf), Sub(f As Global.XB.UpgradeReportForm) f.Close())
+            ImportByMenu(xb, ThreePictures())
+            Dim id = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single().DirectoryName
+            Assert.Equal(3, Directory.GetFiles(Path.Combine(Path.GetDirectoryName(xpf), "thumb", id), "*.jpg").Length)
+        End Using
+    End Sub
+
+    ' Two file imports started within one second make two albums, each with its own picture.
+    <Fact>
+    Public Sub TwoFileImportsInOneSecondMakeTwoAlbums()
+        Using xb = StartXB()
+            Dim library = Path.Combine(Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family")), "library")
+            Dim pics = ThreePictures()
+            Do While Date.Now.Millisecond > 100
+                Threading.Thread.Sleep(5)
+            Loop
+            For Each c In {"Red", "Blue"}
+                xb.ImportFilesMethod(c, New List(Of String) From {Path.Combine(pics, c & ".jpg")}, False)
+            Next
+            Dim albums = Field(Of List(Of AlbumInfo))(xb, "AlbumList")
+            Assert.Equal(2, albums.Select(Function(a) a.DirectoryName).Distinct().Count())
+            Assert.All(albums, Sub(a) Assert.Single(Directory.GetFiles(Path.Combine(library, a.DirectoryName), "*.jpg")))
+        End Using
+    End Sub
+
     ' A picture click on the board after モード › ビューワ opened the album (as the viewer's album
     ' list does) and モード › ライブラリ came back selects the picture in the board and the list.
     <Fact>
