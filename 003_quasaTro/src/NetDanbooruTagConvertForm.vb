@@ -50,35 +50,35 @@ Public Class NetDanbooruTagConvertForm
         Dim iSub As Integer = li.SubItems.IndexOf(lsi)
 
         Using frm As New csCore.Forms.TagSelectForm
-        With frm
-            .TagList = Me.TagList
-            .ListVisibleOnly = False
-            .isInput = True
+            With frm
+                .TagList = Me.TagList
+                .ListVisibleOnly = False
+                .isInput = True
 
-            ' Whichever column was clicked, the picker edits the local tag in column 1.
-            .Value = li.SubItems(1).Text
+                ' Whichever column was clicked, the picker edits the local tag in column 1.
+                .Value = li.SubItems(1).Text
 
-            If .ShowDialog = DialogResult.OK Then
-                li.SubItems(1).Text = .TagName
+                If .ShowDialog = DialogResult.OK Then
+                    li.SubItems(1).Text = .TagName
 
-                '変換データも更新する
-                If TagConvertList.Count = 0 Then Exit Sub
-                Dim i As Integer = 0
-                For j As Integer = i To TagConvertList.Count - 1
-                    Dim tc As csCore.TagConvertInfo = TagConvertList(j)
-                    ' Only the first entry whose old tag matches the row text is updated.
-                    If li.Text = tc.OldTagName Then
-                        tc.NewTagName = .TagName '置き換え
-                        ' Writing tc back keeps the change even if TagConvertInfo is a structure,
-                        ' since the indexer returns a copy.
-                        TagConvertList(j) = tc
-                        Exit For
-                    End If
-                Next
+                    '変換データも更新する
+                    If TagConvertList.Count = 0 Then Exit Sub
+                    Dim i As Integer = 0
+                    For j As Integer = i To TagConvertList.Count - 1
+                        Dim tc As csCore.TagConvertInfo = TagConvertList(j)
+                        ' Only the first entry whose old tag matches the row text is updated.
+                        If li.Text = tc.OldTagName Then
+                            tc.NewTagName = .TagName '置き換え
+                            ' Writing tc back keeps the change even if TagConvertInfo is a structure,
+                            ' since the indexer returns a copy.
+                            TagConvertList(j) = tc
+                            Exit For
+                        End If
+                    Next
 
-            End If
+                End If
 
-        End With
+            End With
         End Using
 
 

@@ -102,15 +102,15 @@ Public Class QueueExportForm
     ''************************************************************************************************
     Private Sub cmdREF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdREF.Click
         Using OPF As New OpenFileDialog
-        ' Appends ".xpf" when the user types a name without an extension.
-        OPF.AddExtension = True
-        OPF.DefaultExt = "xpf"
-        OPF.Filter = "XBプロジェクトファイル(*.xpf)|*.xpf"
-        OPF.InitialDirectory = Application.StartupPath()
-        If OPF.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            '設定反映
-            Me.txtPROJECT_PATH.Text = OPF.FileName
-        End If
+            ' Appends ".xpf" when the user types a name without an extension.
+            OPF.AddExtension = True
+            OPF.DefaultExt = "xpf"
+            OPF.Filter = "XBプロジェクトファイル(*.xpf)|*.xpf"
+            OPF.InitialDirectory = Application.StartupPath()
+            If OPF.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                '設定反映
+                Me.txtPROJECT_PATH.Text = OPF.FileName
+            End If
         End Using
     End Sub
 End Class

@@ -239,128 +239,128 @@ Partial Public Class XB
     Processing = True
     Try
 
-    Dim fls As New List(Of csFileInfo)
+      Dim fls As New List(Of csFileInfo)
 
-    ' Only sort 3 needs duplicate counts, so only it takes the slower hash path. The other sorts
-    ' use the file infos as they are.
-    If SortNo <> 3 Then
-      For Each v In dsCurrentBmp
-        fls.Add(v.FileInfo)
-      Next
-    Else
-      Dim no As Integer
-      frmSplash = New SplashForm
-      frmSplash.prgValue = 0
-      frmSplash.prgMaximum = 1
-      frmSplash.Text = "ハッシュ情報を整理中・・・"
-      frmSplash.Show(Me)
-
-      no = 0
-      Dim Max As Integer = dsCurrentBmp.Count
-      frmSplash.prgValue = no
-      frmSplash.prgMaximum = Max
-      For Each v In dsCurrentBmp
-        no += 1
-        Application.DoEvents()
-        frmSplash.PerformStep()
-        frmSplash.Msg = "ハッシュ情報を整理中・・・( " & no & " / " & Max & " )" & "(step 1 / 3 )"
-        frmSplash.Refresh()
-
-        fls.Add(v.FileInfo)
-      Next
-
-      frmSplash.Msg = "ハッシュ情報を並び替え中・・・" & "(step 2 / 3 )"
-      frmSplash.Refresh()
-      Dim files() As csFileInfo
-      If fls.Count <> 0 Then
-        ' Sorting by hash first puts equal hashes next to each other, which the grouping loop
-        ' below depends on.
-        files = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo(True))
-      End If
-
-      'ハッシュ値でグルーピング開始
-      Dim tmpHash As String = ""
-      Dim intTop As Integer = -1
-      Dim intCount As Integer = 0
-      no = 0
-      Max = dsCurrentBmp.Count
-      frmSplash.prgValue = no
-      frmSplash.prgMaximum = Max
-      ' Each run of equal Hash values gets nOption set to the run length. Hashes A, A, B give 2,
-      ' 2, 1. A run is written only when the next hash starts; intTop = -1 means no run is open
-      ' yet.
-      For n As Integer = 0 To files.Length - 1
-        no += 1
-        Application.DoEvents()
-        frmSplash.PerformStep()
-        frmSplash.Msg = "ハッシュ情報を整理中・・・( " & no & " / " & Max & " )" & "(step 3 / 3 )"
-        frmSplash.Refresh()
-
-        If tmpHash <> files(n).Hash Then
-          If intTop <> -1 Then
-            For m As Integer = intTop To n - 1
-              files(m).nOption = intCount
-            Next
-          End If
-          tmpHash = files(n).Hash
-          intTop = n
-          intCount = 1
-        Else
-          intCount += 1
-        End If
-      Next
-      ' The last run has no following hash to close it, so it is written after the loop.
-      If intTop <> -1 Then
-        For n As Integer = intTop To files.Length - 1
-          files(n).nOption = intCount
+      ' Only sort 3 needs duplicate counts, so only it takes the slower hash path. The other sorts
+      ' use the file infos as they are.
+      If SortNo <> 3 Then
+        For Each v In dsCurrentBmp
+          fls.Add(v.FileInfo)
         Next
+      Else
+        Dim no As Integer
+        frmSplash = New SplashForm
+        frmSplash.prgValue = 0
+        frmSplash.prgMaximum = 1
+        frmSplash.Text = "ハッシュ情報を整理中・・・"
+        frmSplash.Show(Me)
+
+        no = 0
+        Dim Max As Integer = dsCurrentBmp.Count
+        frmSplash.prgValue = no
+        frmSplash.prgMaximum = Max
+        For Each v In dsCurrentBmp
+          no += 1
+          Application.DoEvents()
+          frmSplash.PerformStep()
+          frmSplash.Msg = "ハッシュ情報を整理中・・・( " & no & " / " & Max & " )" & "(step 1 / 3 )"
+          frmSplash.Refresh()
+
+          fls.Add(v.FileInfo)
+        Next
+
+        frmSplash.Msg = "ハッシュ情報を並び替え中・・・" & "(step 2 / 3 )"
+        frmSplash.Refresh()
+        Dim files() As csFileInfo
+        If fls.Count <> 0 Then
+          ' Sorting by hash first puts equal hashes next to each other, which the grouping loop
+          ' below depends on.
+          files = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo(True))
+        End If
+
+        'ハッシュ値でグルーピング開始
+        Dim tmpHash As String = ""
+        Dim intTop As Integer = -1
+        Dim intCount As Integer = 0
+        no = 0
+        Max = dsCurrentBmp.Count
+        frmSplash.prgValue = no
+        frmSplash.prgMaximum = Max
+        ' Each run of equal Hash values gets nOption set to the run length. Hashes A, A, B give 2,
+        ' 2, 1. A run is written only when the next hash starts; intTop = -1 means no run is open
+        ' yet.
+        For n As Integer = 0 To files.Length - 1
+          no += 1
+          Application.DoEvents()
+          frmSplash.PerformStep()
+          frmSplash.Msg = "ハッシュ情報を整理中・・・( " & no & " / " & Max & " )" & "(step 3 / 3 )"
+          frmSplash.Refresh()
+
+          If tmpHash <> files(n).Hash Then
+            If intTop <> -1 Then
+              For m As Integer = intTop To n - 1
+                files(m).nOption = intCount
+              Next
+            End If
+            tmpHash = files(n).Hash
+            intTop = n
+            intCount = 1
+          Else
+            intCount += 1
+          End If
+        Next
+        ' The last run has no following hash to close it, so it is written after the loop.
+        If intTop <> -1 Then
+          For n As Integer = intTop To files.Length - 1
+            files(n).nOption = intCount
+          Next
+        End If
+
+        ' The count-filled array replaces the collected list, so the final sort works on files that
+        ' already carry their group size.
+        fls = New List(Of csFileInfo)
+        fls.AddRange(files)
+
+        ' The splash is hidden and this form activated before the splash closes, so focus comes back
+        ' here.
+        frmSplash.Visible = False
+        Me.Activate()
+        frmSplash.Close()
+        frmSplash.Dispose()
+        frmSplash = Nothing
       End If
 
-      ' The count-filled array replaces the collected list, so the final sort works on files that
-      ' already carry their group size.
-      fls = New List(Of csFileInfo)
-      fls.AddRange(files)
+      Dim ufi As csCore.UserOptionInfo
+      If fls.Count <> 0 Then
+        Dim ResultSortInfo() As csFileInfo
 
-      ' The splash is hidden and this form activated before the splash closes, so focus comes back
-      ' here.
-      frmSplash.Visible = False
-      Me.Activate()
-      frmSplash.Close()
-      frmSplash.Dispose()
-      frmSplash = Nothing
-    End If
+        Select Case SortNo
+          Case 1
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetDefaultSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 2
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 3
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo2(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 4
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetTagSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 5
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetWidthSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 6
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHeightSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 7
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSizeToFileSizeSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 8
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSizeToSystemKeySortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 9
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSystemKeyToSizeSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
+          Case 10
+            ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetUserSortInfo(Me.CurrentProjectSettingFolder, "usersort.xaf", Not Me.mnuDISP_SORT_DESC.Checked))
+          Case Else
+        End Select
 
-    Dim ufi As csCore.UserOptionInfo
-    If fls.Count <> 0 Then
-      Dim ResultSortInfo() As csFileInfo
-
-      Select Case SortNo
-        Case 1
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetDefaultSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 2
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 3
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHashSortInfo2(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 4
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetTagSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 5
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetWidthSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 6
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetHeightSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 7
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSizeToFileSizeSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 8
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSizeToSystemKeySortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 9
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetPictureSystemKeyToSizeSortInfo(Not Me.mnuDISP_SORT_DESC.Checked))
-        Case 10
-          ResultSortInfo = Sortmodules.SortFileInfo(fls.ToArray, Sortmodules.GetUserSortInfo(Me.CurrentProjectSettingFolder, "usersort.xaf", Not Me.mnuDISP_SORT_DESC.Checked))
-        Case Else
-      End Select
-
-      Me.DisplayItemCount = DispFindFile(Me.DisplayType, ResultSortInfo, ufi, False)
-      SaveState(Me.DisplayType, Nothing)
-    End If
+        Me.DisplayItemCount = DispFindFile(Me.DisplayType, ResultSortInfo, ufi, False)
+        SaveState(Me.DisplayType, Nothing)
+      End If
 
     Finally
       If Not IsNothing(frmSplash) Then
