@@ -1,5 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports System.ComponentModel
 Imports Microsoft.VisualBasic
 Imports System.IO
 Imports System.Text
