@@ -17,7 +17,7 @@ Partial Public Class XB
 
 #Region "メンバー変数"
 
-    ' Processing is built from its fuller copy in XB.9.vb.
+    ' Processing is built from its fuller copy in XB.Properties.vb.
     'Public Property Processing As Boolean
 
 #End Region

@@ -21,7 +21,7 @@ Partial Public Class XB
 
     ' キュー一覧
 
-    ' Processing is built from its fuller copy in XB.9.vb.
+    ' Processing is built from its fuller copy in XB.Properties.vb.
     'Public Property Processing As Boolean
 
 #End Region

@@ -136,7 +136,7 @@ Public Class CoreTests
         ModulesXAF.AddKeymapNode(doc, "sky", "user", "1", "", "", "")
         doc.Save(file)
         CoreModules.TagKeyMapLoad(file)
-        ' XB.20 adds the modifier flags to the key code and looks the Integer sum up.
+        ' XB.KeyDown.vb adds the modifier flags to the key code and looks the Integer sum up.
         Assert.Equal("sea", GlobalResource.TagKeymapHashList(CInt(Keys.Control Or Keys.Shift Or Keys.A)))
         Assert.Equal("sky", GlobalResource.TagKeymapHashList(CInt(Keys.D1)))
         Assert.Equal("sky", GlobalResource.TagKeymapHashList(CInt(Keys.NumPad1)))

@@ -185,7 +185,7 @@ Public Class MainWindowTests
     End Sub
 
     ' With Thumbnail Bitmap Memory "no_all" the board loads its thumbnails when it paints, on
-    ' loader threads, and timRefresh2 paints it again until they are in (XB.30.vb).
+    ' loader threads, and timRefresh2 paints it again until they are in (XB.BoardEvents.vb).
     Private Shared Function LoadedBoard(xb As Global.XB.XB) As List(Of BitmapInfo)
         Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
         Dim deadline = Date.Now.AddSeconds(10)

@@ -57,7 +57,7 @@ Public Class NetTests
         File.WriteAllText(Path.Combine(folder, name & ".txt"), tags)
     End Sub
 
-    ' As XB.11 sets up the board view: the board list comes from net/netlists.xaf.
+    ' As XB.DisplayMode.vb sets up the board view: the board list comes from net/netlists.xaf.
     Private Function OpenBoard(ByVal host As HostForm, Optional ByVal id As String = "danbooru") As NetDanbooruView
         File.WriteAllText(Path.Combine(NetFolder, "netlists.xaf"), "<?xml version=""1.0"" encoding=""utf-8""?><root>" &
             "<setting ID=""" & id & """ Name=""" & id & """ Url=""" & Site & """ isTagList=""true"" TagListURL="""" isOrder=""true"" OrderParam="""" isSizeParam=""true"" SizeParam="""" /></root>")

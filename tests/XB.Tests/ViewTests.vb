@@ -3,7 +3,7 @@ Imports csView
 
 ''' <summary>
 ''' 005 csView: the picture viewer (PictureView with its toolbar PictureViewTool) and the folder
-''' browser (ExplorerView), driven the way XB drives them (XB.42.vb OpenPictureView, XB.30.vb).
+''' browser (ExplorerView), driven the way XB drives them (XB.PictureView.vb OpenPictureView, XB.BoardEvents.vb).
 ''' </summary>
 Public Class ViewTests
     Implements IDisposable
@@ -84,7 +84,7 @@ Public Class ViewTests
 
     <Fact>
     Public Sub PictureViewFitsPictureToPanelLaidOutAfterItWasDrawn()
-        ' OpenPictureView (XB.42.vb) draws while the viewer still has the board's size, then
+        ' OpenPictureView (XB.PictureView.vb) draws while the viewer still has the board's size, then
         ' enlarges it while Suspend keeps Form_Resize from redrawing.
         Dim tool As PictureViewTool = Nothing
         Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
@@ -100,7 +100,7 @@ Public Class ViewTests
 
     <Fact>
     Public Sub PictureViewCloseButtonRaisesViewClose()
-        ' XB handles PictureView.ViewClose (XB.30.vb PictureView_ViewClose -> ClosePictureView).
+        ' XB handles PictureView.ViewClose (XB.BoardEvents.vb PictureView_ViewClose -> ClosePictureView).
         Dim tool As PictureViewTool = Nothing
         Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
         Dim closed As Boolean = False
@@ -125,7 +125,7 @@ Public Class ViewTests
     Public Sub PictureViewScrollModeButtonDrawsPicturesOneBelowAnother()
         Dim tool As PictureViewTool = Nothing
         Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
-        ' Scroll mode reads the pictures from ContainerBmp, the board's list (XB.42.vb).
+        ' Scroll mode reads the pictures from ContainerBmp, the board's list (XB.PictureView.vb).
         pv.ContainerBmp = pv.ContainerDim.Select(Function(p) New BitmapInfo With {.Type = "file", .FileInfo = New csFileInfo With {.FolderPath = Path.GetDirectoryName(p), .FileName = Path.GetFileName(p)}}).ToList()
         tool.tsbVIEWMODE_SCROLL.PerformClick()
         Assert.Equal(pvViewMode.Scroll, pv.ViewMode)
