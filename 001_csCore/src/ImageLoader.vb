@@ -152,21 +152,9 @@ Public Class ImageLoader
                         _path, _
                         System.IO.FileMode.Open, _
                         System.IO.FileAccess.Read)
-                        ' GDI+ needs its stream open for the life of the image, so the file is
-                        ' copied into memory that stays with the image after the file is closed.
-                        Dim ms As New System.IO.MemoryStream()
-                        Dim buf(4095) As Byte
-                        Dim n As Integer = fs.Read(buf, 0, buf.Length)
-                        Do While n > 0
-                            ms.Write(buf, 0, n)
-                            n = fs.Read(buf, 0, buf.Length)
-                        Loop
-                        ms.Position = 0
-                        If _Validate Then
-                            img = System.Drawing.Image.FromStream(ms, True, True)
-                        Else
-                            img = System.Drawing.Image.FromStream(ms)
-                        End If
+                        ' The file is copied into memory, since GDI+ needs its stream for the
+                        ' life of the image. Image.FromStream(s) is FromStream(s, False, True).
+                        img = ImageModules.LoadImageFromStream(fs, _Validate, True)
                     End Using
                 Case ManagedImageLoadTypeInfo.SusieDLL
                     Dim SpiLoader As New csCore.SpiLoader("system/library")

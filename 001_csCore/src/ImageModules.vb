@@ -9,6 +9,17 @@ Public Module ImageModules
     End Function
 
     ''' <summary>
+    ''' GDI+ reads its stream for the life of the image, so the stream is copied into memory that
+    ''' stays with the image; the caller may close its own stream at once.
+    ''' </summary>
+    Public Function LoadImageFromStream(ByVal st As IO.Stream, ByVal useEmbeddedColorManagement As Boolean, ByVal validateImageData As Boolean) As System.Drawing.Image
+        Dim ms As New IO.MemoryStream()
+        st.CopyTo(ms)
+        ms.Position = 0
+        Return System.Drawing.Image.FromStream(ms, useEmbeddedColorManagement, validateImageData)
+    End Function
+
+    ''' <summary>
     ''' ByRef, so the caller's variable becomes Nothing. A second call on the same variable does
     ''' nothing.
     ''' </summary>

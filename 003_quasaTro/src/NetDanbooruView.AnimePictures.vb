@@ -378,10 +378,7 @@ Partial Public Class NetDanbooruView
                                 Try
                                     Dim st As Stream = imgRes.GetResponseStream()
 
-                                    Dim ms As New MemoryStream()
-                                    st.CopyTo(ms)
-                                    ms.Position = 0
-                                    CurrentBmp(i).SourceBmp = System.Drawing.Image.FromStream(ms, False, False)
+                                    CurrentBmp(i).SourceBmp = ImageModules.LoadImageFromStream(st, False, False)
                                 Finally
                                     imgRes.Close()
                                 End Try

@@ -334,10 +334,7 @@ Partial Public Class NetDanbooruView
                                 Dim Request = System.Net.HttpWebRequest.Create(CurrentBmp(cntIndex).FileInfo.FileName)
                                 Using Responce = Request.GetResponse()
                                     Dim ioStream = Responce.GetResponseStream()
-                                    Dim memStream As New MemoryStream()
-                                    ioStream.CopyTo(memStream)
-                                    memStream.Position = 0
-                                    CurrentBmp(cntIndex).SourceBmp = Image.FromStream(memStream, False, False)
+                                    CurrentBmp(cntIndex).SourceBmp = ImageModules.LoadImageFromStream(ioStream, False, False)
                                 End Using
 
                             Catch ex As Exception

@@ -360,8 +360,7 @@ Partial Public Class NetDanbooruView
                                 Dim req As System.Net.WebRequest = System.Net.WebRequest.Create(CurrentBmp.Item(i).FileInfo.FileName)
                                 Using res As System.Net.WebResponse = req.GetResponse()
                                     Dim st As System.IO.Stream = res.GetResponseStream()
-                                    CurrentBmp.Item(i).SourceBmp = System.Drawing.Image.FromStream(st, False, False)
-                                    res.Close()
+                                    CurrentBmp.Item(i).SourceBmp = ImageModules.LoadImageFromStream(st, False, False)
                                 End Using
                             Catch ex As Exception
                                 CurrentBmp.Item(i).StatusFlg = StatusFlgInfo.Error

@@ -482,10 +482,7 @@ Partial Public Class NetDanbooruView
                                 Try
                                     st = res.GetResponseStream()
 
-                                    Dim ms As New MemoryStream()
-                                    st.CopyTo(ms)
-                                    ms.Position = 0
-                                    CurrentBmp(i).SourceBmp = Bitmap.FromStream(ms, False, False)
+                                    CurrentBmp(i).SourceBmp = csCore.ImageModules.LoadImageFromStream(st, False, False)
                                 Finally
                                     res.Close()
                                 End Try
