@@ -220,28 +220,17 @@ Partial Public Class XB
                                     Next
                                     System.IO.Directory.Delete(strDirectoryPath)
                                 Next
-                                ' For example, 10 images with 7 imported reports 3 that could not
-                                ' be saved.
-                                If intCount <> objXif.ImageCount Then
-                                    Select Case Me.WindowMode
-                                        Case xbWindowMode.Window, xbWindowMode.Window
-                                            Call MsgBox(objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。")
-                                        Case xbWindowMode.Notify
-                                            If param.MessageShow = HTTPImportMessageShowType.Silent Then
-                                                Me.NotifyIcon1.BalloonTipTitle = "エラー"
-                                                Me.NotifyIcon1.BalloonTipText = objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。"
-                                                Call Me.NotifyIcon1.ShowBalloonTip(500)
-                                            End If
-                                    End Select
-                                End If
-                            Else
+                            End If
+                            ' For example, 10 images with 7 imported reports 3 that could not
+                            ' be saved.
+                            If intCount <> objXif.ImageCount Then
                                 Select Case Me.WindowMode
                                     Case xbWindowMode.Window, xbWindowMode.Window
-                                        Call MsgBox(objXif.ImageCount & "枚の画像情報が保存出来ませんでした。")
+                                        Call MsgBox(objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。")
                                     Case xbWindowMode.Notify
                                         If param.MessageShow = HTTPImportMessageShowType.Silent Then
                                             Me.NotifyIcon1.BalloonTipTitle = "エラー"
-                                            Me.NotifyIcon1.BalloonTipText = objXif.ImageCount & "枚の画像情報が保存出来ませんでした。"
+                                            Me.NotifyIcon1.BalloonTipText = objXif.ImageCount - intCount & "枚の画像情報が保存出来ませんでした。"
                                             Call Me.NotifyIcon1.ShowBalloonTip(500)
                                         End If
                                 End Select

@@ -241,39 +241,28 @@ Partial Public Class XB
                         Next
                         IO.Directory.Delete(fpath)
                     Next
+                End If
 
-                    ' For example, 10 images with 7 imported report 3 images that could not be
-                    ' saved.
-                    If ImportFileCount <> NETLib.ImageCount Then
-                        'すべてのファイルが取り込めなかった場合
+                ' For example, 10 images with 7 imported report 3 images that could not be
+                ' saved.
+                If ImportFileCount <> NETLib.ImageCount Then
+                    'すべてのファイルが取り込めなかった場合
 
-                        'ツールチップモード
-                        Select Case WindowMode
-                            Case xbWindowMode.Window, _
-                                xbWindowMode.Window
-                                MsgBox((NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。")
-                            Case xbWindowMode.Notify
-                                NotifyIcon1.BalloonTipTitle = "エラー"
-                                NotifyIcon1.BalloonTipText = (NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。"
-                                ' The balloon timeout is in milliseconds.
-                                NotifyIcon1.ShowBalloonTip(500)
-
-                        End Select
-                    End If
-
-                Else
+                    'ツールチップモード
                     Select Case WindowMode
                         Case xbWindowMode.Window, _
                             xbWindowMode.Window
-                            MsgBox(NETLib.ImageCount & "枚の画像情報が保存出来ませんでした。")
+                            MsgBox((NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。")
                         Case xbWindowMode.Notify
                             NotifyIcon1.BalloonTipTitle = "エラー"
-                            NotifyIcon1.BalloonTipText = NETLib.ImageCount & "枚の画像情報が保存出来ませんでした。"
+                            NotifyIcon1.BalloonTipText = (NETLib.ImageCount - ImportFileCount) & "枚の画像情報が保存出来ませんでした。"
+                            ' The balloon timeout is in milliseconds.
                             NotifyIcon1.ShowBalloonTip(500)
 
                     End Select
-                    Exit Try
                 End If
+                ' With none imported no album was made, and the rest is skipped.
+                If ImportFileCount = 0 Then Exit Try
 
             Else
                 '画像ファイルがなかった場合
