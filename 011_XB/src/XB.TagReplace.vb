@@ -316,8 +316,8 @@ Partial Public Class XB
                         ' passed as shown.
                         DeleteSelectedItemDim(False)
                     Else
-                        If GetTagInfoIndex(NewTagName, TagList) <> -1 Then
-                            Dim tidx As Integer = GetTagInfoIndex(NewTagName, TagList)
+                        Dim tidx As Integer = GetTagInfoIndex(NewTagName, TagList)
+                        If tidx <> -1 Then
                             Dim tinfo As TagInfo = TagList.Item(tidx)
                             tinfo.LibraryVisible = True
                             TagList.Item(tidx) = tinfo
