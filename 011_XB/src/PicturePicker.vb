@@ -211,11 +211,14 @@ Public Class PicturePicker
         End If
         If SelectedItemCount = 1 Then
             ' The path is FolderPath and FileName joined with a path separator. When the click
-            ' unchecked the item, the path becomes empty and the select button is disabled.
+            ' unchecked the item, the path becomes empty, the file is cleared and the select
+            ' button is disabled.
             Me.c_SelectedFilePath = Me.CurrentBmp(tmp_ClickedPictureIndex).FolderPath + "/" + Me.CurrentBmp(tmp_ClickedPictureIndex).FileName
+            Me.c_SelectedFile = Me.CurrentBmp(tmp_ClickedPictureIndex).FileInfo
             Me.cmdSELECT.Enabled = True
         Else
             Me.c_SelectedFilePath = ""
+            Me.c_SelectedFile = Nothing
             Me.cmdSELECT.Enabled = False
         End If
         Me.pnlVIEWBOARD.Refresh()

@@ -190,6 +190,20 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' The picture picker hands back the file of the picture picked before OK.
+    <Fact>
+    Public Sub PicturePickerReturnsThePickedFile()
+        Dim picked As New BitmapInfo With {.FolderPath = "a", .FileName = "p.jpg", .FileInfo = New csFileInfo With {.FolderPath = "a", .FileName = "p.jpg"}, .ThumbBmp = New Bitmap(4, 4), .SourceBmp = New Bitmap(4, 4), .State = 1}
+        Using f As New PicturePicker With {.CurrentBmp = New List(Of BitmapInfo) From {picked}}
+            f.Show()
+            f.hasBmpRect = New Hashtable From {{New Rectangle(0, 0, 10, 10), 0}}
+            GetType(PicturePicker).GetMethod("pnlViewBoard_MouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.pnlVIEWBOARD, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            f.cmdSELECT.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal("p.jpg", f.SelectedFile.FileName)
+        End Using
+    End Sub
+
     ' A key of the tag keymap keeps its tag, in the map file too, when the tag pick is cancelled.
     <Fact>
     Public Sub TagKeymapManagerKeepsAKeysTagWhenThePickIsCancelled()
