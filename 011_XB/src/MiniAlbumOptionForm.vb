@@ -132,9 +132,9 @@ Public Class MiniAlbumOptionForm
         End If
 
         If UserOption.PCLBackColorOption2Opacity = True Then
-            chkPCLBACKCLR_2.Checked = False
-        Else
             chkPCLBACKCLR_2.Checked = True
+        Else
+            chkPCLBACKCLR_2.Checked = False
         End If
         ' TrackBar.Value throws outside 0 to 100.
         tckPCLBACKCLR_2.Value = UserOption.PCLBackColorOption2OpacityValue

@@ -204,6 +204,18 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' The mini-album options keep a stored transparency flag: the box shows it, and OK without a
+    ' touch stores it unchanged.
+    <Fact>
+    Public Sub MiniAlbumOptionsKeepTheTransparencyFlagOnOk()
+        Using f As New MiniAlbumOptionForm With {.UserOption = New UserOptionInfo With {.PCLSize = 150, .PCLBackColorOption2Opacity = True}}
+            f.Show()
+            Assert.True(f.chkPCLBACKCLR_2.Checked)
+            f.cmdOK.PerformClick()
+            Assert.True(f.UserOption.PCLBackColorOption2Opacity)
+        End Using
+    End Sub
+
     ' A key of the tag keymap keeps its tag, in the map file too, when the tag pick is cancelled.
     <Fact>
     Public Sub TagKeymapManagerKeepsAKeysTagWhenThePickIsCancelled()
