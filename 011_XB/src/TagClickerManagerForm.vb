@@ -464,9 +464,9 @@ Public Class TagClickerManagerForm
 
                         buf = GlobalResource.TagClickerTypeList(i)
 
-                        ' Row index plus one is taken as the slot number, so the third row is slot
-                        ' 3.
-                        If item.Index + 1 = buf.No Then
+                        ' The row's first column holds the slot number, which stays right while
+                        ' empty slots are hidden.
+                        If CInt(c_Tag) = buf.No Then
 
                             buf.Name = c_TagName
                             ' buf may be a copy when ClickerInfo is a value type, so it is written

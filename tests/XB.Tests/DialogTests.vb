@@ -216,6 +216,34 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' With the empty slots hidden, a tag clicker edit goes to the slot of the clicked row.
+    <Fact>
+    Public Sub TagClickerManagerEditsTheClickedSlotWhileEmptySlotsAreHidden()
+        Dim folder = NewFolder()
+        Dim clicker = Path.Combine(folder, "c.xif")
+        WriteFile(clicker, "<root><clicker No=""1"" Name="""" /><clicker No=""2"" Name=""sky"" /><clicker No=""3"" Name=""sea"" /></root>")
+        CoreModules.TagClickerLoad(clicker)
+        Dim tags As New List(Of TagInfo) From {New TagInfo With {.TagName = "wave", .Count = 1}}
+        Using main As New Global.XB.XB(), f As New TagClickerManagerForm With {.OwnerForm = main, .TagClickerPath = folder, .CurrentFilePath = "c.xif", .TagClickerList = New List(Of TagClickerInfo), .TagList = tags}
+            f.Show()
+            f.rdoMODE_0.Checked = True
+            f.chkNOSETTINGKEY_HIDE.Checked = True
+            Dim row = f.lsvTAGSETS.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "sea")
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       For Each d In Application.OpenForms.OfType(Of csCore.Forms.TagSelectForm)().ToList()
+                                           d.cobTAG.Text = "wave"
+                                           d.cmdOK.PerformClick()
+                                       Next
+                                   End Sub
+                t.Start()
+                GetType(TagClickerManagerForm).GetMethod("lsvTAGSETS_MouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.lsvTAGSETS, New MouseEventArgs(MouseButtons.Left, 1, row.Bounds.X + 2, row.Bounds.Y + 2, 0)})
+            End Using
+        End Using
+        CoreModules.TagClickerLoad(clicker)
+        Assert.Equal({"", "sky", "wave"}, GlobalResource.TagClickerTypeList.Select(Function(c) c.Name))
+    End Sub
+
     ' A key of the tag keymap keeps its tag, in the map file too, when the tag pick is cancelled.
     <Fact>
     Public Sub TagKeymapManagerKeepsAKeysTagWhenThePickIsCancelled()
