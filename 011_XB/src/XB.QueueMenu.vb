@@ -555,8 +555,11 @@ Partial Public Class XB
                     Call PrioritySetCatalog(Me.CurrentProjectLibraryFolder, strQueID, Me.dsCurrentBmp(CInt(KEY)).FileName, IncParam, isIncrement)
                 End If
 
-                ' The reset sentinel sets the in-memory priority to 0, matching the file.
-                If IncParam = -9999999 Then
+                ' A specified value is the new priority, and the reset sentinel sets it to 0,
+                ' matching the file.
+                If isIncrement = False Then
+                    Me.dsCurrentBmp(CInt(KEY)).FileInfo.Priority = IncParam
+                ElseIf IncParam = -9999999 Then
                     Me.dsCurrentBmp(CInt(KEY)).FileInfo.Priority = 0
                 Else
                     Me.dsCurrentBmp(CInt(KEY)).FileInfo.Priority += IncParam

@@ -345,6 +345,25 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' 優先度 › 任意指定 after 上げる: the picture's priority is the entered number, on the board
+    ' as in its album's catalog.
+    <Fact>
+    Public Sub SpecifiedPriorityIsTheEnteredNumber()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            PressKey(xb, 0, Keys.Return)
+            CallPrivate(xb, "FileSelect", 1, True)
+            For Each args In {New Object() {1, True}, New Object() {5, False}}
+                Answering(Sub() CallPrivate(xb, "PrioritySet", args), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            Next
+            Dim b = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(1)
+            Assert.Equal(5, b.FileInfo.Priority)
+            Dim catalog = Xml.Linq.XElement.Load(Path.Combine(b.FolderPath, "catalog.xif"))
+            Assert.Equal("5", catalog.Elements("file").First(Function(f) f.@Name = b.FileName).@Priority)
+        End Using
+    End Sub
+
     ' A mini album made in its dialog (the pictures of one album) is shown by the 表示 button.
     <Fact>
     Public Sub ShowsMiniAlbumPicturesByDisplayButton()
