@@ -40,6 +40,7 @@ Partial Public Class XB
                     Exit For
                 End If
             Next
+            Dim HasTag As Boolean = TagLinkFlg
             If TagLinkFlg = True Then
             Else
                 For j = 0 To TagList.Count - 1
@@ -67,12 +68,13 @@ Partial Public Class XB
             With fi.Tag
 
                 Dim TagInfo2 As TagInfo = fi.Tag(0)
-                ' A lone {無し} entry is overwritten in place; otherwise NewTag is appended.
+                ' A lone {無し} entry is overwritten in place; otherwise NewTag is appended, unless
+                ' the image already has it.
                 If TagInfo2.TagName = "{無し}" Then
                     Dim vfm As TagInfo = fi.Tag(0)
                     vfm.TagName = NewTag
                     fi.Tag(0) = vfm
-                Else
+                ElseIf HasTag = False Then
                     Dim vfm As TagInfo = New TagInfo
                     vfm.TagName = NewTag
                     fi.Tag.Add(vfm)

@@ -364,6 +364,24 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A tag clicker's tag given to all pictures, one of which already carries it: that picture
+    ' keeps the tag once.
+    <Fact>
+    Public Sub TagClickerTagOnAPictureThatHasItIsNotAddedTwice()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            PressKey(xb, 0, Keys.Return)
+            CallPrivate(xb, "FileSelect", 1, True)
+            xb.SetTagForKeyMap("sea")
+            xb.SetTagForKeyMap("sun")
+            SelectAll(xb)
+            xb.SetTagForKeyMap("sea")
+            Dim b = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(1)
+            Assert.Equal({"sea", "sun"}, b.FileInfo.Tag.Select(Function(t) t.TagName))
+        End Using
+    End Sub
+
     ' A mini album made in its dialog (the pictures of one album) is shown by the 表示 button.
     <Fact>
     Public Sub ShowsMiniAlbumPicturesByDisplayButton()
