@@ -91,8 +91,9 @@ Partial Public Class XB
             ChangeInfo.Add(p, fi)
             Select Case fi.InfoType
                 Case csFileInfoType.XBFile
-
-                    Call WriteFileInfoTag(CurrentProjectLibraryFolder & "/" & fi.AlbumId, fi.FileName)
+                    ' Only NewTag is added to the file, so an image keeps the tags that the list,
+                    ' showing only the tags shared by a multiple selection, leaves out.
+                    Call WriteFileInfoTagAdd(CurrentProjectLibraryFolder & "/" & fi.AlbumId, fi.FileName, NewTag)
                 Case csFileInfoType.WinFile
                     Call WriteLinkHashFileTag(CurrentProjectLinkFolder, fi.Hash, lstDISPFILETAG)
             End Select

@@ -365,7 +365,7 @@ Public Class MainWindowTests
     End Sub
 
     ' A tag clicker's tag given to all pictures, one of which already carries it: that picture
-    ' keeps the tag once.
+    ' keeps the tag once, and its other tag stays in its catalog.
     <Fact>
     Public Sub TagClickerTagOnAPictureThatHasItIsNotAddedTwice()
         Using xb = StartXB()
@@ -379,6 +379,8 @@ Public Class MainWindowTests
             xb.SetTagForKeyMap("sea")
             Dim b = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(1)
             Assert.Equal({"sea", "sun"}, b.FileInfo.Tag.Select(Function(t) t.TagName))
+            Dim catalog = Xml.Linq.XElement.Load(Path.Combine(b.FolderPath, "catalog.xif"))
+            Assert.Equal({"sea", "sun"}, catalog.Elements("file").First(Function(f) f.@Name = b.FileName).Elements("tag").Select(Function(t) t.Value))
         End Using
     End Sub
 
