@@ -488,7 +488,8 @@ Partial Public Class XB
             '-------------------------------------------------------
             Dim NewImge_FS As FileStream
             NewImge_FS = New FileStream(NewFilePath, FileMode.Open, FileAccess.Read)
-            NewImage = CType(System.Drawing.Image.FromStream(NewImge_FS, True), Bitmap)
+            ' The image gets its own copy of the file in memory, so the stream can close now.
+            NewImage = CType(ImageModules.LoadImageFromStream(NewImge_FS, True, True), Bitmap)
             NewImge_FS.Close()
 
             Dim NW As Integer
