@@ -607,7 +607,7 @@ Partial Public Class clsViewBoardControl
     ''' In no_all mode it first loads images for the visible range. It then draws every visible
     ''' item. Next it draws the dragged thumbnail on top and, in no_item mode, frees thumbnails.
     ''' Finally, in no_all mode, it frees images drawn last time but not this time. Returns
-    ''' False when CurrentBmp is Nothing.
+    ''' False when CurrentBmp is Nothing, or when drawing fails and fails again on its retry.
     ''' </summary>
     Public Function Paint(Optional ByVal PaintIndex As Integer = -1) As Boolean
         If IsNothing(CurrentBmp) Then
@@ -1450,7 +1450,11 @@ Partial Public Class clsViewBoardControl
             Return True
 
         Catch ex As Exception
-            Return Paint(-1)
+            ' The paint resources are released, and the paint is tried once more, as PaintIndex
+            ' -2. When that fails too, Paint gives False.
+            DisposePaintSettings()
+            If PaintIndex = -2 Then Return False
+            Return Paint(-2)
 
         End Try
     End Function

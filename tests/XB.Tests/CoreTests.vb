@@ -192,6 +192,16 @@ Public Class CoreTests
         End Using
         Dim cellX = vc.hasBmpRect.Keys.Cast(Of Rectangle).OrderBy(Function(r) CInt(vc.hasBmpRect(r))).Select(Function(r) r.X)
         Assert.Equal({340, 230, 120}, cellX)
+
+        ' A picture that can't be drawn (its image already disposed) fails the paint and its one
+        ' retry.
+        Dim bad As New Bitmap(8, 8)
+        bad.Dispose()
+        vc.CurrentBmp(1).SourceBmp = bad
+        Using bmp As New Bitmap(500, 300), g = Graphics.FromImage(bmp)
+            vc.e = New PaintEventArgs(g, New Rectangle(0, 0, 500, 300))
+            Assert.False(vc.Paint())
+        End Using
     End Sub
 
 End Class
