@@ -441,8 +441,12 @@ Public Class NETLib
                 End If
 
             Else
-                ' When Encoding is set but names none of the three below, value is never assigned
-                ' and the caller's string comes back unchanged.
+                ' A set Encoding is read with the charset it names, in any case or form that
+                ' Text.Encoding.GetEncoding knows. An unknown name fails the fetch.
+                Dim sr As New System.IO.StreamReader(Me.TempFilePath, System.Text.Encoding.GetEncoding(Me.Encoding))
+                value = sr.ReadToEnd
+                sr.Close()
+                value = Microsoft.VisualBasic.Replace(value, Microsoft.VisualBasic.Chr(13) & Microsoft.VisualBasic.Chr(10), "")
                 Encoding = Me.Encoding
             End If
             ' Only the exact names shift-jis, utf-8 and euc-jp trigger a re-read. Any other

@@ -177,6 +177,10 @@ Public Class NetTests
         web.NetFolderPath = NetFolder
         Assert.True(web.GetResponse(), If(web.Ex Is Nothing, "", web.Ex.Message))
         Assert.Equal("pictures", web.HTMLInfo(web.Index).Title)
+        ' A link list's -enc names the charset in any case.
+        web.Encoding = "UTF-8"
+        Assert.True(web.GetResponse())
+        Assert.Equal("pictures", web.HTMLInfo(web.Index).Title)
         Assert.True(web.AnalyzeTemp())
         For i As Integer = 0 To web.ImageCount - 1
             Assert.True(web.SaveImage(i, saveFolder))
