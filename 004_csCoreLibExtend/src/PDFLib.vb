@@ -69,8 +69,8 @@ Public Class PDFLib
     ''' </summary>
     Structure XRefInfo
         Dim Start As Integer
-        Dim Lv As Byte
-        Dim Rv As Byte
+        Dim Lv As Integer
+        Dim Rv As Integer
         Dim Detail() As XRefDetail
         Dim trailer As TrailerInfo
         Dim catalog As CatalogInfo
@@ -308,8 +308,6 @@ Public Class PDFLib
             Ver = ""
             Dim Cnt As Integer = 1
             ' xr.Start + 5 skips "xref" and the byte after it, landing on the subsection header.
-            ' Lv and Rv are Byte, so a first object number or count above 255 overflows and
-            ' GetXRef returns False.
             For Offset = (xr.Start + 5) To buf.Length - 1
                 If CheckNullChar(buf(Offset)) = False Then
                     s = Chr(buf(Offset))

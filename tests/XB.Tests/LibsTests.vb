@@ -182,8 +182,8 @@ Public Class LibsTests
         Assert.Contains("パスワード", zip.Ex.Message)
     End Sub
 
-    ''' <summary>A PDF holding one JPEG as a DCTDecode image XObject.</summary>
-    Private Shared Function PdfWithJpeg(target As String, jpg As Byte()) As String
+    ''' <summary>A PDF holding one JPEG as a DCTDecode image XObject, and as many empty objects as fillers says.</summary>
+    Private Shared Function PdfWithJpeg(target As String, jpg As Byte(), Optional fillers As Integer = 0) As String
         Dim ms As New MemoryStream(), offsets As New List(Of Integer)
         Dim put = Sub(s As String)
                       Dim b = Text.Encoding.ASCII.GetBytes(s)
@@ -191,7 +191,7 @@ Public Class LibsTests
                   End Sub
         put("%PDF-1.4" & vbLf)
         Dim objs = {"<< /Type /Catalog /Pages 2 0 R >>", "<< /Type /Pages /Kids [3 0 R] /Count 1 >>",
-                    "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 12 8] >>", Nothing, "<< /Producer (XB test) >>"}
+                    "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 12 8] >>", Nothing, "<< /Producer (XB test) >>"}.Concat(Enumerable.Repeat("<< >>", fillers)).ToArray()
         For i = 0 To objs.Length - 1
             offsets.Add(CInt(ms.Position))
             If objs(i) Is Nothing Then
@@ -203,11 +203,11 @@ Public Class LibsTests
             End If
         Next
         Dim xref = ms.Position
-        put($"xref{vbLf}0 6{vbLf}0000000000 65535 f{vbLf}")
+        put($"xref{vbLf}0 {objs.Length + 1}{vbLf}0000000000 65535 f{vbLf}")
         For Each o In offsets
             put($"{o:0000000000} 00000 n{vbLf}")
         Next
-        put($"trailer{vbLf}<< /Root 1 0 R /Info 5 0 R /Size 6 >>{vbLf}startxref{vbLf}{xref}{vbLf}%%EOF{vbLf}")
+        put($"trailer{vbLf}<< /Root 1 0 R /Info 5 0 R /Size {objs.Length + 1} >>{vbLf}startxref{vbLf}{xref}{vbLf}%%EOF{vbLf}")
         File.WriteAllBytes(target, ms.ToArray())
         Return target
     End Function
@@ -229,5 +229,12 @@ Public Class LibsTests
         Assert.True(pdf.SaveImage(0, folder))
         Assert.Equal(Path.Combine(folder, "book0001.jpg"), pdf.SavedImagePath)
         Assert.True(IsPicture(pdf.SavedImagePath, 12))
+        ' An xref table of more than 255 entries is read too.
+        Dim big As New PDFLib(PdfWithJpeg(Path.Combine(folder, "big.pdf"), Picture(Imaging.ImageFormat.Jpeg), 300))
+        Assert.True(big.LoadPDF())
+        Assert.True(big.GetXRef())
+        Assert.True(big.GetParams())
+        Assert.True(big.GetImages())
+        Assert.Equal(1, big.ImageCount)
     End Sub
 End Class
