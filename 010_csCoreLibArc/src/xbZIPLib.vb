@@ -469,6 +469,8 @@ Public Class xbZIPLib
                 ' image ends the loop and stays in si, so the next image tries that shift first.
                 If si = -1 Then
                     si = 1
+                    ' The count starts again here, whatever the remembered shift above counted.
+                    j = 0
 
                     Do
                         stream = New System.IO.MemoryStream(buf, ImageDim(Index).Start + si, ImageDim(Index).Length)

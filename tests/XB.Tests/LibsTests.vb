@@ -168,6 +168,26 @@ Public Class LibsTests
         Assert.Equal({"[sub]b.png", "a.jpg"}, saved.OrderBy(Function(s) s, StringComparer.Ordinal))
         Assert.Equal(File.ReadAllBytes(Path.Combine(src, "a.jpg")), File.ReadAllBytes(Path.Combine(folder, "a.jpg")))
         Assert.Equal(File.ReadAllBytes(Path.Combine(src, "sub", "b.png")), File.ReadAllBytes(Path.Combine(folder, "[sub]b.png")))
+
+        ' a.jpg's extra field is given one byte less, so its data is found one byte further on;
+        ' c.jpg, whose data is damaged, is then refused. The text file makes the archive larger
+        ' than the read buffer, as a shifted read needs.
+        File.WriteAllText(Path.Combine(src, "c.jpg"), New String("o"c, 400))
+        File.WriteAllText(Path.Combine(src, "note.txt"), New String("x"c, 1100000))
+        Run("zip", "-q shifted.zip a.jpg c.jpg", src)
+        Run("zip", "-q -0 shifted.zip note.txt", src)
+        Dim bytes = File.ReadAllBytes(Path.Combine(src, "shifted.zip"))
+        Dim c = Text.Encoding.ASCII.GetString(bytes).IndexOf("c.jpg")
+        bytes(28) -= 1
+        bytes(c + 5 + bytes(c - 2)) = &H6F
+        bytes(c + 6 + bytes(c - 2)) = &H6F
+        File.WriteAllBytes(Path.Combine(src, "shifted.zip"), bytes)
+        zip = New xbZIPLib(Path.Combine(src, "shifted.zip"))
+        Assert.True(zip.LoadZIP() AndAlso zip.GetFileHeader() AndAlso zip.GetImages())
+        Answering(Of ZIPImportOption)(Sub() zip.InitialImageSettings(), Ok(Of ZIPImportOption)())
+        Assert.True(zip.SaveImage(0, folder))
+        Assert.True(IsPicture(zip.SavedImagePath, 12))
+        Assert.False(zip.SaveImage(1, folder))
     End Sub
 
     ' The built-in ZIP reader refuses a password-protected ZIP with a message.
