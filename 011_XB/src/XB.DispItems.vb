@@ -904,7 +904,7 @@ Partial Public Class XB
             Me.pnlOBJECT.Refresh()
 
             'ファイル一覧を取得し表示
-            FindFile(xbFindType.TagFile, Criteria, Async)
+            FindFile(xbFindType.QueueFile, Criteria, Async)
 
             'キャプションを変える
             Me.SetFormText("【キュー】  -  【" & CoreModules.GetQueueName(Criteria(0).Value, QueueList) & "】")

@@ -384,6 +384,31 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A queue's pictures opened from the queue list, shown all at once (the project option File
+    ' Disp Sync 1), are the queue's view alone: ライブラリ › タグ afterwards shows the tag list.
+    <Fact>
+    Public Sub QueuePicturesLeaveTheTagViewAlone()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            GetType(Global.XB.XB).GetField("LoadAsync", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, False)
+            ImportByMenu(xb, ThreePictures())
+            PressKey(xb, 0, Keys.Return)
+            CallPrivate(xb, "FileSelect", 1, True)
+            Answering(Sub() xb.tsmPICTURE_QUEUE_CREATE.PerformClick(),
+                      Sub(q As csCore.Forms.CreateQueue)
+                          q.txtQueueName.Text = "Later"
+                          q.cmdCREATE.PerformClick()
+                      End Sub)
+            xb.DispQueue()
+            xb.pnlVIEWBOARD.Refresh()
+            CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", xb.pnlVIEWBOARD, OnPicture(xb, 0, MouseButtons.Left))
+            Assert.Equal(xbFindType.QueueFile, Field(Of xbFindType)(xb, "DisplayType"))
+            Assert.Single(Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp"))
+            CallPrivate(xb, "trvLIBRARY_NodeMouseClick", xb.trvLIBRARY, New TreeNodeMouseClickEventArgs(xb.trvLIBRARY.Nodes(1), MouseButtons.Left, 1, 0, 0))
+            Assert.Equal(xbFindType.Tag, Field(Of xbFindType)(xb, "DisplayType"))
+        End Using
+    End Sub
+
     ' A mini album made in its dialog (the pictures of one album) is shown by the 表示 button.
     <Fact>
     Public Sub ShowsMiniAlbumPicturesByDisplayButton()
