@@ -119,8 +119,7 @@ Partial Public Class XB
             If AlbumViewBreaker AndAlso pBreaker <> f.AlbumId Then
                 pBreaker = f.AlbumId
                 wName = f.AlbumName
-                dsCurrentBmp(i).Type = "breaker"
-                dsCurrentBmp(i).Text = wName
+                dsCurrentBmp.Add(New BitmapInfo With {.Type = "breaker", .Text = wName})
                 i += 1
                 BreakerCount += 1
             End If
@@ -131,8 +130,7 @@ Partial Public Class XB
                 wTagName = ConvTagInfoToString(f.Tag)
                 If pTagBreaker <> wTagName Then
                     pTagBreaker = wTagName
-                    dsCurrentBmp(i).Type = "breaker"
-                    dsCurrentBmp(i).Text = pTagBreaker
+                    dsCurrentBmp.Add(New BitmapInfo With {.Type = "breaker", .Text = pTagBreaker})
                     i += 1
                     BreakerCount += 1
                 End If
@@ -414,6 +412,9 @@ Partial Public Class XB
                 ' DoEvents lets UI events run inside this loop, so a request to stop that sets
                 ' Suspend is seen here at the top of the next item.
                 If Suspend Then Exit For
+                ' Headings hold slots of their own in dsCurrentBmp, so i steps past them to the
+                ' file's slot.
+                Do While dsCurrentBmp(i).Type = "breaker" : i += 1 : Loop
 
                 If isThumbnailBitmapMemory <> xbThumbnailBitmapMemory.no_all Then
                     Select Case FindType

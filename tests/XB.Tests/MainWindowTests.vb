@@ -224,6 +224,24 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' With the album heading on, an album's pictures come after a heading with the album's name,
+    ' and the heading is not counted as a shown picture.
+    <Fact>
+    Public Sub AlbumHeadingPrecedesTheAlbumsPictures()
+        Using xb = StartXB()
+            CreateProjectByMenu(xb, NewFolder(), "Family")
+            ImportByMenu(xb, ThreePictures())
+            Dim album = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single()
+            GetType(Global.XB.XB).GetField("AlbumViewBreaker", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, True)
+            xb.DispAlbumFile(album.DirectoryName, False)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Equal({"breaker", "file", "file", "file"}, board.Select(Function(b) b.Type))
+            Assert.Equal(album.AlbumName, board(0).Text)
+            Dim files = CallPrivate(xb, "GetSearchFileInfo", xbFindType.AlbumFile, New dsMACriteria() {New dsMACriteria With {.TypeName = "albumid", .Value = album.DirectoryName, .Mark = "="}}, True)
+            Assert.Equal(3, CInt(CallPrivate(xb, "DispFindFile", xbFindType.AlbumFile, files, New UserOptionInfo, False)))
+        End Using
+    End Sub
+
     ' The album and the layout chosen for the file information pane (under the tool bar) are
     ' saved when the project closes and are there again when it is opened.
     <Fact>
