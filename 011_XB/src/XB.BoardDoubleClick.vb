@@ -40,8 +40,9 @@ Partial Public Class XB
         ViewBoardClickedPoint.Y = -1
         Dim intIndex As Integer
 
-        ' Each Library branch that switches the view resumes layout before doing so. The Explorer
-        ' branch resumes at its end.
+        ' Each Library branch that switches the view resumes layout before doing so, as does the
+        ' outside-program branch; OpenPictureView resumes it at its end. The Explorer branch resumes
+        ' at its end, and each early exit resumes before leaving.
         Me.SuspendLayout()
         Select Case Me.DisplayMode
             Case xbDisplayMode.Library
@@ -53,6 +54,7 @@ Partial Public Class XB
                         intIndex = GetClickablePictureIndex(Me.hasBmpRect, e)
                         ' -1 means the click hit no picture.
                         If intIndex = -1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
                     Case xbViewStyle.win_tile
@@ -61,6 +63,7 @@ Partial Public Class XB
                         ' sender must convert to an Integer row index. Only the upper bound is
                         ' checked here.
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
 
@@ -68,6 +71,7 @@ Partial Public Class XB
                         '詳細表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
                 End Select
@@ -278,6 +282,7 @@ Partial Public Class XB
 
                         End If
                     ElseIf CurrentString = "2" Then
+                        Me.ResumeLayout()
                         OpenPictureProgramView(ReadConfig(Me.CurrentProjectPath, "Open App 2 Path"), intIndex, False)
                     Else
                         If Me.dsCurrentBmp(intIndex).FileInfo.InfoType = csFileInfoType.WinFolder Then
@@ -307,12 +312,14 @@ Partial Public Class XB
                         'プレビューボード描画からのイベント
                         intIndex = GetClickablePictureIndex(Me.hasBmpRect, e)
                         If intIndex = -1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
                     Case xbViewStyle.win_tile
                         'リスト表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
 
@@ -320,6 +327,7 @@ Partial Public Class XB
                         '詳細表示からのイベント
                         intIndex = CInt(sender)
                         If intIndex > Me.dsCurrentBmp.Count - 1 Then
+                            Me.ResumeLayout()
                             Exit Sub
                         End If
                 End Select

@@ -575,6 +575,27 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A double-click beside the pictures, and one on a picture opened by an outside program
+    ' (Open App Option 2), leave the window's layout working: a panel docked afterwards takes the
+    ' window's width.
+    <Fact>
+    Public Sub BoardDoubleClickLeavesTheLayoutOn()
+        Using xb = StartXB()
+            OpenAlbum(xb)
+            Dim xpf = Field(Of String)(xb, "CurrentProjectPath")
+            WriteConfig(xpf, "Open App Option", "2")
+            WriteConfig(xpf, "Open App 2 Path", "/bin/true")
+            Dim board = xb.pnlVIEWBOARD
+            For Each e In {New MouseEventArgs(MouseButtons.Left, 2, board.Width - 2, board.Height - 2, 0), OnPicture(xb, 1, MouseButtons.Left)}
+                CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", board, e)
+                Dim p As New Panel With {.Dock = DockStyle.Top, .Height = 5}
+                xb.Controls.Add(p)
+                Assert.Equal(xb.ClientSize.Width, p.Width)
+                xb.Controls.Remove(p)
+            Next
+        End Using
+    End Sub
+
     ' Return on the trash's top level, which lists deleted batches, opens nothing; on a picture at
     ' the trash's picture level it opens the viewer, as a double-click does.
     <Fact>
