@@ -704,16 +704,17 @@ Public Class ExplorerView
                     If Images(prev).Load = False Then Images(prev).FileLoad()
                     If Images(Nxt).Load = False Then Images(Nxt).FileLoad()
                     Try
-                        Do While Images(prev).Load = False
-                            ' Spins until the reader thread sets Load. The wait only leaves early
-                            ' when this prefetch thread has been asked to abort.
+                        Do While Images(prev).Load = False AndAlso Images(prev).State <> Threading.ThreadState.Stopped
+                            ' Spins until the reader thread sets Load or ends without it (a file it
+                            ' cannot read). The wait also leaves when this prefetch thread has been
+                            ' asked to abort.
                             If th.ThreadState = Threading.ThreadState.Aborted OrElse th.ThreadState = Threading.ThreadState.AbortRequested Then Return
                         Loop
                     Catch ex As Exception
 
                     End Try
                     Try
-                        Do While Images(Nxt).Load = False
+                        Do While Images(Nxt).Load = False AndAlso Images(Nxt).State <> Threading.ThreadState.Stopped
                             If th.ThreadState = Threading.ThreadState.Aborted OrElse th.ThreadState = Threading.ThreadState.AbortRequested Then Return
 
                         Loop
@@ -781,9 +782,11 @@ Public Class ExplorerView
 
         Dim Complete As Boolean = False
         Do Until Complete = True
-            ' Blocks the UI thread until the current image is read and scaled. It restarts the
-            ' reader whenever that thread has finished or never started without setting Load.
+            ' Blocks the UI thread until the current image is read and scaled. SetIndex has started
+            ' the reader, so one that has finished without setting Load could not read the file: the
+            ' view is left empty. A reader that never started is started here.
             Do While Images(Index).Load = False OrElse IsNothing(Images(Index).SourceBmp) = True
+                If Images(Index).th.ThreadState = Threading.ThreadState.Stopped AndAlso Images(Index).Load = False Then pnlVIEW.Refresh() : Exit Sub
                 If Images(Index).th.ThreadState = Threading.ThreadState.Stopped OrElse Images(Index).th.ThreadState = Threading.ThreadState.Unstarted Then Images(Index).FileLoad()
             Loop
             Try

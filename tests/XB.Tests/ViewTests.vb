@@ -37,6 +37,29 @@ Public Class ViewTests
         Return p
     End Function
 
+    ''' <summary>
+    ''' A file that no reader can decode. After 5 s a green picture replaces it, so a viewer that
+    ''' waits for it shows green late instead of hanging the run.
+    ''' </summary>
+    Private Function MakeBrokenPicture(name As String) As String
+        Dim p As String = Path.Combine(Dir, name)
+        File.WriteAllText(p, "not a picture")
+        Dim green As String = MakePicture("green.png", Color.Green)
+        ' The copy is tried again while a reader holds the file open.
+        Threading.Tasks.Task.Run(Sub()
+                                     Threading.Thread.Sleep(5000)
+                                     For i As Integer = 1 To 1000
+                                         Try
+                                             File.Copy(green, p, True)
+                                             Exit For
+                                         Catch
+                                             Threading.Thread.Sleep(5)
+                                         End Try
+                                     Next
+                                 End Sub)
+        Return p
+    End Function
+
     ''' <summary>Opens a viewer on a red and a blue picture, as OpenPictureView does.</summary>
     Private Function OpenViewer(style As pvViewStyle, cource As pvViewCource, ByRef tool As PictureViewTool) As PictureView
         tool = New PictureViewTool()
@@ -56,7 +79,7 @@ Public Class ViewTests
         Return pv
     End Function
 
-    Private Shared Function PanelPixel(pv As PictureView, fx As Double, fy As Double) As Color
+    Private Shared Function PanelPixel(pv As Control, fx As Double, fy As Double) As Color
         Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
         Using b As New Bitmap(pnl.Width, pnl.Height)
             pnl.DrawToBitmap(b, New Rectangle(0, 0, pnl.Width, pnl.Height))
@@ -178,5 +201,19 @@ Public Class ViewTests
         Assert.Equal({"a.png", "b.png"}, ev.ContainerBmp.Select(Function(b) b.FileName).OrderBy(Function(n) n).ToArray())
         Assert.All(ev.ContainerBmp, Sub(b) Assert.NotNull(b.SourceBmp))
         Assert.Equal(2, ev.ContainerDim.Length)
+    End Sub
+
+    <Fact>
+    Public Sub ExplorerViewLeavesAPictureThatCannotBeReadEmpty()
+        Dim ev As New ExplorerView With {.IMVBackColor = Color.Black, .Size = New Size(600, 400)}
+        Host.Controls.Add(ev)
+        Host.Show()
+        ev.ContainerDim = {MakeBrokenPicture("bad.png"), MakePicture("b.png", Color.Blue)}
+        ev.Index = 0
+        ev.ImageDisp(True)
+        Assert.Equal(Color.Black.ToArgb(), PanelPixel(ev, 0.5, 0.5).ToArgb())
+        ev.Index = 1
+        ev.ImageDisp()
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(ev, 0.5, 0.5).ToArgb())
     End Sub
 End Class
