@@ -928,11 +928,12 @@ Public Class PictureView
                     End If
                     '--------------------------------------------------------------------------------------------
                     Try
-                        Do Until Images(BeforeImagePos).Load
+                        Do Until Images(BeforeImagePos).Load OrElse Images(BeforeImagePos).State = ThreadState.Stopped
                             ' This loop spins without sleeping until FileRead sets Load. FileRead
                             ' sets Load to True only at its very end, so an image that cannot be
-                            ' decoded or resized leaves Load False. The wait then ends only when
-                            ' th is being aborted, which SetIndex and the ContainerDim setter do.
+                            ' decoded or resized leaves Load False. The wait then ends when that
+                            ' load has ended, or when th is being aborted, which SetIndex and the
+                            ' ContainerDim setter do.
                             If th.ThreadState = ThreadState.Aborted OrElse th.ThreadState = ThreadState.AbortRequested = True Then
                                 Exit Sub
                             End If
@@ -940,7 +941,7 @@ Public Class PictureView
                     Catch ex As Exception
                     End Try
                     Try
-                        Do Until Images(NextImagePos).Load
+                        Do Until Images(NextImagePos).Load OrElse Images(NextImagePos).State = ThreadState.Stopped
                             If th.ThreadState = ThreadState.Aborted OrElse th.ThreadState = ThreadState.AbortRequested = True Then
                                 Exit Sub
                             End If
@@ -1319,9 +1320,10 @@ Public Class PictureView
         ImageLoaded = False
         Do Until ImageLoaded = True
             ' ImageDisp blocks the UI thread until the picture at Index is decoded. If no load is
-            ' in progress (Stopped or Unstarted), it starts one. As with the preload, a file that
-            ' never decodes keeps this loop running.
+            ' in progress (Stopped or Unstarted), it starts one. A load that has ended without
+            ' setting Load could not decode the file, so the view is left empty.
             Do While Images(Index).Load = False OrElse IsNothing(Images(Index).SourceBmp)
+                If Images(Index).th.ThreadState = ThreadState.Stopped AndAlso Images(Index).Load = False Then Me.pnlVIEW.Refresh() : Exit Sub
                 If Images(Index).th.ThreadState = ThreadState.Stopped OrElse _
                    Images(Index).th.ThreadState = ThreadState.Unstarted Then
                     Images(Index).FileLoad()
@@ -1356,11 +1358,14 @@ Public Class PictureView
                 ImageLoaded = False
                 Do Until ImageLoaded = True
                     Do While Images(Index + 1).Load = False OrElse IsNothing(Images(Index + 1).SourceBmp)
+                        If Images(Index + 1).th.ThreadState = ThreadState.Stopped AndAlso Images(Index + 1).Load = False Then Exit Do
                         If Images(Index + 1).th.ThreadState = ThreadState.Stopped OrElse _
                            Images(Index + 1).th.ThreadState = ThreadState.Unstarted Then
                             Images(Index + 1).FileLoad()
                         End If
                     Loop
+                    ' A second page that cannot be decoded is left out, as with an odd count.
+                    If Images(Index + 1).Load = False Then Exit Do
                     Try
                         SyncLock Images(Index + 1)
                         CurrentBm2 = CType(Images(Index + 1).SourceBmp.Clone, Bitmap)

@@ -122,6 +122,29 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub PictureViewLeavesAPictureThatCannotBeDecodedEmpty()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Dim blue As String = pv.ContainerDim(1)
+        pv.ContainerDim = {MakeBrokenPicture("bad.png"), blue}
+        pv.SetIndex(0, False)
+        pv.ImageDisp(True)
+        Assert.Equal(Color.Black.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        ' The preload stops at the broken picture's end as well.
+        Dim preload = CType(GetType(PictureView).GetField("th", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pv), Threading.Thread)
+        Assert.True(preload.Join(3000))
+        tool.tsbMOVE_RIGHT.PerformClick()
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        ' In a spread a second page that cannot be decoded is left out.
+        pv.ViewStyle = pvViewStyle.Double
+        pv.ContainerDim = {blue, MakeBrokenPicture("bad2.png")}
+        pv.SetIndex(0, False)
+        pv.ImageDisp(False)
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, 0.25, 0.5).ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), PanelPixel(pv, 0.75, 0.5).ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub PictureViewCloseButtonRaisesViewClose()
         ' XB handles PictureView.ViewClose (XB.BoardEvents.vb PictureView_ViewClose -> ClosePictureView).
         Dim tool As PictureViewTool = Nothing
