@@ -134,7 +134,7 @@ Public Class ExplorerView
                 Call ImageClose(SourceBmp)
                 Call ImageClose(ResizeBmp)
                 Using fs As New System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                    SourceBmp = Image.FromStream(fs)
+                    SourceBmp = LoadImageFromStream(fs, False, True)
                     fs.Close()
                 End Using
                 Dim dispWidth As Integer = ImageWidth
@@ -315,7 +315,7 @@ Public Class ExplorerView
             End If
 
             Using fs As New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                CurrentBm1 = Image.FromStream(fs)
+                CurrentBm1 = LoadImageFromStream(fs, False, True)
                 fs.Close()
             End Using
 
@@ -335,7 +335,7 @@ Public Class ExplorerView
             End If
 
             Using fs As New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                CurrentBm2 = Image.FromStream(fs)
+                CurrentBm2 = LoadImageFromStream(fs, False, True)
                 fs.Close()
             End Using
 

@@ -656,7 +656,7 @@ Public Class PictureView
             ' An empty path only clears the current picture and leaves nothing loaded.
             If Len(value) = 0 Then Exit Property
             Dim IMFStream As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read)
-            CurrentBm1 = CType(System.Drawing.Bitmap.FromStream(IMFStream), Bitmap)
+            CurrentBm1 = CType(csCore.ImageModules.LoadImageFromStream(IMFStream, False, True), Bitmap)
             IMFStream.Close()
         End Set
     End Property
@@ -671,7 +671,7 @@ Public Class PictureView
             Call csCore.ImageModules.ImageClose(CurrentCi2)
             If Len(value) = 0 Then Exit Property
             Dim IMFStream As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read)
-            CurrentBm2 = CType(System.Drawing.Bitmap.FromStream(IMFStream), Bitmap)
+            CurrentBm2 = CType(csCore.ImageModules.LoadImageFromStream(IMFStream, False, True), Bitmap)
             IMFStream.Close()
         End Set
     End Property

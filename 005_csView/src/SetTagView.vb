@@ -91,7 +91,7 @@ Public Class SetTagView
                 ' paint builds a new scaled copy.
                 Dim fs As System.IO.FileStream
                 fs = New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                CurrentBm1 = System.Drawing.Image.FromStream(fs)
+                CurrentBm1 = LoadImageFromStream(fs, False, True)
                 fs.Close()
             End If
         End Set

@@ -156,7 +156,7 @@ Public Class EditerForm
 
             'ストリームで読み込まないと刻まれた情報も取られるので注意 
             Dim fs As New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            OriginalBitmap = Image.FromStream(fs)
+            OriginalBitmap = LoadImageFromStream(fs, False, True)
             fs.Close()
             'サムネイル画像の作成
             Dim gr As Graphics
@@ -175,7 +175,7 @@ Public Class EditerForm
             ImageClose(MakeBmp)
 
             fs = New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            PaintingBitmap = Image.FromStream(fs)
+            PaintingBitmap = LoadImageFromStream(fs, False, True)
             fs.Close()
             'サムネイル画像の作成
             imgSize = GetResize(sfThumbnailForm.pbxThumbnailImage.Size, OriginalBitmap.Size, False)
@@ -189,7 +189,7 @@ Public Class EditerForm
             ImageClose(MakeBmp)
 
             fs = New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            BeforeBitmap = Image.FromStream(fs)
+            BeforeBitmap = LoadImageFromStream(fs, False, True)
             fs.Close()
             'サムネイル画像の作成
             imgSize = GetResize(sfThumbnailForm.pbxThumbnailImage.Size, BeforeBitmap.Size, False)
