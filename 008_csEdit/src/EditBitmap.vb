@@ -226,6 +226,7 @@ Public Class EditBitmap
                  New Single() {0, 0, 1, 0, 0}, _
                  New Single() {0, 0, 0, 1, 0}, _
                  New Single() {0, 0, 0, 0, 1}})
+        ia.SetColorMatrix(cm)
     End Sub
     ''' <summary>
     ''' ガンマ値を初期化する
@@ -239,8 +240,7 @@ Public Class EditBitmap
     ''' 色行列を設定する
     ''' </summary>
     Public Sub SetColorMatrix(ByVal cm As ColorMatrix)
-        ' Only this method pushes a matrix into ia; InitColorMatrix replaces the cm field alone
-        ' and leaves ia as it was.
+        ' This method and InitColorMatrix keep the cm field and ia's matrix the same.
         Me.cm = cm
         ia.SetColorMatrix(Me.cm)
     End Sub

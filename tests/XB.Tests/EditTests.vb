@@ -73,6 +73,22 @@ Public Class EditTests
         End Using
     End Sub
 
+    ' After a colour matrix is set, InitColorMatrix resets it: the picture is drawn as it is.
+    <Fact>
+    Public Sub InitColorMatrixResetsTheDrawing()
+        Using bmp As New Bitmap(40, 30)
+            Using gr = Graphics.FromImage(bmp)
+                gr.Clear(Color.FromArgb(100, 100, 100))
+            End Using
+            Dim eb As New EditBitmap(bmp)
+            eb.SetColorMatrix(New Imaging.ColorMatrix With {.Matrix00 = 1.5F})
+            eb.InitColorMatrix()
+            Dim drawn As Bitmap = Nothing
+            eb.Draw(drawn)
+            Assert.Equal(Color.FromArgb(100, 100, 100).ToArgb, drawn.GetPixel(10, 10).ToArgb)
+        End Using
+    End Sub
+
     ' In edit mode with the rectangle selection, pressing on the picture and dragging draws the
     ' dashed selection from the pressed point to the mouse; in watch mode a drag selects nothing.
     <Fact>
