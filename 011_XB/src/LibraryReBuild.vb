@@ -1275,9 +1275,9 @@ Public Class LibraryReBuild
             'albumレベルでのリビルド
             '空のアルバムフォルダの削除
             For Each strTemp In System.IO.Directory.GetDirectories(Me.c_ProjectLibraryFolder)
-                ' Here the limit is always one file, whatever that file is. A folder holding a
-                ' single picture and no catalog is deleted together with the picture.
-                If System.IO.Directory.GetFiles(strTemp).Count <= 1 Then
+                ' As in Rebuild's step 5: a folder holding only its catalog, or no file at all,
+                ' counts as empty. A single picture without a catalog stays.
+                If System.IO.Directory.GetFiles(strTemp).Count <= If(System.IO.File.Exists(strTemp & "/catalog.xif"), 1, 0) Then
                     For Each strTemp2 In System.IO.Directory.GetFiles(strTemp)
                         System.IO.File.Delete(strTemp2)
                     Next
