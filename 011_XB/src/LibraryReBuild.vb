@@ -753,10 +753,9 @@ Public Class LibraryReBuild
 
                         'ファイルロード
                         Dim xmlLibraryCatalog As New Xml.XmlDocument
-                        ' Every album folder must hold catalog.xif at this point. Otherwise Load
-                        ' throws and the outer Catch ends step 12 with False, leaving earlier
-                        ' albums already rewritten.
-                        xmlLibraryCatalog.Load(strTemp & "/catalog.xif")
+                        ' A folder without catalog.xif (one step 8 registered) starts from the
+                        ' empty template, so all its files are new to the catalog written below.
+                        xmlLibraryCatalog.Load(If(System.IO.File.Exists(strTemp & "/catalog.xif"), strTemp & "/catalog.xif", TempFile))
 
                         '既にカタログに登録済みのファイルのリスト
                         Dim l_GetFileList As New List(Of String)
@@ -1616,7 +1615,7 @@ Public Class LibraryReBuild
 
                         'ファイルロード
                         Dim xmlLibraryCatalog As New Xml.XmlDocument
-                        xmlLibraryCatalog.Load(strTemp & "/catalog.xif")
+                        xmlLibraryCatalog.Load(If(System.IO.File.Exists(strTemp & "/catalog.xif"), strTemp & "/catalog.xif", TempFile))
 
                         '既にカタログに登録済みのファイルのリスト
                         Dim l_GetFileList As New List(Of String)
