@@ -141,6 +141,7 @@ Public Class LibraryReBuild
                     Me.isTagRebuild = Me.chkREBUILD_TAG.Checked
                     Me.isThumbnailRebuid = Me.chkREBUILD_THUMBNAIL.Checked
                     Me.isHashRebuild = Me.chkREBUILD_HASH.Checked
+                    Me.Rebuild(Me.c_Rebuilded)
 
                 ' Catalog mode clears hashes and rebuilds albums, indexes and catalogs. It takes
                 ' no backup and keeps existing thumbnails, making only the missing ones.

@@ -306,4 +306,47 @@ Public Class DialogTests
         Next
         Assert.Equal({"150", "false"}, {ReadConfig(xpf, "IMV Thumbnail Size"), ReadConfig(xpf, "Use Project Filter")})
     End Sub
+
+    ' The library rebuild: the album mode catalogs a folder that holds one picture and no catalog,
+    ' the per-item mode with the thumbnail option makes the thumbnail again, and the album pass
+    ' alone keeps a folder of one picture without a catalog.
+    <Fact>
+    Public Sub LibraryRebuildRunsThePerItemOptionsAndKeepsALonePicture()
+        Dim project = NewFolder()
+        For Each folder In {"data", "hash", "index", "thumb", Path.Combine("library", "a1"), Path.Combine("library", "a2")}
+            Directory.CreateDirectory(Path.Combine(project, folder))
+        Next
+        Dim library = Path.Combine(project, "library")
+        GlobalResource.ManagedImageTypeList = New List(Of ManagedImageTypeInfo) From {New ManagedImageTypeInfo With {.Extension = "jpg"}}
+        CoreModules.CreateNullCatalog(Path.Combine(library, "a1", "catalog.xif"))
+        Using picture As New Bitmap(40, 20)
+            picture.Save(Path.Combine(library, "a1", "p.jpg"), Imaging.ImageFormat.Jpeg)
+            picture.Save(Path.Combine(library, "a2", "lone.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim dialog = Function() New LibraryReBuild With {.ProjectConfigPath = Path.Combine(project, "ProjectSetting.xpf"), .ProjectDataFolder = Path.Combine(project, "data"),
+                                                         .ProjectHashFolder = Path.Combine(project, "hash"), .ProjectIndexFolder = Path.Combine(project, "index"),
+                                                         .ProjectLibraryFolder = library, .ProjectThumbFolder = Path.Combine(project, "thumb"), .ThumbnailSize = 10, .ThumbnailQuality = 80}
+        Dim run = Sub(perItem As Boolean)
+                      Using f = dialog()
+                          f.Show()
+                          If perItem Then f.rdoREBUILD_2.Checked = True : f.chkREBUILD_THUMBNAIL.Checked = True
+                          ClickAnswering(f.cmdEXEC, "MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
+                          Assert.False(f.cmdEXEC.Visible)
+                      End Using
+                  End Sub
+        run(False)
+        Assert.Contains("lone.jpg", File.ReadAllText(Path.Combine(library, "a2", "catalog.xif")))
+        Dim albums As List(Of AlbumInfo) = Nothing
+        ProjectEdit.LoadAlbumInfo(Path.Combine(project, "data"), albums)
+        Assert.Equal({"a1", "a2"}, albums.Select(Function(a) a.DirectoryName).OrderBy(Function(d) d))
+        File.Delete(Path.Combine(project, "thumb", "a1", "p.jpg"))
+        run(True)
+        Assert.True(File.Exists(Path.Combine(project, "thumb", "a1", "p.jpg")))
+        Directory.CreateDirectory(Path.Combine(library, "a3"))
+        File.Copy(Path.Combine(library, "a1", "p.jpg"), Path.Combine(library, "a3", "p.jpg"))
+        Using f = dialog()
+            GetType(LibraryReBuild).GetMethod("AlbumRebuild", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {False})
+        End Using
+        Assert.True(File.Exists(Path.Combine(library, "a3", "p.jpg")))
+    End Sub
 End Class
