@@ -33,6 +33,8 @@ Public Class ExportHTML
     ''' caught and also returns False.
     ''' </summary>
     Public Function Export() As Boolean
+        Dim spForm As csCore.SplashForm = Nothing
+        Dim htmlW As IO.StreamWriter = Nothing
         Try
             If Len(ExportFolderPath) = 0 Then
                 MsgBox("出力先フォルダが指定されていません")
@@ -90,7 +92,7 @@ Public Class ExportHTML
                     allCount += 1
                 End If
             Next
-            Dim spForm As New csCore.SplashForm
+            spForm = New csCore.SplashForm
 
             spForm.prgValue = 0
             spForm.prgMaximum = allCount
@@ -109,7 +111,7 @@ Public Class ExportHTML
             Dim ImageCodecInfo As Imaging.ImageCodecInfo = csCore.ImageModules.GetEncoderJpeg()
 
             ' Overwrites any earlier catalog.html.
-            Dim htmlW As New IO.StreamWriter(ExportPath & "catalog.html", False, System.Text.Encoding.GetEncoding("UTF-8"))
+            htmlW = New IO.StreamWriter(ExportPath & "catalog.html", False, System.Text.Encoding.GetEncoding("UTF-8"))
             htmlW.WriteLine("<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 4.0 Transitional//EN"">")
             htmlW.WriteLine("")
             htmlW.WriteLine("<html>")
@@ -211,6 +213,9 @@ Public Class ExportHTML
             spForm = Nothing
             Return True
         Catch ex As Exception
+            ' An error leaves no catalog.html open and no progress window showing.
+            If htmlW IsNot Nothing Then htmlW.Close()
+            If spForm IsNot Nothing Then spForm.Close()
             Return False
         End Try
     End Function
