@@ -113,7 +113,11 @@ Public Class ExportForm
                         Exporter.ThumbnailSize = CInt(Val(txtEXPORT_HTML_THUMBNAIL_SIZE.Text))
                         Exporter.ThumbnailColumnCount = CInt(Val(txtEXPORT_HTML_COLUMN_COUNT.Text))
 
-                        Exporter.Export()
+                        ' Export returns False on an error; the dialog then stays open.
+                        If Not Exporter.Export() Then
+                            MsgBox("ファイルのエクスポートでエラーが発生しました")
+                            Exit Sub
+                        End If
                     End If
             End Select
 

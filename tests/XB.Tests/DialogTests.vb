@@ -349,4 +349,36 @@ Public Class DialogTests
         End Using
         Assert.True(File.Exists(Path.Combine(library, "a3", "p.jpg")))
     End Sub
+
+    ' The HTML export: an error (a thumbnail size of zero from non-numeric input) is reported and
+    ' the dialog stays open; with a size entered, the export writes the page and closes.
+    <Fact>
+    Public Sub HtmlExportReportsAnErrorAndKeepsTheDialogOpen()
+        Dim folder = NewFolder()
+        Using picture As New Bitmap(40, 20)
+            picture.Save(Path.Combine(folder, "p.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim target = NewFolder()
+        Dim item As New BitmapInfo With {.FileInfo = New csFileInfo With {.FolderPath = folder, .FileName = "p.jpg"}}
+        Using f As New ExportForm With {.ContainerBmp = {item}}
+            f.Show()
+            f.tabEXPORT.SelectedIndex = 1
+            f.txtEXPORT_FOLDER.Text = target
+            f.txtEXPORT_HTML_COLUMN_COUNT.Text = "4"
+            f.txtEXPORT_HTML_THUMBNAIL_SIZE.Text = "abc"
+            Dim messages As New List(Of String)
+            Dim answer = Sub(m As Form)
+                             messages.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                             m.Close()
+                         End Sub
+            ClickAnswering(f.cmdEXPORT, "MessageBoxForm", answer)
+            Assert.DoesNotContain(messages, Function(m) m.Contains("正常"))
+            Assert.True(f.Visible)
+            messages.Clear()
+            f.txtEXPORT_HTML_THUMBNAIL_SIZE.Text = "10"
+            ClickAnswering(f.cmdEXPORT, "MessageBoxForm", answer)
+            Assert.Contains(messages, Function(m) m.Contains("正常"))
+        End Using
+        Assert.Contains("catalog/thumbnail/p.jpg", File.ReadAllText(Path.Combine(target, "catalog.html")))
+    End Sub
 End Class
