@@ -441,16 +441,15 @@ Public Class NETLib
                 End If
 
             Else
-                ' A set Encoding is read with the charset it names, in any case or form that
-                ' Text.Encoding.GetEncoding knows. An unknown name fails the fetch.
+                ' A set Encoding is read here, once, with the charset it names, in any case or
+                ' form that Text.Encoding.GetEncoding knows. An unknown name fails the fetch.
                 Dim sr As New System.IO.StreamReader(Me.TempFilePath, System.Text.Encoding.GetEncoding(Me.Encoding))
                 value = sr.ReadToEnd
                 sr.Close()
                 value = Microsoft.VisualBasic.Replace(value, Microsoft.VisualBasic.Chr(13) & Microsoft.VisualBasic.Chr(10), "")
-                Encoding = Me.Encoding
             End If
-            ' Only the exact names shift-jis, utf-8 and euc-jp trigger a re-read. Any other
-            ' detected name keeps the first read made with ReadEncoding.
+            ' Only the exact detected names shift-jis, utf-8 and euc-jp trigger a re-read. Any
+            ' other detected name keeps the first read made with ReadEncoding.
             If Encoding = "shift-jis" Then
                 Dim sr As New System.IO.StreamReader(Me.TempFilePath, System.Text.Encoding.GetEncoding("shift-jis"))
                 value = sr.ReadToEnd
