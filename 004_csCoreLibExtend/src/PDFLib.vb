@@ -1132,7 +1132,6 @@ Public Class PDFLib
 
             For Idx As Integer = 0 To xr.pages.Kids.Count - 1
                 Offset = xr.Detail(xr.pages.Kids(Idx).Contents_ID).Start
-                Offset = xr.Detail(35).Start
 
                 '空白を発見
                 EndPos = 0
