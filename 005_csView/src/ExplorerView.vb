@@ -375,6 +375,11 @@ Public Class ExplorerView
         Call ImageClose(CurrentCi1)
         Call ImageClose(CurrentBm2)
         Call ImageClose(CurrentCi2)
+        ' The prefetch thread indexes into Images, so it is stopped before the array is erased.
+        Try
+            th.Abort()
+        Catch ex As Exception
+        End Try
         ' Setting Nothing only stores it. The Images array is erased below.
         ContainerDim = Nothing
 
@@ -386,8 +391,8 @@ Public Class ExplorerView
                 c_OriginalBmp(i).FStream.Close()
                 c_OriginalBmp(i).FStream.Dispose()
             Next
+            c_OriginalBmp.Clear()
         End If
-        c_OriginalBmp.Clear()
         Erase Images
         System.GC.Collect()
     End Sub
@@ -673,19 +678,24 @@ Public Class ExplorerView
             If Nxt > UBound(Images) Then Nxt = UBound(Images)
 
             ' Beyond FastReadCount steps from the current index, bitmaps are disposed and Load is
-            ' cleared. This keeps memory bounded to the images near the current one.
+            ' cleared. This keeps memory bounded to the images near the current one. A side clamped
+            ' to an end is left alone: that end is nearer than FastReadCount steps.
             If FastReadCount < Stepcnt Then
-                SyncLock Images(prev)
-                If IsNothing(Images(prev).SourceBmp) = False Then Images(prev).SourceBmp.Dispose()
-                If IsNothing(Images(prev).ResizeBmp) = False Then Images(prev).ResizeBmp.Dispose()
-                Images(prev).Load = False
-                End SyncLock
+                If prev = indx - Stepcnt Then
+                    SyncLock Images(prev)
+                    If IsNothing(Images(prev).SourceBmp) = False Then Images(prev).SourceBmp.Dispose()
+                    If IsNothing(Images(prev).ResizeBmp) = False Then Images(prev).ResizeBmp.Dispose()
+                    Images(prev).Load = False
+                    End SyncLock
+                End If
 
-                SyncLock Images(Nxt)
-                If IsNothing(Images(Nxt).SourceBmp) = False Then Images(Nxt).SourceBmp.Dispose()
-                If IsNothing(Images(Nxt).ResizeBmp) = False Then Images(Nxt).ResizeBmp.Dispose()
-                Images(Nxt).Load = False
-                End SyncLock
+                If Nxt = indx + Stepcnt Then
+                    SyncLock Images(Nxt)
+                    If IsNothing(Images(Nxt).SourceBmp) = False Then Images(Nxt).SourceBmp.Dispose()
+                    If IsNothing(Images(Nxt).ResizeBmp) = False Then Images(Nxt).ResizeBmp.Dispose()
+                    Images(Nxt).Load = False
+                    End SyncLock
+                End If
             Else
 
                 ' hight takes the panel width and width the panel height. They are compared with

@@ -239,4 +239,42 @@ Public Class ViewTests
         ev.ImageDisp()
         Assert.Equal(Color.Blue.ToArgb(), PanelPixel(ev, 0.5, 0.5).ToArgb())
     End Sub
+
+    <Fact>
+    Public Sub ExplorerViewPrefetchKeepsThePicturesNearTheCurrentOneUntilImageDispose()
+        Dim ev As New ExplorerView With {.IMVBackColor = Color.Black, .Size = New Size(600, 400)}
+        Host.Controls.Add(ev)
+        Host.Show()
+        ev.ContainerDim = Enumerable.Range(0, 13).Select(Function(i) MakePicture("p" & i & ".png", Color.Red)).ToArray()
+        ev.Index = 0
+        ev.ImageDisp(True)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim prefetch = Function() CType(GetType(ExplorerView).GetField("th", flags).GetValue(ev), Threading.Thread)
+        Dim images = Function() CType(GetType(ExplorerView).GetField("Images", flags).GetValue(ev), Array)
+        Dim loaded = Function(i As Integer) CBool(images().GetValue(i).GetType().GetField("Load").GetValue(images().GetValue(i)))
+        ' The prefetch reads the ten pictures after the current one and unloads those beyond.
+        Assert.True(prefetch().Join(20000))
+        Assert.True(loaded(0))
+        Assert.True(loaded(10))
+        Assert.False(loaded(11))
+        ' ImageDispose while the prefetch waits for picture 11, whose lock stands here for a reader
+        ' still decoding it: the prefetch ends and finds no erased list.
+        Dim eleventh = images().GetValue(11)
+        Threading.Monitor.Enter(eleventh)
+        Dim running As Threading.Thread = Nothing
+        Try
+            ev.ImageDisp(True)
+            running = prefetch()
+            Dim until = Date.Now.AddSeconds(20)
+            Do Until (running.ThreadState And Threading.ThreadState.WaitSleepJoin) <> 0 OrElse Date.Now > until
+                Threading.Thread.Sleep(10)
+            Loop
+            ev.ImageDispose()
+            Assert.Null(ev.ContainerDim)
+            Assert.True(running.Join(5000))
+        Finally
+            If running IsNot Nothing AndAlso running.IsAlive Then running.Abort()
+            Threading.Monitor.Exit(eleventh)
+        End Try
+    End Sub
 End Class
