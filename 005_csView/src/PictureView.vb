@@ -740,6 +740,11 @@ Public Class PictureView
         Call csCore.ImageModules.ImageClose(CurrentBm2)
         Call csCore.ImageModules.ImageClose(CurrentCi2)
         '-----------------------------------------------------------------------------------------------------
+        ' The preload thread indexes into Images, so it is stopped before Images is cleared.
+        Try
+            th.Abort()
+        Catch ex As Exception
+        End Try
         ContainerDim = Nothing
         If Not IsNothing(c_OriginalBmp) Then
             For b As Integer = 0 To c_OriginalBmp.Count - 1
@@ -872,24 +877,29 @@ Public Class PictureView
             End If
             '-----------------------------------------------------------------------------------------------------
             If FastReadCount < CountNumber Then
-                SyncLock Images(BeforeImagePos)
-                If Not IsNothing(Images(BeforeImagePos).SourceBmp) Then
-                    Images(BeforeImagePos).SourceBmp.Dispose()
+                ' A side clamped to an end is left loaded: that end is nearer than FastReadCount.
+                If BeforeImagePos = StartIndex - CountNumber Then
+                    SyncLock Images(BeforeImagePos)
+                    If Not IsNothing(Images(BeforeImagePos).SourceBmp) Then
+                        Images(BeforeImagePos).SourceBmp.Dispose()
+                    End If
+                    If Not IsNothing(Images(BeforeImagePos).ResizeBmp) Then
+                        Images(BeforeImagePos).ResizeBmp.Dispose()
+                    End If
+                    Images(BeforeImagePos).Load = False
+                    End SyncLock
                 End If
-                If Not IsNothing(Images(BeforeImagePos).ResizeBmp) Then
-                    Images(BeforeImagePos).ResizeBmp.Dispose()
+                If NextImagePos = StartIndex + CountNumber Then
+                    SyncLock Images(NextImagePos)
+                    If Not IsNothing(Images(NextImagePos).SourceBmp) Then
+                        Images(NextImagePos).SourceBmp.Dispose()
+                    End If
+                    If Not IsNothing(Images(NextImagePos).ResizeBmp) Then
+                        Images(NextImagePos).ResizeBmp.Dispose()
+                    End If
+                    Images(NextImagePos).Load = False
+                    End SyncLock
                 End If
-                Images(BeforeImagePos).Load = False
-                End SyncLock
-                SyncLock Images(NextImagePos)
-                If Not IsNothing(Images(NextImagePos).SourceBmp) Then
-                    Images(NextImagePos).SourceBmp.Dispose()
-                End If
-                If Not IsNothing(Images(NextImagePos).ResizeBmp) Then
-                    Images(NextImagePos).ResizeBmp.Dispose()
-                End If
-                Images(NextImagePos).Load = False
-                End SyncLock
             Else
                 ' In Double style each picture gets half of the panel width minus the gap. For
                 ' example, an 819-wide panel with margin 10 gives CInt(809 / 2) = 404, because

@@ -145,6 +145,42 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub PictureViewPrefetchKeepsThePicturesNearTheCurrentOneUntilImageDispose()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        pv.ContainerDim = Enumerable.Range(0, 7).Select(Function(i) MakePicture("p" & i & ".png", Color.Red)).ToArray()
+        pv.SetIndex(0, False)
+        pv.ImageDisp(True)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim prefetch = Function() CType(GetType(PictureView).GetField("th", flags).GetValue(pv), Threading.Thread)
+        Dim images = Function() CType(GetType(PictureView).GetField("Images", flags).GetValue(pv), Array)
+        Dim loaded = Function(i As Integer) CBool(images().GetValue(i).GetType().GetField("Load").GetValue(images().GetValue(i)))
+        ' The preload reads the five pictures after the current one and unloads those beyond.
+        Assert.True(prefetch().Join(20000))
+        Assert.True(loaded(0))
+        Assert.True(loaded(5))
+        Assert.False(loaded(6))
+        ' Closing the viewer (ImageDispose) while the preload waits for picture 6, whose lock stands
+        ' here for a reader still decoding it: the preload ends and finds no cleared list.
+        Dim sixth = images().GetValue(6)
+        Threading.Monitor.Enter(sixth)
+        Dim running As Threading.Thread = Nothing
+        Try
+            pv.ImageDisp(True)
+            running = prefetch()
+            Dim until = Date.Now.AddSeconds(20)
+            Do Until (running.ThreadState And Threading.ThreadState.WaitSleepJoin) <> 0 OrElse Date.Now > until
+                Threading.Thread.Sleep(10)
+            Loop
+            pv.ImageDispose()
+            Assert.True(running.Join(5000))
+        Finally
+            If running IsNot Nothing AndAlso running.IsAlive Then running.Abort()
+            Threading.Monitor.Exit(sixth)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PictureViewCloseButtonRaisesViewClose()
         ' XB handles PictureView.ViewClose (XB.BoardEvents.vb PictureView_ViewClose -> ClosePictureView).
         Dim tool As PictureViewTool = Nothing
