@@ -1298,7 +1298,7 @@ Public Class PictureView
     Public Sub StopAnime()
         Suspend = True
         Dim Timer As System.EventHandler = New System.EventHandler(AddressOf AnimateImage_FrameChanged)
-        ImageAnimator.Animate(CurrentCi1, Timer)
+        ImageAnimator.StopAnimate(CurrentBm1, Timer)
         Suspend = False
     End Sub
 

@@ -218,6 +218,39 @@ Public Class ViewTests
         Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, (tops(1).X + 100) / pnl.Width, (tops(1).Y + 50) / pnl.Height).ToArgb())
     End Sub
 
+    ''' <summary>A GIF of two 1x1 frames, red and blue, 100 ms each.</summary>
+    Private Function MakeAnimatedGif(name As String) As String
+        Dim p As String = Path.Combine(Dir, name)
+        Dim frame = Function(index As Byte) New Byte() {&H21, &HF9, 4, 0, 10, 0, 0, 0, &H2C, 0, 0, 0, 0, 1, 0, 1, 0, 0, 2, 2, If(index = 0, CByte(&H44), CByte(&H4C)), 1, 0}
+        Dim head As Byte() = {&H47, &H49, &H46, &H38, &H39, &H61, 1, 0, 1, 0, &H80, 0, 0, &HFF, 0, 0, 0, 0, &HFF,
+                              &H21, &HFF, 11, &H4E, &H45, &H54, &H53, &H43, &H41, &H50, &H45, &H32, &H2E, &H30, 3, 1, 0, 0, 0}
+        File.WriteAllBytes(p, head.Concat(frame(0)).Concat(frame(1)).Concat({CByte(&H3B)}).ToArray())
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub PictureViewStopsAGifAnimationOnPageMove()
+        ' With UseAnimate on (isAnimate), ImageDisp animates a GIF. Each new frame drops the fitted
+        ' copy CurrentCi1, which the next paint makes again.
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        pv.isAnimate = True
+        pv.ContainerDim = {MakeAnimatedGif("a.gif"), pv.ContainerDim(1)}
+        pv.SetIndex(0, False)
+        pv.ImageDisp(False)
+        Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+        Dim fitted = Function() GetType(PictureView).GetField("CurrentCi1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pv)
+        pnl.Refresh()
+        Assert.NotNull(fitted())
+        Threading.Thread.Sleep(500)
+        Assert.Null(fitted())
+        ' The move to the next (still) picture stops the animation first.
+        tool.tsbMOVE_RIGHT.PerformClick()
+        Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, 0.5, 0.5).ToArgb())
+        Threading.Thread.Sleep(500)
+        Assert.NotNull(fitted())
+    End Sub
+
     <Fact>
     Public Sub ZoomBarButtonsAnswerAClickInTheirMiddle()
         ' The bar that a move near the right edge shows: 原寸 at y 55, ＋ at y 95, － at y 135 from
