@@ -1163,7 +1163,9 @@ Public Class PictureView
                 Me.tsmPICTURE_ZOOM_DRAG_ACTION_1.Checked = False
             End If
             ' The clicked picture index (-1 when no picture was hit) is kept on the menu item. The
-            ' queue handlers read it back from this Tag later.
+            ' queue handlers read it back from this Tag later, as an offset from Index: Scroll
+            ' mode's rectangles hold the picture's place in the whole list, so Index is taken off.
+            If ViewMode = csCore.pvViewMode.Scroll AndAlso ClickPictureIndex <> -1 Then ClickPictureIndex -= Index
             Me.tsmPICTURE_QUEUE.Tag = ClickPictureIndex
             Dim AlbumCount As Integer
             AlbumCount = 0

@@ -218,6 +218,53 @@ Public Class ViewTests
         Assert.Equal(Color.Blue.ToArgb(), PanelPixel(pv, (tops(1).X + 100) / pnl.Width, (tops(1).Y + 50) / pnl.Height).ToArgb())
     End Sub
 
+    ''' <summary>Records the queue a viewer's context menu makes, as XB (XB.QueueAdd.vb) would.</summary>
+    Private Class QueueHost
+        Inherits csCore.Forms.csXBForm
+        Public ReadOnly Queued As New List(Of csFileInfo)
+        Public Overrides Sub CreateQueueForFileList(lists As List(Of csFileInfo))
+            Queued.AddRange(lists)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub PictureViewQueuesTheRightClickedPicture()
+        Dim tool As PictureViewTool = Nothing
+        Dim pv = OpenViewer(pvViewStyle.Single, pvViewCource.LeftToRight, tool)
+        Dim qh As New QueueHost With {.Size = Host.Size}
+        Try
+            qh.Controls.Add(tool)
+            qh.Controls.Add(pv)
+            qh.Show()
+            pv.QueueList = New List(Of QueueInfo)
+            pv.ContainerBmp = pv.ContainerDim.Select(Function(p) New BitmapInfo With {.Type = "file", .FileInfo = New csFileInfo With {.FolderPath = Path.GetDirectoryName(p), .FileName = Path.GetFileName(p)}}).ToList()
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim pnl As Control = pv.Controls.Find("pnlVIEW", True)(0)
+            ' Right-clicks the picture drawn with the given hasBmpRect value and picks 新規キューの作成.
+            Dim queued = Function(drawn As Integer) As String
+                             pnl.Refresh()
+                             Dim r = pv.hasBmpRect.Keys.Cast(Of Rectangle)().First(Function(k) CInt(pv.hasBmpRect(k)) = drawn)
+                             Dim at As New MouseEventArgs(MouseButtons.Right, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                             GetType(Control).GetMethod("OnMouseDown", flags).Invoke(pnl, {at})
+                             GetType(Control).GetMethod("OnMouseUp", flags).Invoke(pnl, {at})
+                             CType(GetType(PictureView).GetProperty("ctmPICTURE", flags).GetValue(pv), ContextMenuStrip).Close()
+                             CType(GetType(PictureView).GetProperty("tsmPICTURE_QUEUE_CREATE", flags).GetValue(pv), ToolStripMenuItem).PerformClick()
+                             Return qh.Queued.Last().FileName
+                         End Function
+            ' In Page mode the rectangle holds the page (0) from Index.
+            tool.tsbMOVE_RIGHT.PerformClick()
+            Assert.Equal("b.png", queued(0))
+            ' In Scroll mode it holds the picture's own place in the list, whatever Index is.
+            tool.tsbVIEWMODE_SCROLL.PerformClick()
+            pv.ZoomRatio = 0.1F
+            Assert.Equal(1, pv.Index)
+            Assert.Equal("a.png", queued(0))
+        Finally
+            qh.Close()
+            qh.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A GIF of two 1x1 frames, red and blue, 100 ms each.</summary>
     Private Function MakeAnimatedGif(name As String) As String
         Dim p As String = Path.Combine(Dir, name)
