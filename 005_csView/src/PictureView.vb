@@ -485,7 +485,7 @@ Public Class PictureView
             CBmp.FileInfo.FolderPath = c_ContainerBmp.Item(b).FileInfo.FolderPath
             CBmp.FileInfo.FileName = c_ContainerBmp.Item(b).FileInfo.FileName
             CBmp.FStream = New FileStream(c_ContainerBmp.Item(b).FileInfo.FolderPath & "/" & c_ContainerBmp.Item(b).FileInfo.FileName, FileMode.Open, FileAccess.Read)
-            CBmp.SourceBmp = Image.FromStream(CBmp.FStream, False, False)
+            CBmp.SourceBmp = csCore.ImageModules.LoadImageFromStream(CBmp.FStream, False, False)
             CBmp.FStream.Close()
             c_OriginalBmp.Add(CBmp)
         Next
