@@ -1222,7 +1222,7 @@ Public Class PDFLib
 
                     Dim dfs As New IO.Compression.DeflateStream(ms, IO.Compression.CompressionMode.Decompress)
 
-                    Dim img As Image = Image.FromStream(ms)
+                    Dim img As Image = Image.FromStream(dfs)
                     img.Save("test.bmp")
                     ms.Close()
 
