@@ -38,9 +38,9 @@ Partial Public Class XB
         LoadItemCount = 0
         LastAsync = Async
         BreakerCount = 0
-        ' DisplayItemCount is only reset for background loading, the only case the completion
-        ' timer is started.
-        If Async Then DisplayItemCount = Result.Count
+        ' The completion timer waits for the background loads started below; files that get
+        ' no load are not counted.
+        LoadStartCount = 0
 
         '汎用
         Dim s As String
@@ -159,12 +159,14 @@ Partial Public Class XB
                                         ' The handler is attached before LoadImage so that a
                                         ' load finishing at once is still counted.
                                         AddHandler dsCurrentBmp(i).LoadComplete, AddressOf Bitmap_LoadComplete
+                                        LoadStartCount += 1
                                         dsCurrentBmp(i).LoadImage(s, i, Async)
                                     End If
                                 Else
 
                                     s = f.FolderPath & "/" & f.FileName
                                     AddHandler dsCurrentBmp(i).LoadComplete, AddressOf Bitmap_LoadComplete
+                                    LoadStartCount += 1
                                     dsCurrentBmp(i).LoadImage(s, i, Async, Me.TrackBar1.Maximum)
                                 End If
                             End If
@@ -172,6 +174,7 @@ Partial Public Class XB
                             If csCoreModulesFile.CheckFile(f.FolderPath & "/" & f.FileName, False) Then
                                 s = f.FolderPath & "/" & f.FileName
                                 AddHandler dsCurrentBmp(i).LoadComplete, AddressOf Bitmap_LoadComplete
+                                LoadStartCount += 1
                                 dsCurrentBmp(i).LoadImage(s, i, Async, Me.TrackBar1.Maximum)
                             Else
                                 Dim ii As System.Drawing.Icon
@@ -472,7 +475,7 @@ Partial Public Class XB
                 If UseViewMode_Win_Detail OrElse UseViewMode_Win_Tile Then
                     If Not IsNothing(dsCurrentBmp(i).SourceBmp) Then
                         il.Images.Add(dsCurrentBmp(i).SourceBmp)
-                        dsCurrentBmp(i).lsvItem.ImageIndex = i
+                        dsCurrentBmp(i).lsvItem.ImageIndex = il.Images.Count - 1
 
                     End If
                 End If
@@ -533,7 +536,7 @@ Partial Public Class XB
 
     Private Sub Bitmap_LoadComplete(ByVal sender As Object, ByVal e As Integer)
         ' LoadComplete can be raised by background loaders, so the counter is only changed
-        ' under SyncObject; timSAVE_STATE_Tick compares it with DisplayItemCount to decide
+        ' under SyncObject; timSAVE_STATE_Tick compares it with LoadStartCount to decide
         ' that loading has finished.
         SyncLock SyncObject
             LoadItemCount += 1
@@ -545,7 +548,7 @@ Partial Public Class XB
 
         ' Polls until every started load has reported back; until then the timer keeps ticking
         ' and nothing below runs.
-        If DisplayItemCount = LoadItemCount Then
+        If LoadStartCount = LoadItemCount Then
             PaintIndex = -1
             Me.timSAVE_STATE.Enabled = False
             tslSTATUS.Text = "検索結果を開いています( " & LoadItemCount & " / " & DisplayItemCount & " )"
@@ -563,10 +566,11 @@ Partial Public Class XB
                 ' are in place.
                 Dim ili As New System.Windows.Forms.ImageList With {.ColorDepth = ColorDepth.Depth24Bit, .ImageSize = New Size(Me.TileSize, Me.TileSize)}
                 For Each bim In dsCurrentBmp
+                    ' Entries without a bitmap (headings, files that got none) take no slot in
+                    ' ili, so ImageIndex is the bitmap's position in ili.
+                    If IsNothing(bim.SourceBmp) Then Continue For
                     bmpColl.Add(bim.SourceBmp)
-                    ' ImageIndex is the item's position in dsCurrentBmp, matching the order
-                    ' the bitmaps are added to ili.
-                    dsCurrentBmp(p).lsvItem.ImageIndex = p
+                    bim.lsvItem.ImageIndex = p
                     p += 1
                 Next
                 ili.Images.AddRange(bmpColl.ToArray)

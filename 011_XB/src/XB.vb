@@ -147,6 +147,8 @@ Partial Public Class XB
     'TimerImageLoader 
     '/// <summary>ロードするアイテムの数</summary>
     Private LoadItemCount As Integer
+    '/// <summary>Number of background loads DispFindFile started</summary>
+    Private LoadStartCount As Integer
     'All 
     '/// <summary>非同期処理を行うか否かのフラグ</summary>
     Private LoadAsync As Boolean

@@ -242,6 +242,43 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' An album shown with Thumbnail Bitmap Memory yes, whose first picture has lost its cached
+    ' thumbnail: each other row of the detail list shows its own thumbnail, and a background load
+    ' of the album comes to its end (the completion timer stops).
+    <Fact>
+    Public Sub DetailListOfAnAlbumWithAMissingThumbnail()
+        Using xb = StartXB()
+            Dim project = Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family"))
+            ImportByMenu(xb, ThreePictures())
+            GetType(Global.XB.XB).GetField("isThumbnailBitmapMemory", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, xbThumbnailBitmapMemory.yes)
+            Dim id = Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single().DirectoryName
+            xb.DispAlbumFile(id, False)
+            File.Delete(Path.Combine(project, "thumb", id, Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(0).FileName))
+            xb.DispAlbumFile(id, False)
+            Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
+            Assert.Null(board(0).SourceBmp)
+            Dim ownThumbnails = Sub()
+                                    For Each b In Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp").Skip(1)
+                                        Dim c = CType(xb.lsvMAIN.LargeImageList.Images(b.lsvItem.ImageIndex), Bitmap).GetPixel(10, 10)
+                                        Dim channels = {c.R, c.G, c.B}
+                                        Assert.Equal(Path.GetFileNameWithoutExtension(b.FileName), {"Red", "Green", "Blue"}(Array.IndexOf(channels, channels.Max())))
+                                    Next
+                                End Sub
+            ownThumbnails()
+
+            ' The tile view (off in a loaded project) gets its image list when the background load ends.
+            GetType(Global.XB.XB).GetField("UseViewMode_Win_Tile", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(xb, True)
+            xb.DispAlbumFile(id, True)
+            Dim deadline = Date.Now.AddSeconds(10)
+            Do While xb.timSAVE_STATE.Enabled AndAlso Date.Now < deadline
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            Assert.False(xb.timSAVE_STATE.Enabled)
+            ownThumbnails()
+        End Using
+    End Sub
+
     ' The album and the layout chosen for the file information pane (under the tool bar) are
     ' saved when the project closes and are there again when it is opened.
     <Fact>
