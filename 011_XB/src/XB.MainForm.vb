@@ -306,8 +306,8 @@ Partial Public Class XB
                                             lsi.SubItems.Add(dsCurrentBmp(i).FileInfo.AlbumName)
                                         Case "Extension"
                                             ' Keeps the dot, e.g. "a.jpg" gives ".jpg"; a name
-                                            ' with no dot is returned whole.
-                                            lsi.SubItems.Add(Mid(dsCurrentBmp(i).FileName, InStrRev(dsCurrentBmp(i).FileName, ".")))
+                                            ' with no dot has no extension and gives "".
+                                            lsi.SubItems.Add(If(InStrRev(dsCurrentBmp(i).FileName, ".") = 0, "", Mid(dsCurrentBmp(i).FileName, InStrRev(dsCurrentBmp(i).FileName, "."))))
                                         Case "FileSize"
                                             ' Thousands separators, e.g. 1234567 becomes
                                             ' "1,234,567".

@@ -244,7 +244,8 @@ Public Class MainWindowTests
 
     ' An album shown with Thumbnail Bitmap Memory yes, whose first picture has lost its cached
     ' thumbnail: each other row of the detail list shows its own thumbnail, and a background load
-    ' of the album comes to its end (the completion timer stops).
+    ' of the album comes to its end (the completion timer stops). A picture whose name has no
+    ' extension is listed with an empty extension.
     <Fact>
     Public Sub DetailListOfAnAlbumWithAMissingThumbnail()
         Using xb = StartXB()
@@ -276,6 +277,16 @@ Public Class MainWindowTests
             Loop
             Assert.False(xb.timSAVE_STATE.Enabled)
             ownThumbnails()
+
+            Dim name = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(1).FileName, bare = Path.GetFileNameWithoutExtension(name)
+            For Each folder In {"library", "thumb"}
+                File.Move(Path.Combine(project, folder, id, name), Path.Combine(project, folder, id, bare))
+            Next
+            Dim catalog = Path.Combine(project, "library", id, "catalog.xif")
+            File.WriteAllText(catalog, File.ReadAllText(catalog).Replace("""" & name & """", """" & bare & """"))
+            xb.DispAlbumFile(id, False)
+            Dim ext = GlobalResource.FileListViewItemTypeList.FindIndex(Function(t) t.TypeName = "Extension")
+            Assert.Equal({"", ".jpg", ".jpg"}, xb.lsvMAIN.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(ext).Text).OrderBy(Function(t) t))
         End Using
     End Sub
 
