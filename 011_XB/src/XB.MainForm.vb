@@ -38,8 +38,10 @@ Partial Public Class XB
         LoadItemCount = 0
         LastAsync = Async
         BreakerCount = 0
-        ' The completion timer waits for the background loads started below; files that get
-        ' no load are not counted.
+        ' DisplayItemCount is only reset for background loading, the only case the completion
+        ' timer is started. The timer waits for the loads started below (LoadStartCount); files
+        ' that get no load are not counted.
+        If Async Then DisplayItemCount = Result.Count
         LoadStartCount = 0
 
         '汎用
@@ -306,8 +308,8 @@ Partial Public Class XB
                                             lsi.SubItems.Add(dsCurrentBmp(i).FileInfo.AlbumName)
                                         Case "Extension"
                                             ' Keeps the dot, e.g. "a.jpg" gives ".jpg"; a name
-                                            ' with no dot has no extension and gives "".
-                                            lsi.SubItems.Add(If(InStrRev(dsCurrentBmp(i).FileName, ".") = 0, "", Mid(dsCurrentBmp(i).FileName, InStrRev(dsCurrentBmp(i).FileName, "."))))
+                                            ' with no dot is returned whole.
+                                            lsi.SubItems.Add(Mid(dsCurrentBmp(i).FileName, Math.Max(1, InStrRev(dsCurrentBmp(i).FileName, "."))))
                                         Case "FileSize"
                                             ' Thousands separators, e.g. 1234567 becomes
                                             ' "1,234,567".

@@ -245,7 +245,7 @@ Public Class MainWindowTests
     ' An album shown with Thumbnail Bitmap Memory yes, whose first picture has lost its cached
     ' thumbnail: each other row of the detail list shows its own thumbnail, and a background load
     ' of the album comes to its end (the completion timer stops). A picture whose name has no
-    ' extension is listed with an empty extension.
+    ' extension is listed with its whole name as the extension.
     <Fact>
     Public Sub DetailListOfAnAlbumWithAMissingThumbnail()
         Using xb = StartXB()
@@ -286,7 +286,7 @@ Public Class MainWindowTests
             File.WriteAllText(catalog, File.ReadAllText(catalog).Replace("""" & name & """", """" & bare & """"))
             xb.DispAlbumFile(id, False)
             Dim ext = GlobalResource.FileListViewItemTypeList.FindIndex(Function(t) t.TypeName = "Extension")
-            Assert.Equal({"", ".jpg", ".jpg"}, xb.lsvMAIN.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(ext).Text).OrderBy(Function(t) t))
+            Assert.Equal({".jpg", ".jpg", bare}, xb.lsvMAIN.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(ext).Text).OrderBy(Function(t) t))
         End Using
     End Sub
 
