@@ -79,8 +79,9 @@ Partial Public Class XB
                         End If
                     Case 2 'アルバムファイル単体表示の場合
                         ' In single-file view, the saved state value is resolved to the album name
-                        ' through the library folder and AlbumList.
-                        objectName = GetState(2).cr(0).Value
+                        ' through the library folder and AlbumList. While the list is being shown,
+                        ' the state holds no criteria yet, and no name is shown.
+                        If Not IsNothing(GetState(2).cr) Then objectName = GetState(2).cr(0).Value
 
                         objectName = GetAlbumName(CurrentProjectLibraryFolder, AlbumList, objectName)
                     Case 11 'タグの場合
@@ -95,7 +96,7 @@ Partial Public Class XB
                             End If
                         End If
                     Case 12 'タグファイル単体表示の場合
-                        objectName = GetState(12).cr(0).Value
+                        If Not IsNothing(GetState(12).cr) Then objectName = GetState(12).cr(0).Value
                     Case 16 'キューの場合
                         If dsCurrentBmp.Count = 0 Then
                             objectName = "(表示キュー無し)"
@@ -108,7 +109,7 @@ Partial Public Class XB
                             End If
                         End If
                     Case 17 'キューファイル単体表示の場合
-                        objectName = GetState(17).cr(0).Value
+                        If Not IsNothing(GetState(17).cr) Then objectName = GetState(17).cr(0).Value
 
                         ' The saved queue value is resolved to a queue name through QueueList.
                         objectName = GetQueueName(objectName, QueueList)
@@ -124,7 +125,7 @@ Partial Public Class XB
                             End If
                         End If
                     Case 22 'キーワードファイル単体表示の場合
-                        objectName = GetState(22).cr(0).Value
+                        If Not IsNothing(GetState(22).cr) Then objectName = GetState(22).cr(0).Value
                     Case 81, 82, 83 'ゴミ箱の場合
                         objectName = "----------"
                     Case 34, 35 'タグツリー/タグボードの場合

@@ -212,6 +212,7 @@ Public Class MainWindowTests
             Assert.Equal(xbFindType.AlbumFile, Field(Of xbFindType)(xb, "DisplayType"))
             Dim board = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")
             Assert.Equal({"Blue.jpg", "Green.jpg", "Red.jpg"}, board.Select(Function(b) b.FileName).OrderBy(Function(n) n))
+            Assert.Equal(3, Field(Of Integer)(xb, "DisplayItemCount"))
             PressKey(xb, 1, Keys.Return)
             Assert.True(xb.PictureView.Visible)
             Assert.Equal(board(1).FileName, Path.GetFileName(xb.PictureView.ContainerDim(xb.PictureView.Index)))
