@@ -833,7 +833,7 @@ Public Class LibraryReBuild
                                     Try
                                         'Open In FileStream
                                         Using fs As New IO.FileStream(strTemp3, IO.FileMode.Open, IO.FileAccess.Read)
-                                            imgTemp = CType(Image.FromStream(fs, True), Bitmap)
+                                            imgTemp = CType(csCore.ImageModules.LoadImageFromStream(fs, True, True), Bitmap)
                                         End Using
                                         isImageLoad = True
                                     Catch ex As Exception
@@ -894,7 +894,7 @@ Public Class LibraryReBuild
                                                             '再リード
                                                             'イメージオープン
                                                             Using fs As New IO.FileStream(strTemp3, IO.FileMode.Open, IO.FileAccess.Read)
-                                                                imgTemp = CType(Image.FromStream(fs, True), Bitmap)
+                                                                imgTemp = CType(csCore.ImageModules.LoadImageFromStream(fs, True, True), Bitmap)
                                                             End Using
                                                             isImageLoad = True
                                                         End If
@@ -1703,7 +1703,7 @@ Public Class LibraryReBuild
                                                 '再リード
                                                 'イメージオープン
                                                 Using fs As New IO.FileStream(strTemp3, IO.FileMode.Open, IO.FileAccess.Read)
-                                                    imgTemp = CType(Image.FromStream(fs, True), Bitmap)
+                                                    imgTemp = CType(csCore.ImageModules.LoadImageFromStream(fs, True, True), Bitmap)
                                                 End Using
                                                 isImageLoad = True
 
