@@ -1939,8 +1939,8 @@ Public Class LibraryReBuild
     End Sub
 
     ''' <summary>
-    ''' Only the "all" and per-item buttons are handled here. For per-item, the check-box rule below
-    ''' decides whether Exec is enabled.
+    ''' Runs when the "all" or per-item button changes. For per-item, the check-box rule below
+    ''' decides whether Exec is enabled; any other mode enables it.
     ''' </summary>
     Private Sub rdoREBUILD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoREBUILD_1.CheckedChanged, rdoREBUILD_2.CheckedChanged
         Select Case True
@@ -1951,6 +1951,10 @@ Public Class LibraryReBuild
             Case Me.rdoREBUILD_2.Checked
                 Me.pnlREBUILDOPTION.Enabled = True
                 Call Me.chkREBUILD_CheckedChanged(Nothing, Nothing)
+
+            Case Else
+                Me.pnlREBUILDOPTION.Enabled = False
+                Me.cmdEXEC.Enabled = True
 
         End Select
     End Sub

@@ -308,8 +308,9 @@ Public Class DialogTests
     End Sub
 
     ' The library rebuild: the album mode catalogs a folder that holds one picture and no catalog,
-    ' the per-item mode with the thumbnail option makes the thumbnail again, and the album pass
-    ' alone keeps a folder of one picture without a catalog.
+    ' the per-item mode with the thumbnail option makes the thumbnail again (and leaving it with
+    ' no option checked enables Exec again), and the album pass alone keeps a folder of one
+    ' picture without a catalog.
     <Fact>
     Public Sub LibraryRebuildRunsThePerItemOptionsAndKeepsALonePicture()
         Dim project = NewFolder()
@@ -329,7 +330,13 @@ Public Class DialogTests
         Dim run = Sub(perItem As Boolean)
                       Using f = dialog()
                           f.Show()
-                          If perItem Then f.rdoREBUILD_2.Checked = True : f.chkREBUILD_THUMBNAIL.Checked = True
+                          If perItem Then
+                              f.rdoREBUILD_2.Checked = True
+                              Assert.False(f.cmdEXEC.Enabled)
+                              f.rdoREBUILD_ALBUM.Checked = True
+                              Assert.True(f.cmdEXEC.Enabled)
+                              f.rdoREBUILD_2.Checked = True : f.chkREBUILD_THUMBNAIL.Checked = True
+                          End If
                           ClickAnswering(f.cmdEXEC, "MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
                           Assert.False(f.cmdEXEC.Visible)
                       End Using
