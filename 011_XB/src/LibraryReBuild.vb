@@ -581,8 +581,10 @@ Public Class LibraryReBuild
                     Me.lblMSG.Text = "アルバム情報を読込中・・・"
                     Me.lblMSG.Refresh()
                     ' Reloads the album list as written in step 9, so step 12 works from what is
-                    ' stored on disk.
+                    ' stored on disk. Where steps 8 and 9 were skipped, a folder the list lacks is
+                    ' registered here.
                     Call csCore.ProjectEdit.LoadAlbumInfo(Me.c_ProjectDataFolder, lstAlbum)
+                    Me.RegisterUnknownAlbums(lstAlbum)
                     Call csCore.ProjectEdit.LoadTagInfo(Me.c_ProjectDataFolder, lstTag, "")
                     Call csCore.ProjectEdit.LoadKeywordInfo(Me.c_ProjectDataFolder, lstKeyword, "")
                 Catch ex As Exception
@@ -737,8 +739,8 @@ Public Class LibraryReBuild
                         intFC_Count = 0
                         'カレントディレクトリを取得と、カレントアルバム情報を取得
                         strTemp2 = System.IO.Path.GetFileName(strTemp)
-                        ' lstAlbum(intAlbumIndex) needs a valid index for this folder. In Rebuild,
-                        ' step 8 has already added an entry for every folder that was missing from
+                        ' lstAlbum(intAlbumIndex) needs a valid index for this folder. Step 8 (or
+                        ' step 10) has already added an entry for every folder that was missing from
                         ' the list.
                         strAlbumName = csCore.ProjectEdit.GetAlbumName(Me.c_ProjectLibraryFolder, lstAlbum, strTemp2)
                         intAlbumIndex = csCore.ProjectEdit.GetAlbumIndex(lstAlbum, strTemp2)
@@ -1210,8 +1212,9 @@ Public Class LibraryReBuild
 
     End Function
     ''' <summary>
-    ''' Step 8 of Rebuild, also run alone by LibraryInfo's 認識していないアルバムの読込: every library
-    ''' folder that lstAlbum does not list gets an album entry there.
+    ''' Step 8 of Rebuild, also run by step 10 of Rebuild and of Rebuild_TagIndex and alone by
+    ''' LibraryInfo's 認識していないアルバムの読込: every library folder that lstAlbum does not list gets
+    ''' an album entry there.
     ''' </summary>
     Friend Sub RegisterUnknownAlbums(ByVal lstAlbum As List(Of AlbumInfo))
         Dim strTemp2 As String
@@ -1491,6 +1494,7 @@ Public Class LibraryReBuild
                     Me.lblMSG.Text = "アルバム情報を読込中・・・"
                     Me.lblMSG.Refresh()
                     Call csCore.ProjectEdit.LoadAlbumInfo(Me.c_ProjectDataFolder, lstAlbum)
+                    Me.RegisterUnknownAlbums(lstAlbum)
                     Call csCore.ProjectEdit.LoadTagInfo(Me.c_ProjectDataFolder, lstTag, "")
                 Catch ex As Exception
                     Return False

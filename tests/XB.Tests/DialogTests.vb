@@ -309,8 +309,9 @@ Public Class DialogTests
 
     ' The library rebuild: the album mode catalogs a folder that holds one picture and no catalog,
     ' the per-item mode with the thumbnail option makes the thumbnail again (and leaving it with
-    ' no option checked enables Exec again), and the album pass alone keeps a folder of one
-    ' picture without a catalog.
+    ' no option checked enables Exec again), the per-item and tag-index modes catalog and list a
+    ' folder the album list lacks, and the album pass alone keeps a folder of one picture without
+    ' a catalog.
     <Fact>
     Public Sub LibraryRebuildRunsThePerItemOptionsAndKeepsALonePicture()
         Dim project = NewFolder()
@@ -327,28 +328,42 @@ Public Class DialogTests
         Dim dialog = Function() New LibraryReBuild With {.ProjectConfigPath = Path.Combine(project, "ProjectSetting.xpf"), .ProjectDataFolder = Path.Combine(project, "data"),
                                                          .ProjectHashFolder = Path.Combine(project, "hash"), .ProjectIndexFolder = Path.Combine(project, "index"),
                                                          .ProjectLibraryFolder = library, .ProjectThumbFolder = Path.Combine(project, "thumb"), .ThumbnailSize = 10, .ThumbnailQuality = 80}
-        Dim run = Sub(perItem As Boolean)
+        Dim run = Sub(setUp As Action(Of LibraryReBuild))
                       Using f = dialog()
                           f.Show()
-                          If perItem Then
-                              f.rdoREBUILD_2.Checked = True
-                              Assert.False(f.cmdEXEC.Enabled)
-                              f.rdoREBUILD_ALBUM.Checked = True
-                              Assert.True(f.cmdEXEC.Enabled)
-                              f.rdoREBUILD_2.Checked = True : f.chkREBUILD_THUMBNAIL.Checked = True
-                          End If
+                          setUp(f)
                           ClickAnswering(f.cmdEXEC, "MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
                           Assert.False(f.cmdEXEC.Visible)
                       End Using
                   End Sub
-        run(False)
-        Assert.Contains("lone.jpg", File.ReadAllText(Path.Combine(library, "a2", "catalog.xif")))
         Dim albums As List(Of AlbumInfo) = Nothing
+        Dim unlisted = Sub(folder As String)
+                           Directory.CreateDirectory(Path.Combine(library, folder))
+                           File.Copy(Path.Combine(library, "a2", "lone.jpg"), Path.Combine(library, folder, "p.jpg"))
+                       End Sub
+        Dim listed = Sub(folder As String)
+                         Assert.Contains("p.jpg", File.ReadAllText(Path.Combine(library, folder, "catalog.xif")))
+                         ProjectEdit.LoadAlbumInfo(Path.Combine(project, "data"), albums)
+                         Assert.Contains(folder, albums.Select(Function(a) a.DirectoryName))
+                     End Sub
+        run(Sub(f) f.rdoREBUILD_ALBUM.Checked = True)
+        Assert.Contains("lone.jpg", File.ReadAllText(Path.Combine(library, "a2", "catalog.xif")))
         ProjectEdit.LoadAlbumInfo(Path.Combine(project, "data"), albums)
         Assert.Equal({"a1", "a2"}, albums.Select(Function(a) a.DirectoryName).OrderBy(Function(d) d))
         File.Delete(Path.Combine(project, "thumb", "a1", "p.jpg"))
-        run(True)
+        unlisted("a4")
+        run(Sub(f)
+                f.rdoREBUILD_2.Checked = True
+                Assert.False(f.cmdEXEC.Enabled)
+                f.rdoREBUILD_ALBUM.Checked = True
+                Assert.True(f.cmdEXEC.Enabled)
+                f.rdoREBUILD_2.Checked = True : f.chkREBUILD_THUMBNAIL.Checked = True
+            End Sub)
         Assert.True(File.Exists(Path.Combine(project, "thumb", "a1", "p.jpg")))
+        listed("a4")
+        unlisted("a5")
+        run(Sub(f) f.rdoREBUILD_TAGINDEX.Checked = True)
+        listed("a5")
         Directory.CreateDirectory(Path.Combine(library, "a3"))
         File.Copy(Path.Combine(library, "a1", "p.jpg"), Path.Combine(library, "a3", "p.jpg"))
         Using f = dialog()
