@@ -105,7 +105,7 @@ Public Class LibraryReBuild
     End Sub
     ''' <summary>
     ''' Runs the selected mode, then the album and EXIF passes the flags ask for. Each routine
-    ''' catches its own errors, so the completion message appears whatever those routines return.
+    ''' catches its own errors; the completion message appears only when all of them return True.
     ''' </summary>
     Private Function ExecRebuild() As Boolean
         Try
@@ -114,6 +114,7 @@ Public Class LibraryReBuild
             Me.FormLock(True)
 
             Me.InfoSet("再構築処理を開始")
+            Dim isSucceeded As Boolean = True
 
 
             ' Every flag is cleared first, so nothing carries over from an earlier run.
@@ -131,7 +132,7 @@ Public Class LibraryReBuild
             Select Case True
                 Case Me.rdoREBUILD_1.Checked
                     Me.isAllRebuild = True
-                    Me.Rebuild(Me.c_Rebuilded)
+                    isSucceeded = Me.Rebuild(Me.c_Rebuilded)
 
                 Case Me.rdoREBUILD_2.Checked
                     Me.isAlbumRebuild = Me.chkREBUILD_ALBUM.Checked
@@ -141,7 +142,7 @@ Public Class LibraryReBuild
                     Me.isTagRebuild = Me.chkREBUILD_TAG.Checked
                     Me.isThumbnailRebuid = Me.chkREBUILD_THUMBNAIL.Checked
                     Me.isHashRebuild = Me.chkREBUILD_HASH.Checked
-                    Me.Rebuild(Me.c_Rebuilded)
+                    isSucceeded = Me.Rebuild(Me.c_Rebuilded)
 
                 ' Catalog mode clears hashes and rebuilds albums, indexes and catalogs. It takes
                 ' no backup and keeps existing thumbnails, making only the missing ones.
@@ -151,19 +152,19 @@ Public Class LibraryReBuild
                     Me.isTagRebuild = True
                     Me.isKeywordRebuild = True
                     Me.isHashRebuild = True
-                    Me.Rebuild(Me.c_Rebuilded)
+                    isSucceeded = Me.Rebuild(Me.c_Rebuilded)
 
                 ' isAllRebuild makes every flag test in Rebuild_TagIndex true: it loads albums and
                 ' tags, clears the tag index and passes the hash folder.
                 Case Me.rdoREBUILD_TAGINDEX.Checked
                     Me.isAllRebuild = True
-                    Me.Rebuild_TagIndex(Me.c_Rebuilded)
+                    isSucceeded = Me.Rebuild_TagIndex(Me.c_Rebuilded)
 
                 ' Album mode skips the backup and the hash and thumbnail clearing. Step 12 still
                 ' rewrites every catalog from the files on disk.
                 Case Me.rdoREBUILD_ALBUM.Checked
                     Me.isAlbumRebuild = True
-                    Me.Rebuild(Me.c_Rebuilded)
+                    isSucceeded = Me.Rebuild(Me.c_Rebuilded)
 
             End Select
 
@@ -171,18 +172,18 @@ Public Class LibraryReBuild
             ' second time against the folders Rebuild left.
             If Me.isAlbumRebuild Then
                 Me.InfoSet("アルバム情報再構築を開始")
-                Me.AlbumRebuild(Me.c_Rebuilded)
+                isSucceeded = Me.AlbumRebuild(Me.c_Rebuilded) AndAlso isSucceeded
                 Me.InfoSet("アルバム情報再構築を終了")
             End If
             If Me.isExifRebuild Then
                 Me.InfoSet("Exif情報再構築を開始")
-                Me.ExifRebuild(Me.c_Rebuilded)
+                isSucceeded = Me.ExifRebuild(Me.c_Rebuilded) AndAlso isSucceeded
                 Me.InfoSet("Exif情報再構築を終了")
             End If
 
             Me.InfoSet("再構築処理を終了")
             Me.FormLock(False)
-            MsgBox("ライブラリの再構築処理を完了しました")
+            MsgBox(If(isSucceeded, "ライブラリの再構築処理を完了しました", "ライブラリの再構築処理に失敗しました"))
 
             ' Hiding the button allows only one run per opening of the dialog.
             Me.cmdEXEC.Visible = False
@@ -1169,6 +1170,7 @@ Public Class LibraryReBuild
 
             Catch ex As Exception
                 ' Returning here skips the final step, so c_Rebuilded stays False.
+                MsgBox(ex.Message)
                 Return False
             Finally
                 ' Len is non-zero only once TempFile has been set, so a failure before that point
@@ -1863,6 +1865,7 @@ Public Class LibraryReBuild
                 End If
 
             Catch ex As Exception
+                MsgBox(ex.Message)
                 Return False
             Finally
                 If Len(TempFile) Then

@@ -310,8 +310,8 @@ Public Class DialogTests
     ' The library rebuild: the album mode catalogs a folder that holds one picture and no catalog,
     ' the per-item mode with the thumbnail option makes the thumbnail again (and leaving it with
     ' no option checked enables Exec again), the per-item and tag-index modes catalog and list a
-    ' folder the album list lacks, and the album pass alone keeps a folder of one picture without
-    ' a catalog.
+    ' folder the album list lacks, the album pass alone keeps a folder of one picture without a
+    ' catalog, and a catalog that cannot be read is reported instead of completion.
     <Fact>
     Public Sub LibraryRebuildRunsThePerItemOptionsAndKeepsALonePicture()
         Dim project = NewFolder()
@@ -328,11 +328,16 @@ Public Class DialogTests
         Dim dialog = Function() New LibraryReBuild With {.ProjectConfigPath = Path.Combine(project, "ProjectSetting.xpf"), .ProjectDataFolder = Path.Combine(project, "data"),
                                                          .ProjectHashFolder = Path.Combine(project, "hash"), .ProjectIndexFolder = Path.Combine(project, "index"),
                                                          .ProjectLibraryFolder = library, .ProjectThumbFolder = Path.Combine(project, "thumb"), .ThumbnailSize = 10, .ThumbnailQuality = 80}
+        Dim messages As New List(Of String)
         Dim run = Sub(setUp As Action(Of LibraryReBuild))
                       Using f = dialog()
                           f.Show()
                           setUp(f)
-                          ClickAnswering(f.cmdEXEC, "MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
+                          messages.Clear()
+                          ClickAnswering(f.cmdEXEC, "MessageBoxForm", Sub(m)
+                                                                          messages.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                                                                          m.DialogResult = DialogResult.OK
+                                                                      End Sub)
                           Assert.False(f.cmdEXEC.Visible)
                       End Using
                   End Sub
@@ -347,6 +352,7 @@ Public Class DialogTests
                          Assert.Contains(folder, albums.Select(Function(a) a.DirectoryName))
                      End Sub
         run(Sub(f) f.rdoREBUILD_ALBUM.Checked = True)
+        Assert.Contains(messages, Function(m) m.Contains("完了"))
         Assert.Contains("lone.jpg", File.ReadAllText(Path.Combine(library, "a2", "catalog.xif")))
         ProjectEdit.LoadAlbumInfo(Path.Combine(project, "data"), albums)
         Assert.Equal({"a1", "a2"}, albums.Select(Function(a) a.DirectoryName).OrderBy(Function(d) d))
@@ -370,6 +376,10 @@ Public Class DialogTests
             GetType(LibraryReBuild).GetMethod("AlbumRebuild", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {False})
         End Using
         Assert.True(File.Exists(Path.Combine(library, "a3", "p.jpg")))
+        File.WriteAllText(Path.Combine(library, "a1", "catalog.xif"), "<root><file Name=""p.jpg""")
+        run(Sub(f) f.rdoREBUILD_ALBUM.Checked = True)
+        Assert.DoesNotContain(messages, Function(m) m.Contains("完了"))
+        Assert.Contains(messages, Function(m) m.Contains("失敗"))
     End Sub
 
     ' The HTML export: an error (a thumbnail size of zero from non-numeric input) is reported and
