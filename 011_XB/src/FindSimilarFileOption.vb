@@ -250,6 +250,17 @@ Public Class FindSimilarFileOption
 						Case Else
 							c_MACriteria(n).Mark = ""
 					End Select
+				Case "拡張子"
+					c_MACriteria(n).TypeName = "ext"
+					c_MACriteria(n).Value = cb2.Text
+					Select Case cb3.SelectedIndex
+						Case 1
+							c_MACriteria(n).Mark = "="
+						Case 2
+							c_MACriteria(n).Mark = "<>"
+						Case Else
+							c_MACriteria(n).Mark = ""
+					End Select
 				Case "ファイルサイズ"
 					c_MACriteria(n).TypeName = "filesize"
 					c_MACriteria(n).Value = cb2.Text
@@ -408,6 +419,14 @@ Public Class FindSimilarFileOption
 				cbMark.Items.Add("が頭に付く")
 				cbMark.Items.Add("を含む")
 				cbMark.Items.Add("が後ろに付く")
+			Case "拡張子"
+				cbValue.Enabled = True
+				cbMark.Enabled = True
+				cbValue.Items.Clear()
+				cbMark.Items.Clear()
+				cbMark.Items.Add("")
+				cbMark.Items.Add("に等しい")
+				cbMark.Items.Add("に等しくない")
 			Case "ファイルサイズ"
                 cbValue.Enabled = True
                 cbMark.Enabled = True

@@ -124,6 +124,22 @@ Public Class DialogTests
         Assert.False(CoreModules.isMatching(New csFileInfo With {.FileName = "dog.jpg"}, criteria(0)))
     End Sub
 
+    ' The similar-picture search's options: an extension condition gives the criterion that the
+    ' search matches files against.
+    <Fact>
+    Public Sub SimilarSearchOptionsGiveTheExtensionCriterion()
+        Using f As New FindSimilarFileOption With {.CurrentProjectDataFolder = NewFolder()}
+            f.Show()
+            f.cobTypeName0.SelectedItem = "拡張子"
+            Assert.True(f.cobValue0.Enabled And f.cobMark0.Enabled)
+            f.cobValue0.Text = "jpg"
+            f.cobMark0.SelectedIndex = 1
+            f.cmdEXECUTE.PerformClick()
+            Assert.True(CoreModules.isMatching(New csFileInfo With {.Ext = "jpg"}, f.MACriteria(0)))
+            Assert.False(CoreModules.isMatching(New csFileInfo With {.Ext = "png"}, f.MACriteria(0)))
+        End Using
+    End Sub
+
     ' The tag manager edits a tag's entry (name, memo, group) in the list that its caller then
     ' saves to the project's tag catalog; the other tags are left alone.
     <Fact>
