@@ -551,7 +551,7 @@ Public Class EditerForm
 
                 If ZoomInterpolationMode = "1" Then
                     If zn > 1 Then
-                        Dim w_Bitmap As New Bitmap(ImgWidth, ImgHeight)
+                        Dim w_Bitmap As New Bitmap(ImgWidth, ImgHeight, Imaging.PixelFormat.Format24bppRgb)
                         Dim w_eb As New EditBitmap(PB)
 
                         If w_eb.isLockUse = False Then
@@ -559,10 +559,9 @@ Public Class EditerForm
                         End If
                         w_eb.Lock(w_Bitmap, True)
                         Dim X%, Y%
-                        For Y = 0 To PB.Height - 1
-                            For X = 0 To PB.Width - 1
-                                w_eb.SetPixel(X * 2, Y * 2, w_eb.GetPixel(X, Y, True))
-                                w_eb.SetPixel(X * 2 + 1, Y * 2 + 1, w_eb.GetPixel(X, Y, True))
+                        For Y = 0 To ImgHeight - 1
+                            For X = 0 To ImgWidth - 1
+                                w_eb.SetPixel(X, Y, w_eb.GetPixel(X * PB.Width \ ImgWidth, Y * PB.Height \ ImgHeight, True))
                             Next
                         Next
                         w_eb.UnLock(True)

@@ -89,6 +89,29 @@ Public Class EditTests
         End Using
     End Sub
 
+    ' With the normal (通常) interpolation, enlarging by 1.5 or 2 after fit-to-window fills the
+    ' whole enlarged panel with the picture.
+    <Theory>
+    <InlineData(1.5F)>
+    <InlineData(2.0F)>
+    Public Sub NormalInterpolationEnlargesTheWholePicture(zoom As Single)
+        Using f = OpenGreyPicture(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".png"))
+            f.rdoZOOMINTERPOLATIONMODE_1.Checked = True
+            f.rdoZOOMRATIO_WINDOW.PerformClick()
+            If zoom = 2 Then f.rdoZOOMRATIO_BIG_2.PerformClick() Else f.rdoZOOMRATIO_BIG_1.PerformClick()
+            Dim size As New Size(CInt(40 * zoom), CInt(30 * zoom))
+            Assert.Equal(size, f.pnlPICTURE.Size)
+            Using shot As New Bitmap(size.Width, size.Height)
+                f.pnlPICTURE.DrawToBitmap(shot, New Rectangle(Point.Empty, size))
+                For y = 0 To size.Height - 1
+                    For x = 0 To size.Width - 1
+                        Assert.Equal(Color.FromArgb(100, 100, 100).ToArgb, shot.GetPixel(x, y).ToArgb)
+                    Next
+                Next
+            End Using
+        End Using
+    End Sub
+
     ' In edit mode with the rectangle selection, pressing on the picture and dragging draws the
     ' dashed selection from the pressed point to the mouse; in watch mode a drag selects nothing.
     <Fact>
