@@ -770,10 +770,13 @@ Public Class EditerForm
 
     Private Sub rdoZOOMRATIO_BIG_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoZOOMRATIO_BIG_2.Click
         zn = 2
+        ZoomType = "zoom"
+
         Me.pnlPICTURE.SuspendLayout()
         pnlPICTURE.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
         pnlPICTURE.Size = New Size(CInt(OriginalBitmap.Width * zn), CInt(OriginalBitmap.Height * zn))
         Me.pnlPICTURE.ResumeLayout()
+        pnlPICTURECONTAINER.AutoScroll = True
         tslZoomImageSize.Text = "(仮想パレットの幅:" & Format(pnlPICTURE.Width, "#,##0") & " x 大きさ:" & Format(pnlPICTURE.Height, "#,##0") & ")"
         tslZoomRatio.Text = "(表示倍率:" & Format(zn, "##0.000") & "倍)"
         ImageClose(ci)

@@ -90,7 +90,8 @@ Public Class EditTests
     End Sub
 
     ' With the normal (通常) interpolation, enlarging by 1.5 or 2 after fit-to-window fills the
-    ' whole enlarged panel with the picture.
+    ' whole enlarged panel with the picture, and the container's resize keeps that zoom and its
+    ' scrolling.
     <Theory>
     <InlineData(1.5F)>
     <InlineData(2.0F)>
@@ -109,6 +110,10 @@ Public Class EditTests
                     Next
                 Next
             End Using
+            GetType(Control).GetMethod("OnResize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(f.pnlPICTURECONTAINER, {EventArgs.Empty})
+            Assert.Equal(size, f.pnlPICTURE.Size)
+            Assert.True(f.pnlPICTURECONTAINER.AutoScroll)
         End Using
     End Sub
 
