@@ -134,7 +134,8 @@ Partial Public Class clsViewBoardControl
     ''' <summary>
     ''' Returns the index of the first item to draw: the first item of the first row whose
     ''' bottom edge reaches the scroll value. A breaker row counts as c_ViewBreakerHeight +
-    ''' PCLPadding high. A file row counts as PCLSize + 2 × PCLPadding, or in TopToBottom as the
+    ''' PCLPadding high; in the horizontal left-to-right row a breaker takes no width. A file row
+    ''' counts as PCLSize + 2 × PCLPadding, or in TopToBottom as the
     ''' image's height at the available width plus 2 × PCLPadding. A zero scroll value always
     ''' starts at 0. If no row reaches the scroll value, the function ends with Integer's
     ''' default of 0.
@@ -214,11 +215,12 @@ Partial Public Class clsViewBoardControl
                         For i As Integer = 0 To count - 1
                             Select Case CurrentBmp(i).Type
                                 Case "breaker"
-                                    TargetY += c_ViewBreakerHeight + PCLPadding
-                                    If TargetY >= vsbFLP.Value Then
+                                    ' A breaker takes no width in the row (GetPaintFullArea and
+                                    ' GetPaintStartX count files only), so X stays and the item
+                                    ' after it is measured as usual.
+                                    If TargetX >= hsbFLP.Value Then
                                         Return i
                                     End If
-                                    i += 1
                                 Case "file"
                                     TargetX += (PCLPadding * 2) + PCLSize
                                     If TargetX >= hsbFLP.Value Then

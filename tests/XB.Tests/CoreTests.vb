@@ -177,6 +177,14 @@ Public Class CoreTests
         Assert.Equal(4, pi.PageColumnCount)
         Assert.Equal(10 + 10 * 110 + 10, pi.FullArea.Width)
         Assert.Equal(10 + 110 + 10, pi.FullArea.Height)
+        ' A breaker takes no width: scrolled 400 px, the first picture reaching it is the fourth,
+        ' item 4 once item 2 is a breaker.
+        Dim breaker = Board(pvViewCource.LeftToRight, pvViewScrollDirection.Horizontal, 10)
+        breaker.CurrentBmp(2).Type = "breaker"
+        Assert.Equal(10 + 9 * 110 + 10, breaker.GetPaintFullArea(10).FullArea.Width)
+        breaker.hsbFLP.Maximum = 1000
+        breaker.hsbFLP.Value = 400
+        Assert.Equal(4, breaker.GetPaintStartIndex(10))
     End Sub
 
     <Fact>
