@@ -798,8 +798,9 @@ Partial Public Class XB
                                 ImageClose(Me.CurrentViewBoardBitmap)
                                 ImageClose(Me.CurrentBackGroundBitmap)
                                 Dim pictImage As New FileStream(UserOption.ViewBoardOption3FilePath, FileMode.Open, FileAccess.Read)
-                                ' The file must decode to a Bitmap, or DirectCast throws.
-                                Me.CurrentViewBoardBitmap = DirectCast(Image.FromStream(pictImage), Bitmap)
+                                ' The file must decode to a Bitmap, or DirectCast throws. The bitmap is
+                                ' read from a copy in memory, which it keeps, so the file can be closed.
+                                Me.CurrentViewBoardBitmap = DirectCast(ImageModules.LoadImageFromStream(pictImage, False, True), Bitmap)
                                 pictImage.Close()
                             End If
                         Case Else
