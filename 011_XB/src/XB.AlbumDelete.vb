@@ -47,23 +47,23 @@ Partial Public Class XB
 
         Processing = True
 
-        Dim CountString As String = GetAlbumFileCount(CurrentProjectLibraryFolder, strAlbumID)
-
-        frmSplash = New SplashForm
-        frmSplash.prgValue = 0
-        frmSplash.prgMaximum = CInt(CountString)
-        frmSplash.Text = "システムキー更新中"
-        Call frmSplash.Show(Me)
-
-        ' Counting starts at 1 for the progress text, so the final file count is intLoopCon -
-        ' 1.
-        Dim intLoopCon As Integer = 1
-
-        strAlbumPath = CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif"
-
-        Dim xmlDataDocument As XmlDocument = New XmlDocument
-        Call xmlDataDocument.Load(strAlbumPath)
         Try
+            Dim CountString As String = GetAlbumFileCount(CurrentProjectLibraryFolder, strAlbumID)
+
+            frmSplash = New SplashForm
+            frmSplash.prgValue = 0
+            frmSplash.prgMaximum = CInt(CountString)
+            frmSplash.Text = "システムキー更新中"
+            Call frmSplash.Show(Me)
+
+            ' Counting starts at 1 for the progress text, so the final file count is intLoopCon -
+            ' 1.
+            Dim intLoopCon As Integer = 1
+
+            strAlbumPath = CurrentProjectLibraryFolder & "/" & strAlbumID & "/catalog.xif"
+
+            Dim xmlDataDocument As XmlDocument = New XmlDocument
+            Call xmlDataDocument.Load(strAlbumPath)
             For Each nodeFile As XmlNode In xmlDataDocument.Item("root")
                 If nodeFile.Name = "file" Then
                     Dim strFilePath As String = CurrentProjectLibraryFolder & "/" & strAlbumID & "/" & nodeFile.Attributes.GetNamedItem("Name").Value
@@ -144,8 +144,11 @@ Partial Public Class XB
         Catch ex As Exception
             Call MessageBox.Show(ex.Message)
         Finally
-            Call frmSplash.Close()
-            Call frmSplash.Dispose()
+            ' The splash is not yet there when the album's catalog could not be counted.
+            If Not IsNothing(frmSplash) Then
+                Call frmSplash.Close()
+                Call frmSplash.Dispose()
+            End If
             frmSplash = Nothing
         End Try
 
@@ -176,33 +179,33 @@ Partial Public Class XB
 
         Processing = True
 
-        strCountString = GetAlbumFileCount(CurrentProjectLibraryFolder, strAlbumId)
-
-        frmSplash = New SplashForm
-        frmSplash.prgValue = 0
-        frmSplash.prgMaximum = CInt(strCountString)
-        frmSplash.Text = "カタログ再作成中"
-        Call frmSplash.Show(Me)
-
-        ' The new catalog is built in a fixed temp.xif in the data folder and written over
-        ' catalog.xif only after all entries are added. Listed files that no longer exist are
-        ' left out of the new catalog.
-        Dim tmpCatalogPath As String = CurrentProjectDataFolder & "/temp.xif"
-        Dim albumFolder As String = CurrentProjectLibraryFolder & "/" & strAlbumId
-
-        Dim catalogPath As String = albumFolder & "/catalog.xif"
-        Dim xmlCatalogDocument As XmlDocument = New XmlDocument
-        Call xmlCatalogDocument.Load(catalogPath)
-
-        Dim tmpCatalogEdit As CatalogEdit = New CatalogEdit(tmpCatalogPath)
-        Call tmpCatalogEdit.Create()
-        tmpCatalogEdit = Nothing
-        Dim intLoopCon As Integer = 1
-
-        Dim xmlTempDocument As XmlDocument = New XmlDocument
-        Call xmlTempDocument.Load(tmpCatalogPath)
-
         Try
+            strCountString = GetAlbumFileCount(CurrentProjectLibraryFolder, strAlbumId)
+
+            frmSplash = New SplashForm
+            frmSplash.prgValue = 0
+            frmSplash.prgMaximum = CInt(strCountString)
+            frmSplash.Text = "カタログ再作成中"
+            Call frmSplash.Show(Me)
+
+            ' The new catalog is built in a fixed temp.xif in the data folder and written over
+            ' catalog.xif only after all entries are added. Listed files that no longer exist are
+            ' left out of the new catalog.
+            Dim tmpCatalogPath As String = CurrentProjectDataFolder & "/temp.xif"
+            Dim albumFolder As String = CurrentProjectLibraryFolder & "/" & strAlbumId
+
+            Dim catalogPath As String = albumFolder & "/catalog.xif"
+            Dim xmlCatalogDocument As XmlDocument = New XmlDocument
+            Call xmlCatalogDocument.Load(catalogPath)
+
+            Dim tmpCatalogEdit As CatalogEdit = New CatalogEdit(tmpCatalogPath)
+            Call tmpCatalogEdit.Create()
+            tmpCatalogEdit = Nothing
+            Dim intLoopCon As Integer = 1
+
+            Dim xmlTempDocument As XmlDocument = New XmlDocument
+            Call xmlTempDocument.Load(tmpCatalogPath)
+
             For Each nodeFile As XmlNode In xmlCatalogDocument.Item("root")
                 If nodeFile.Name = "file" Then
                     Dim strFilePath As String = CurrentProjectLibraryFolder & "/" & strAlbumId & "/" & nodeFile.Attributes.GetNamedItem("Name").Value
@@ -232,8 +235,11 @@ Partial Public Class XB
         Catch ex As Exception
             Call MessageBox.Show(ex.Message)
         Finally
-            Call frmSplash.Close()
-            Call frmSplash.Dispose()
+            ' The splash is not yet there when the album's catalog could not be counted.
+            If Not IsNothing(frmSplash) Then
+                Call frmSplash.Close()
+                Call frmSplash.Dispose()
+            End If
             frmSplash = Nothing
         End Try
 

@@ -601,6 +601,27 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' アルバム › カタログ再作成 or システムキー更新 on an album whose catalog.xif is missing or
+    ' damaged reports the error, closes its progress window and gives the main window back.
+    <Theory>
+    <InlineData("tsmALBUM_CATALOG_REBUILD", False)>
+    <InlineData("tsmALBUM_CATALOG_REBUILD", True)>
+    <InlineData("tsmALBUM_SYSTEMKEY_UPD3", True)>
+    Public Sub AlbumJobOnAnUnreadableCatalogGivesTheWindowBack(item As String, damaged As Boolean)
+        Using xb = StartXB()
+            Dim library = Path.Combine(Path.GetDirectoryName(CreateProjectByMenu(xb, NewFolder(), "Family")), "library")
+            ImportByMenu(xb, ThreePictures())
+            Dim catalog = Path.Combine(library, Field(Of List(Of AlbumInfo))(xb, "AlbumList").Single().DirectoryName, "catalog.xif")
+            If damaged Then File.WriteAllText(catalog, "<root>") Else File.Delete(catalog)
+            xb.ctmALBUM.Tag = 0
+            Dim menu = CType(GetType(Global.XB.XB).GetProperty(item, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(xb), ToolStripMenuItem)
+            Dim messages = Answering(Sub() menu.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            Assert.Equal(2, messages.Count)
+            Assert.True(xb.Enabled)
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is SplashForm)
+        End Using
+    End Sub
+
     ' A new project whose imported album is deleted (アルバム › 削除), with ゴミ箱 open on its top level.
     Private Shared Sub OpenTrashWithADeletedAlbum(xb As Global.XB.XB)
         CreateProjectByMenu(xb, NewFolder(), "Family")
