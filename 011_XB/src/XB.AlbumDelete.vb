@@ -79,7 +79,7 @@ Partial Public Class XB
                             Dim g As Integer = 0
                             Dim b As Integer = 0
                             Dim fs As New FileStream(strFilePath, FileMode.Open, FileAccess.Read)
-                            bmpBase = CType(Bitmap.FromStream(fs, True, True), Bitmap)
+                            bmpBase = CType(LoadImageFromStream(fs, True, True), Bitmap)
                             fs.Close()
                             ' The key averages nine sampled pixels: the four corners, the
                             ' centre, and the centres of the four quadrants. For a 400 × 300
