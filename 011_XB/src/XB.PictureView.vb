@@ -18,6 +18,8 @@ Partial Public Class XB
 
   Private Function CatalogEdit(ByRef SrcDoc As Xml.XmlDocument, ByRef DstDoc As Xml.XmlDocument, SrcFolderPath As String, DstFolderPath As String, FileName As String, SrcAlbumDel As Boolean, DstAlbumAdd As Boolean, SrcTagDel As Boolean, DstTagAdd As Boolean, SrcKeywordDel As Boolean, DstKeywordAdd As Boolean, SrcDelete As Boolean, AddAlbumInfo As Boolean) As Boolean
 
+    ' The moved picture and thumbnail as {new path, old path}, until the new node is in DstDoc.
+    Dim Moved As New List(Of String())
 
     Try
       ' The album path is relative to the library folder: "C:\Lib\Trips\Summer" with library
@@ -55,11 +57,13 @@ Partial Public Class XB
             k = k + 1
           Loop
 
-          ' The image moves before its thumbnail. If the thumbnail move throws, the image has
-          ' already moved, neither document has changed, and False is returned. The thumbnail
-          ' folder is found by replacing every "library" in the path with "thumb".
+          ' The image moves before its thumbnail. If the thumbnail move throws, the image is
+          ' moved back, neither document has changed, and the error goes to the caller. The
+          ' thumbnail folder is found by replacing every "library" in the path with "thumb".
           File.Move(SrcFolderPath & "/" & sName, DstFolderPath & "/" & NewName)
+          Moved.Add({DstFolderPath & "/" & NewName, SrcFolderPath & "/" & sName})
           File.Move(Replace(SrcFolderPath, "library", "thumb") & "/" & sName, Replace(DstFolderPath, "library", "thumb") & "/" & NewName)
+          Moved.Add({Replace(DstFolderPath, "library", "thumb") & "/" & NewName, Replace(SrcFolderPath, "library", "thumb") & "/" & sName})
 
           Dim NewNode As Xml.XmlElement
 
@@ -83,7 +87,7 @@ Partial Public Class XB
 
             ' Every attribute is copied except Name, which takes the possibly renumbered name. All
             ' of them must exist on the source node, or GetNamedItem returns Nothing and the copy
-            ' throws after the files have moved.
+            ' throws after the files have moved, which moves them back.
             With Node.Attributes
               Filename_.Value = NewName
               Ext_.Value = .GetNamedItem("Ext").Value
@@ -197,6 +201,7 @@ Partial Public Class XB
             End With
 
             DstDoc.Item("root").AppendChild(NewNode)
+            Moved.Clear()
 
             ' The destination album count goes up by one per moved file. No source album count is
             ' changed here.
@@ -215,10 +220,15 @@ Partial Public Class XB
 
 
     Catch ex As Exception
-      ' Any exception, such as a missing attribute on the source node or an album id of -1, ends
-      ' here with False. Steps already done, like file moves, index entries and nodes, are not
-      ' undone.
-      Return False
+      ' An exception before anything moved, or after the new node is in DstDoc (an album id of
+      ' -1), ends here with False, and the caller saves both documents. One in between, such as
+      ' a missing thumbnail or attribute, moves the files back and goes to the caller, so that
+      ' neither document is saved. Index entries already added are not undone.
+      If Moved.Count = 0 Then Return False
+      For Each m As String() In Moved
+        File.Move(m(0), m(1))
+      Next
+      Throw
     End Try
 
   End Function

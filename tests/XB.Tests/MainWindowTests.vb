@@ -645,6 +645,27 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' ゴミ箱 › 元のアルバムに戻す on a trashed picture whose thumbnail is missing reports the error
+    ' and leaves the picture in the trash, listed in its catalog.
+    <Fact>
+    Public Sub TrashRecoveryOfAPictureWithoutThumbnailLeavesItInTheTrash()
+        Using xb = StartXB()
+            OpenTrashWithADeletedAlbum(xb)
+            For i = 1 To 2
+                xb.pnlVIEWBOARD.Refresh()
+                CallPrivate(xb, "pnlVIEWBOARD_MouseDoubleClick", xb.pnlVIEWBOARD, OnPicture(xb, 0, MouseButtons.Left))
+            Next
+            Dim b = Field(Of List(Of BitmapInfo))(xb, "dsCurrentBmp")(0)
+            File.Delete(Path.Combine(b.FolderPath.Replace("library", "thumb"), b.FileName))
+            CallPrivate(xb, "FileSelect", 0, True)
+            Dim messages = Answering(Sub() xb.tsmTRUSH_ORGALBUM_RECOVERY.PerformClick(), Sub(f As Global.XB.UpgradeReportForm) f.Close(), confirm:=True)
+            Assert.Equal(2, messages.Count)
+            Assert.True(File.Exists(Path.Combine(b.FolderPath, b.FileName)))
+            Dim catalog = Xml.Linq.XElement.Load(Path.Combine(b.FolderPath, "catalog.xif"))
+            Assert.Contains(catalog.Elements("file"), Function(f) f.@Name = b.FileName)
+        End Using
+    End Sub
+
     ' A double-click beside the pictures, and one on a picture opened by an outside program
     ' (Open App Option 2), leave the window's layout working: a panel docked afterwards takes the
     ' window's width.
