@@ -151,32 +151,39 @@ Public Class ViewTests
         pv.ContainerDim = Enumerable.Range(0, 7).Select(Function(i) MakePicture("p" & i & ".png", Color.Red)).ToArray()
         pv.SetIndex(0, False)
         pv.ImageDisp(True)
+        ' The preload reads the five pictures after the current one; closing the viewer
+        ' (ImageDispose) ends it.
+        PrefetchKeepsNearPicturesUntilImageDispose(pv, 5, Sub() pv.ImageDisp(True), Sub() pv.ImageDispose())
+    End Sub
+
+    ' The view's prefetch thread (th) has loaded the current picture and the readAhead after it and
+    ' unloaded those beyond. Then, while it waits for picture readAhead + 1, whose lock stands here
+    ' for a reader still decoding it, redisplay restarts it and dispose releases the view: the
+    ' prefetch ends and finds no erased list.
+    Private Shared Sub PrefetchKeepsNearPicturesUntilImageDispose(view As Control, readAhead As Integer, redisplay As Action, dispose As Action)
         Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim prefetch = Function() CType(GetType(PictureView).GetField("th", flags).GetValue(pv), Threading.Thread)
-        Dim images = Function() CType(GetType(PictureView).GetField("Images", flags).GetValue(pv), Array)
+        Dim prefetch = Function() CType(view.GetType().GetField("th", flags).GetValue(view), Threading.Thread)
+        Dim images = Function() CType(view.GetType().GetField("Images", flags).GetValue(view), Array)
         Dim loaded = Function(i As Integer) CBool(images().GetValue(i).GetType().GetField("Load").GetValue(images().GetValue(i)))
-        ' The preload reads the five pictures after the current one and unloads those beyond.
         Assert.True(prefetch().Join(20000))
         Assert.True(loaded(0))
-        Assert.True(loaded(5))
-        Assert.False(loaded(6))
-        ' Closing the viewer (ImageDispose) while the preload waits for picture 6, whose lock stands
-        ' here for a reader still decoding it: the preload ends and finds no cleared list.
-        Dim sixth = images().GetValue(6)
-        Threading.Monitor.Enter(sixth)
+        Assert.True(loaded(readAhead))
+        Assert.False(loaded(readAhead + 1))
+        Dim waitedFor = images().GetValue(readAhead + 1)
+        Threading.Monitor.Enter(waitedFor)
         Dim running As Threading.Thread = Nothing
         Try
-            pv.ImageDisp(True)
+            redisplay()
             running = prefetch()
             Dim until = Date.Now.AddSeconds(20)
             Do Until (running.ThreadState And Threading.ThreadState.WaitSleepJoin) <> 0 OrElse Date.Now > until
                 Threading.Thread.Sleep(10)
             Loop
-            pv.ImageDispose()
+            dispose()
             Assert.True(running.Join(5000))
         Finally
             If running IsNot Nothing AndAlso running.IsAlive Then running.Abort()
-            Threading.Monitor.Exit(sixth)
+            Threading.Monitor.Exit(waitedFor)
         End Try
     End Sub
 
@@ -364,33 +371,12 @@ Public Class ViewTests
         ev.ContainerDim = Enumerable.Range(0, 13).Select(Function(i) MakePicture("p" & i & ".png", Color.Red)).ToArray()
         ev.Index = 0
         ev.ImageDisp(True)
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim prefetch = Function() CType(GetType(ExplorerView).GetField("th", flags).GetValue(ev), Threading.Thread)
-        Dim images = Function() CType(GetType(ExplorerView).GetField("Images", flags).GetValue(ev), Array)
-        Dim loaded = Function(i As Integer) CBool(images().GetValue(i).GetType().GetField("Load").GetValue(images().GetValue(i)))
-        ' The prefetch reads the ten pictures after the current one and unloads those beyond.
-        Assert.True(prefetch().Join(20000))
-        Assert.True(loaded(0))
-        Assert.True(loaded(10))
-        Assert.False(loaded(11))
-        ' ImageDispose while the prefetch waits for picture 11, whose lock stands here for a reader
-        ' still decoding it: the prefetch ends and finds no erased list.
-        Dim eleventh = images().GetValue(11)
-        Threading.Monitor.Enter(eleventh)
-        Dim running As Threading.Thread = Nothing
-        Try
-            ev.ImageDisp(True)
-            running = prefetch()
-            Dim until = Date.Now.AddSeconds(20)
-            Do Until (running.ThreadState And Threading.ThreadState.WaitSleepJoin) <> 0 OrElse Date.Now > until
-                Threading.Thread.Sleep(10)
-            Loop
-            ev.ImageDispose()
-            Assert.Null(ev.ContainerDim)
-            Assert.True(running.Join(5000))
-        Finally
-            If running IsNot Nothing AndAlso running.IsAlive Then running.Abort()
-            Threading.Monitor.Exit(eleventh)
-        End Try
+        ' The prefetch reads the ten pictures after the current one; ImageDispose ends it and
+        ' releases the view.
+        PrefetchKeepsNearPicturesUntilImageDispose(ev, 10, Sub() ev.ImageDisp(True),
+                                                   Sub()
+                                                       ev.ImageDispose()
+                                                       Assert.Null(ev.ContainerDim)
+                                                   End Sub)
     End Sub
 End Class
